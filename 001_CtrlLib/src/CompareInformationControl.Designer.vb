@@ -1,0 +1,394 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class CompareInformationControl
+    Inherits System.Windows.Forms.UserControl
+
+    'UserControl はコンポーネント一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.grpInfo = New System.Windows.Forms.GroupBox
+        Me.btnText = New CtrlLib.UnselectButton
+        Me.btnJudgeValue = New CtrlLib.UnselectButton
+        Me.txtJudgeValue = New System.Windows.Forms.TextBox
+        Me.cmbMatch = New System.Windows.Forms.ComboBox
+        Me.cmbType = New System.Windows.Forms.ComboBox
+        Me.lblJudgeValue = New CtrlLib.DataLabel
+        Me.lblMatch = New CtrlLib.ItemLabel
+        Me.lblType = New CtrlLib.ItemLabel
+        Me.btnDevice = New CtrlLib.UnselectButton
+        Me.txtDevice = New System.Windows.Forms.TextBox
+        Me.lbl = New System.Windows.Forms.Label
+        Me.Label3 = New System.Windows.Forms.Label
+        Me.Label4 = New System.Windows.Forms.Label
+        Me.btnFore = New CtrlLib.UnselectButton
+        Me.btnBack = New CtrlLib.UnselectButton
+        Me.txtText = New System.Windows.Forms.TextBox
+        Me.Label2 = New System.Windows.Forms.Label
+        Me.lblView = New System.Windows.Forms.Label
+        Me.btnApply = New CtrlLib.UnselectButton
+        Me.lstInfo = New System.Windows.Forms.ListBox
+        Me.chkUse = New CtrlLib.UnselectCheck
+        Me.btnRemove = New CtrlLib.UnselectButton
+        Me.btnAdd = New CtrlLib.UnselectButton
+        Me.btnDown = New CtrlLib.UnselectButton
+        Me.btnUp = New CtrlLib.UnselectButton
+        Me.btnCopy = New CtrlLib.UnselectButton
+        Me.grpInfo.SuspendLayout()
+        Me.SuspendLayout()
+        '
+        'grpInfo
+        '
+        Me.grpInfo.Controls.Add(Me.btnText)
+        Me.grpInfo.Controls.Add(Me.btnJudgeValue)
+        Me.grpInfo.Controls.Add(Me.txtJudgeValue)
+        Me.grpInfo.Controls.Add(Me.cmbMatch)
+        Me.grpInfo.Controls.Add(Me.cmbType)
+        Me.grpInfo.Controls.Add(Me.lblJudgeValue)
+        Me.grpInfo.Controls.Add(Me.lblMatch)
+        Me.grpInfo.Controls.Add(Me.lblType)
+        Me.grpInfo.Controls.Add(Me.btnDevice)
+        Me.grpInfo.Controls.Add(Me.txtDevice)
+        Me.grpInfo.Controls.Add(Me.lbl)
+        Me.grpInfo.Controls.Add(Me.Label3)
+        Me.grpInfo.Controls.Add(Me.Label4)
+        Me.grpInfo.Controls.Add(Me.btnFore)
+        Me.grpInfo.Controls.Add(Me.btnBack)
+        Me.grpInfo.Controls.Add(Me.txtText)
+        Me.grpInfo.Controls.Add(Me.Label2)
+        Me.grpInfo.Controls.Add(Me.lblView)
+        Me.grpInfo.Location = New System.Drawing.Point(228, 20)
+        Me.grpInfo.Name = "grpInfo"
+        Me.grpInfo.Size = New System.Drawing.Size(232, 148)
+        Me.grpInfo.TabIndex = 10
+        Me.grpInfo.TabStop = False
+        '
+        'btnText
+        '
+        Me.btnText.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnText.Location = New System.Drawing.Point(204, 92)
+        Me.btnText.Name = "btnText"
+        Me.btnText.Size = New System.Drawing.Size(20, 20)
+        Me.btnText.TabIndex = 18
+        Me.btnText.Text = "..."
+        Me.btnText.UseVisualStyleBackColor = True
+        '
+        'btnJudgeValue
+        '
+        Me.btnJudgeValue.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnJudgeValue.Location = New System.Drawing.Point(204, 65)
+        Me.btnJudgeValue.Name = "btnJudgeValue"
+        Me.btnJudgeValue.Size = New System.Drawing.Size(20, 20)
+        Me.btnJudgeValue.TabIndex = 16
+        Me.btnJudgeValue.Text = "..."
+        Me.btnJudgeValue.UseVisualStyleBackColor = True
+        '
+        'txtJudgeValue
+        '
+        Me.txtJudgeValue.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.txtJudgeValue.Location = New System.Drawing.Point(104, 66)
+        Me.txtJudgeValue.MaxLength = 32
+        Me.txtJudgeValue.Name = "txtJudgeValue"
+        Me.txtJudgeValue.Size = New System.Drawing.Size(100, 19)
+        Me.txtJudgeValue.TabIndex = 15
+        '
+        'cmbMatch
+        '
+        Me.cmbMatch.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbMatch.FormattingEnabled = True
+        Me.cmbMatch.Location = New System.Drawing.Point(68, 65)
+        Me.cmbMatch.Name = "cmbMatch"
+        Me.cmbMatch.Size = New System.Drawing.Size(36, 20)
+        Me.cmbMatch.TabIndex = 14
+        '
+        'cmbType
+        '
+        Me.cmbType.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cmbType.FormattingEnabled = True
+        Me.cmbType.Location = New System.Drawing.Point(68, 37)
+        Me.cmbType.Name = "cmbType"
+        Me.cmbType.Size = New System.Drawing.Size(156, 20)
+        Me.cmbType.TabIndex = 13
+        '
+        'lblJudgeValue
+        '
+        Me.lblJudgeValue._Data.IsSettable = True
+        Me.lblJudgeValue._Data.Title = "判定値入力"
+        Me.lblJudgeValue.BackColor = System.Drawing.SystemColors.Window
+        Me.lblJudgeValue.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblJudgeValue.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lblJudgeValue.ForeColor = System.Drawing.Color.Blue
+        Me.lblJudgeValue.Location = New System.Drawing.Point(100, 63)
+        Me.lblJudgeValue.Name = "lblJudgeValue"
+        Me.lblJudgeValue.Size = New System.Drawing.Size(124, 24)
+        Me.lblJudgeValue.TabIndex = 15
+        Me.lblJudgeValue.Text = "0"
+        Me.lblJudgeValue.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblJudgeValue.Visible = False
+        '
+        'lblMatch
+        '
+        Me.lblMatch._Title = "比較条件を選択"
+        Me.lblMatch.BackColor = System.Drawing.SystemColors.Window
+        Me.lblMatch.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblMatch.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lblMatch.Location = New System.Drawing.Point(68, 63)
+        Me.lblMatch.Name = "lblMatch"
+        Me.lblMatch.Size = New System.Drawing.Size(32, 24)
+        Me.lblMatch.TabIndex = 14
+        Me.lblMatch.Text = "="
+        Me.lblMatch.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblMatch.Visible = False
+        '
+        'lblType
+        '
+        Me.lblType._Title = "データ型を選択"
+        Me.lblType.BackColor = System.Drawing.SystemColors.Window
+        Me.lblType.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblType.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.lblType.Location = New System.Drawing.Point(68, 35)
+        Me.lblType.Name = "lblType"
+        Me.lblType.Size = New System.Drawing.Size(156, 24)
+        Me.lblType.TabIndex = 13
+        Me.lblType.Text = "符号付2Byte整数"
+        Me.lblType.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        Me.lblType.Visible = False
+        '
+        'btnDevice
+        '
+        Me.btnDevice.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnDevice.Location = New System.Drawing.Point(204, 12)
+        Me.btnDevice.Name = "btnDevice"
+        Me.btnDevice.Size = New System.Drawing.Size(20, 20)
+        Me.btnDevice.TabIndex = 12
+        Me.btnDevice.Text = "..."
+        Me.btnDevice.UseVisualStyleBackColor = True
+        '
+        'txtDevice
+        '
+        Me.txtDevice.ImeMode = System.Windows.Forms.ImeMode.Off
+        Me.txtDevice.Location = New System.Drawing.Point(68, 13)
+        Me.txtDevice.MaxLength = 32
+        Me.txtDevice.Name = "txtDevice"
+        Me.txtDevice.Size = New System.Drawing.Size(136, 19)
+        Me.txtDevice.TabIndex = 11
+        '
+        'lbl
+        '
+        Me.lbl.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lbl.Location = New System.Drawing.Point(8, 65)
+        Me.lbl.Name = "lbl"
+        Me.lbl.Size = New System.Drawing.Size(60, 20)
+        Me.lbl.TabIndex = 17
+        Me.lbl.Text = "デバイス値"
+        Me.lbl.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Label3
+        '
+        Me.Label3.AutoSize = True
+        Me.Label3.Location = New System.Drawing.Point(8, 41)
+        Me.Label3.Name = "Label3"
+        Me.Label3.Size = New System.Drawing.Size(45, 12)
+        Me.Label3.TabIndex = 18
+        Me.Label3.Text = "データ型"
+        '
+        'Label4
+        '
+        Me.Label4.AutoSize = True
+        Me.Label4.Location = New System.Drawing.Point(8, 16)
+        Me.Label4.Name = "Label4"
+        Me.Label4.Size = New System.Drawing.Size(43, 12)
+        Me.Label4.TabIndex = 19
+        Me.Label4.Text = "デバイス"
+        '
+        'btnFore
+        '
+        Me.btnFore.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnFore.Location = New System.Drawing.Point(116, 117)
+        Me.btnFore.Name = "btnFore"
+        Me.btnFore.Size = New System.Drawing.Size(48, 24)
+        Me.btnFore.TabIndex = 20
+        Me.btnFore.Text = "文字"
+        Me.btnFore.UseVisualStyleBackColor = True
+        '
+        'btnBack
+        '
+        Me.btnBack.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnBack.Location = New System.Drawing.Point(68, 117)
+        Me.btnBack.Name = "btnBack"
+        Me.btnBack.Size = New System.Drawing.Size(48, 24)
+        Me.btnBack.TabIndex = 19
+        Me.btnBack.Text = "背景"
+        Me.btnBack.UseVisualStyleBackColor = True
+        '
+        'txtText
+        '
+        Me.txtText.Location = New System.Drawing.Point(68, 93)
+        Me.txtText.MaxLength = 64
+        Me.txtText.Name = "txtText"
+        Me.txtText.Size = New System.Drawing.Size(156, 19)
+        Me.txtText.TabIndex = 17
+        '
+        'Label2
+        '
+        Me.Label2.AutoSize = True
+        Me.Label2.Location = New System.Drawing.Point(8, 96)
+        Me.Label2.Name = "Label2"
+        Me.Label2.Size = New System.Drawing.Size(41, 12)
+        Me.Label2.TabIndex = 0
+        Me.Label2.Text = "文字列"
+        '
+        'lblView
+        '
+        Me.lblView.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.lblView.Location = New System.Drawing.Point(8, 117)
+        Me.lblView.Name = "lblView"
+        Me.lblView.Size = New System.Drawing.Size(56, 24)
+        Me.lblView.TabIndex = 0
+        Me.lblView.Text = "色"
+        Me.lblView.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'btnApply
+        '
+        Me.btnApply.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnApply.Location = New System.Drawing.Point(404, 137)
+        Me.btnApply.Name = "btnApply"
+        Me.btnApply.Size = New System.Drawing.Size(48, 24)
+        Me.btnApply.TabIndex = 21
+        Me.btnApply.Text = "適用"
+        Me.btnApply.UseVisualStyleBackColor = True
+        '
+        'lstInfo
+        '
+        Me.lstInfo.FormattingEnabled = True
+        Me.lstInfo.HorizontalScrollbar = True
+        Me.lstInfo.ItemHeight = 12
+        Me.lstInfo.Location = New System.Drawing.Point(4, 4)
+        Me.lstInfo.Name = "lstInfo"
+        Me.lstInfo.Size = New System.Drawing.Size(160, 160)
+        Me.lstInfo.TabIndex = 0
+        '
+        'chkUse
+        '
+        Me.chkUse.AutoSize = True
+        Me.chkUse.Location = New System.Drawing.Point(232, 4)
+        Me.chkUse.Name = "chkUse"
+        Me.chkUse.Size = New System.Drawing.Size(145, 16)
+        Me.chkUse.TabIndex = 10
+        Me.chkUse.Text = "ステータス設定を使用する"
+        Me.chkUse.UseVisualStyleBackColor = True
+        '
+        'btnRemove
+        '
+        Me.btnRemove.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnRemove.Location = New System.Drawing.Point(164, 136)
+        Me.btnRemove.Name = "btnRemove"
+        Me.btnRemove.Size = New System.Drawing.Size(60, 28)
+        Me.btnRemove.TabIndex = 5
+        Me.btnRemove.Text = "削除"
+        Me.btnRemove.UseVisualStyleBackColor = True
+        '
+        'btnAdd
+        '
+        Me.btnAdd.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnAdd.Location = New System.Drawing.Point(164, 68)
+        Me.btnAdd.Name = "btnAdd"
+        Me.btnAdd.Size = New System.Drawing.Size(60, 28)
+        Me.btnAdd.TabIndex = 3
+        Me.btnAdd.Text = "追加"
+        Me.btnAdd.UseVisualStyleBackColor = True
+        '
+        'btnDown
+        '
+        Me.btnDown.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnDown.Location = New System.Drawing.Point(164, 32)
+        Me.btnDown.Name = "btnDown"
+        Me.btnDown.Size = New System.Drawing.Size(60, 28)
+        Me.btnDown.TabIndex = 2
+        Me.btnDown.Text = "下へ"
+        Me.btnDown.UseVisualStyleBackColor = True
+        '
+        'btnUp
+        '
+        Me.btnUp.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnUp.Location = New System.Drawing.Point(164, 4)
+        Me.btnUp.Name = "btnUp"
+        Me.btnUp.Size = New System.Drawing.Size(60, 28)
+        Me.btnUp.TabIndex = 1
+        Me.btnUp.Text = "上へ"
+        Me.btnUp.UseVisualStyleBackColor = True
+        '
+        'btnCopy
+        '
+        Me.btnCopy.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnCopy.Location = New System.Drawing.Point(164, 96)
+        Me.btnCopy.Name = "btnCopy"
+        Me.btnCopy.Size = New System.Drawing.Size(60, 28)
+        Me.btnCopy.TabIndex = 4
+        Me.btnCopy.Text = "コピー"
+        Me.btnCopy.UseVisualStyleBackColor = True
+        '
+        'CompareInformationControl
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
+        Me.Controls.Add(Me.btnApply)
+        Me.Controls.Add(Me.grpInfo)
+        Me.Controls.Add(Me.btnRemove)
+        Me.Controls.Add(Me.btnCopy)
+        Me.Controls.Add(Me.btnAdd)
+        Me.Controls.Add(Me.btnDown)
+        Me.Controls.Add(Me.btnUp)
+        Me.Controls.Add(Me.lstInfo)
+        Me.Controls.Add(Me.chkUse)
+        Me.Name = "CompareInformationControl"
+        Me.Size = New System.Drawing.Size(464, 172)
+        Me.grpInfo.ResumeLayout(False)
+        Me.grpInfo.PerformLayout()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents grpInfo As System.Windows.Forms.GroupBox
+    Friend WithEvents btnApply As CtrlLib.UnselectButton
+    Friend WithEvents btnFore As CtrlLib.UnselectButton
+    Friend WithEvents btnBack As CtrlLib.UnselectButton
+    Friend WithEvents txtText As System.Windows.Forms.TextBox
+    Friend WithEvents Label2 As System.Windows.Forms.Label
+    Friend WithEvents lblView As System.Windows.Forms.Label
+    Friend WithEvents btnRemove As CtrlLib.UnselectButton
+    Friend WithEvents btnAdd As CtrlLib.UnselectButton
+    Friend WithEvents btnDown As CtrlLib.UnselectButton
+    Friend WithEvents btnUp As CtrlLib.UnselectButton
+    Friend WithEvents lstInfo As System.Windows.Forms.ListBox
+    Friend WithEvents chkUse As CtrlLib.UnselectCheck
+    Friend WithEvents btnJudgeValue As CtrlLib.UnselectButton
+    Friend WithEvents txtJudgeValue As System.Windows.Forms.TextBox
+    Friend WithEvents cmbMatch As System.Windows.Forms.ComboBox
+    Friend WithEvents cmbType As System.Windows.Forms.ComboBox
+    Friend WithEvents lblJudgeValue As CtrlLib.DataLabel
+    Friend WithEvents lblMatch As CtrlLib.ItemLabel
+    Friend WithEvents lblType As CtrlLib.ItemLabel
+    Friend WithEvents btnDevice As CtrlLib.UnselectButton
+    Friend WithEvents txtDevice As System.Windows.Forms.TextBox
+    Friend WithEvents lbl As System.Windows.Forms.Label
+    Friend WithEvents Label3 As System.Windows.Forms.Label
+    Friend WithEvents Label4 As System.Windows.Forms.Label
+    Friend WithEvents btnText As CtrlLib.UnselectButton
+    Friend WithEvents btnCopy As CtrlLib.UnselectButton
+
+End Class

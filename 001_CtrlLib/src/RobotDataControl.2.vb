@@ -1,0 +1,4 @@
+Partial Public Class RobotDataControl
+    Inherits System.Windows.Forms.UserControl
+
+End Class

@@ -1,0 +1,5 @@
+Partial Public Class RobotDataControl
+    Inherits System.Windows.Forms.UserControl
+
+
+End Class

@@ -1,0 +1,86 @@
+Option Explicit On 
+Option Strict Off
+
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmMatchInformationDialog
+
+    Inherits System.Windows.Forms.Form
+
+    'フォームが Dispose されるためにコンポーネント一覧をクリーンアップします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.ucInfo = New CtrlLib.MatchInformationControl
+        Me.btnCancel = New CtrlLib.UnselectButton
+        Me.btnOK = New CtrlLib.UnselectButton
+        Me.SuspendLayout()
+        '
+        'ucInfo
+        '
+        Me.ucInfo.Location = New System.Drawing.Point(0, 0)
+        Me.ucInfo.Name = "ucInfo"
+        Me.ucInfo.Size = New System.Drawing.Size(416, 108)
+        Me.ucInfo.TabIndex = 0
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.Location = New System.Drawing.Point(226, 116)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(160, 24)
+        Me.btnCancel.TabIndex = 101
+        Me.btnCancel.Text = "キャンセル"
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'btnOK
+        '
+        Me.btnOK.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnOK.Location = New System.Drawing.Point(30, 116)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(160, 24)
+        Me.btnOK.TabIndex = 100
+        Me.btnOK.Text = "OK"
+        Me.btnOK.UseVisualStyleBackColor = True
+        '
+        'frmMatchInformationDialog
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
+        Me.ClientSize = New System.Drawing.Size(417, 149)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnOK)
+        Me.Controls.Add(Me.ucInfo)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmMatchInformationDialog"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "ステータス値設定"
+        Me.ResumeLayout(False)
+
+    End Sub
+
+    Friend WithEvents ucInfo As MatchInformationControl
+    Friend WithEvents btnCancel As UnselectButton
+    Friend WithEvents btnOK As UnselectButton
+
+End Class

@@ -1,0 +1,85 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class frmShapeDataDialog
+    Inherits System.Windows.Forms.Form
+
+    'フォームがコンポーネントの一覧をクリーンアップするために dispose をオーバーライドします。
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        Try
+            If disposing AndAlso components IsNot Nothing Then
+                components.Dispose()
+            End If
+        Finally
+            MyBase.Dispose(disposing)
+        End Try
+    End Sub
+
+    'Windows フォーム デザイナで必要です。
+    Private components As System.ComponentModel.IContainer
+
+    'メモ: 以下のプロシージャは Windows フォーム デザイナで必要です。
+    'Windows フォーム デザイナを使用して変更できます。  
+    'コード エディタを使って変更しないでください。
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.btnCancel = New UnselectButton
+        Me.btnOK = New UnselectButton
+        Me.ucData = New ShapeDataControl
+        Me.SuspendLayout()
+        '
+        'btnCancel
+        '
+        Me.btnCancel.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.btnCancel.Location = New System.Drawing.Point(360, 524)
+        Me.btnCancel.Name = "btnCancel"
+        Me.btnCancel.Size = New System.Drawing.Size(160, 24)
+        Me.btnCancel.TabIndex = 101
+        Me.btnCancel.Text = "キャンセル"
+        Me.btnCancel.UseVisualStyleBackColor = True
+        '
+        'btnOK
+        '
+        Me.btnOK.Cursor = System.Windows.Forms.Cursors.Hand
+        Me.btnOK.Location = New System.Drawing.Point(164, 524)
+        Me.btnOK.Name = "btnOK"
+        Me.btnOK.Size = New System.Drawing.Size(160, 24)
+        Me.btnOK.TabIndex = 100
+        Me.btnOK.Text = "OK"
+        Me.btnOK.UseVisualStyleBackColor = True
+        '
+        'ucData
+        '
+        Me.ucData.FillColor = System.Drawing.Color.White
+        Me.ucData.HeightShape = 0
+        Me.ucData.Location = New System.Drawing.Point(0, 0)
+        Me.ucData.Name = "ucData"
+        Me.ucData.Size = New System.Drawing.Size(684, 520)
+        Me.ucData.TabIndex = 0
+        Me.ucData.WidthShape = 0
+        Me.ucData.X = 10
+        Me.ucData.Y = 10
+        '
+        'frmShapeDataDialog
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Inherit
+        Me.ClientSize = New System.Drawing.Size(684, 555)
+        Me.ControlBox = False
+        Me.Controls.Add(Me.ucData)
+        Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.btnOK)
+        Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
+        Me.MaximizeBox = False
+        Me.MinimizeBox = False
+        Me.Name = "frmShapeDataDialog"
+        Me.ShowIcon = False
+        Me.ShowInTaskbar = False
+        Me.StartPosition = System.Windows.Forms.FormStartPosition.CenterParent
+        Me.Text = "図形データ設定"
+        Me.ResumeLayout(False)
+
+End Sub
+    Friend WithEvents btnCancel As CtrlLib.UnselectButton
+    Friend WithEvents btnOK As CtrlLib.UnselectButton
+    Friend WithEvents ucData As CtrlLib.ShapeDataControl
+End Class
