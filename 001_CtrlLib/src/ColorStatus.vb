@@ -245,7 +245,7 @@ Public Class ColorStatus
                         strb.Append(vbLf + itm.Device)
                     End If
                     '2Byte
-                    If itm.ValueType >= CompareColorInfo.CompareValue.UWordValueDecimal Then
+                    If itm.ValueType >= ValueCompare.DataType.INT32 Then
                         strb.Append(vbLf + PLCDev.RebuildDevice(itm.Device, 1))
                     End If
                 End If
@@ -265,7 +265,7 @@ Public Class ColorStatus
                 If itm.Use OrElse fOnlyUse = False Then
                     ' Must use the same one-word or two-word split as GetDeviceName so that sizes
                     ' and names line up.
-                    If itm.ValueType < CompareColorInfo.CompareValue.UWordValueDecimal Then
+                    If itm.ValueType < ValueCompare.DataType.INT32 Then
                         sz += 1
                     Else
                         sz += 2

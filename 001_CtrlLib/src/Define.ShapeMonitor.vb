@@ -344,7 +344,7 @@ Public Class ShapeData2
           ' Types from INT32F upward take two words, so a second address from
           ' PLCDev.RebuildDevice(item.Device, 1) is listed. This depends on the enum order and
           ' must match the +2 in GetDeviceSize.
-          If item.ValueType >= ValueCompare.DataType.INT32F Then
+          If item.ValueType >= ValueCompare.DataType.INT32 Then
             sb.Append(vbLf + PLCDev.RebuildDevice(item.Device, 1))
           End If
         End If
@@ -358,7 +358,7 @@ Public Class ShapeData2
           Else
             sb.Append(vbLf + item.Text.Device)
           End If
-          If item.Text.DataType >= DrawTextData.DatType._REAL Then
+          If item.Text.DataType >= DrawTextData.DatType.ASC4LH Then
             sb.Append(vbLf + PLCDev.RebuildDevice(item.Text.Device, 1))
           End If
         End If
@@ -373,7 +373,7 @@ Public Class ShapeData2
         Else
           sb.Append(vbLf + Me._View.Device)
         End If
-        If Me._View.ValueType >= ValueCompare.DataType.INT32F Then
+        If Me._View.ValueType >= ValueCompare.DataType.INT32 Then
           sb.Append(vbLf + PLCDev.RebuildDevice(Me._View.Device, 1))
         End If
       End If
@@ -387,7 +387,7 @@ Public Class ShapeData2
         Else
           sb.Append(vbLf + Me._Text.Device)
         End If
-        If Me._Text.DataType >= DrawTextData.DatType._REAL Then
+        If Me._Text.DataType >= DrawTextData.DatType.ASC4LH Then
           sb.Append(vbLf + PLCDev.RebuildDevice(Me._Text.Device, 1))
         End If
       End If
@@ -405,7 +405,7 @@ Public Class ShapeData2
     If Me._Info IsNot Nothing Then
       For Each item In Me._Info
         If item.Use OrElse Not fOnlyUse Then
-          If item.ValueType < ValueCompare.DataType.INT32F Then
+          If item.ValueType < ValueCompare.DataType.INT32 Then
             iSize += 1
           Else
             iSize += 2
@@ -413,7 +413,7 @@ Public Class ShapeData2
         End If
         '文字列データ
         If (item.Use AndAlso item.Text.TextType <> DrawTextData.TxtType.Fixed) OrElse Not fOnlyUse Then
-          If item.Text.DataType < DrawTextData.DatType._REAL Then
+          If item.Text.DataType < DrawTextData.DatType.ASC4LH Then
             iSize += 1
           Else
             iSize += 2
@@ -424,7 +424,7 @@ Public Class ShapeData2
 
     If Me._View IsNot Nothing Then
       If Me._View.Use OrElse Not fOnlyUse Then
-        If Me._View.ValueType < ValueCompare.DataType.INT32F Then
+        If Me._View.ValueType < ValueCompare.DataType.INT32 Then
           iSize += 1
         Else
           iSize += 2
@@ -434,7 +434,7 @@ Public Class ShapeData2
 
     If Me._Text IsNot Nothing Then
       If (Me._Text.TextType <> DrawTextData.TxtType.Fixed) OrElse Not fOnlyUse Then
-        If Me._Text.DataType < DrawTextData.DatType._REAL Then
+        If Me._Text.DataType < DrawTextData.DatType.ASC4LH Then
           iSize += 1
         Else
           iSize += 2

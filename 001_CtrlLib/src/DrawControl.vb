@@ -122,7 +122,7 @@ Public Class DrawControl
 
     ' [必須]ユーザプロパティ設定部のツールチップ情報を取得する
     Public Function _GetToolTipInfo() As String Implements ICommonMember._GetToolTipInfo
-        Dim sb As New Text.StringBuilder(256)
+        Dim sb As New System.Text.StringBuilder(256)
 
         ' [必須]表示可能条件
         With _View
@@ -142,7 +142,7 @@ Public Class DrawControl
 
     ' [必須]デバイス情報を取得するメソッド
     Public Function _GetDeviceName(ByVal fOnlyUse As Boolean) As String Implements ICommonMember._GetDeviceName
-        Dim sb As New Text.StringBuilder(512)
+        Dim sb As New System.Text.StringBuilder(512)
 
         ' 情報を追記
         sb.Append(_Drw.GetDeviceName(fOnlyUse))

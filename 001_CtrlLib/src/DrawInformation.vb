@@ -1142,7 +1142,7 @@ Public Class MultiStatus
                     ' ASC2LH and every later ValType add a second device line from
                     ' PLCDev.RebuildDevice(Device, 1), which relies on the ValType order. This
                     ' must match GetDeviceSize.
-                    If inf.ValueType >= CompareInformation.ValType.ASC2LH Then
+                    If inf.ValueType >= ValueCompare.DataType.INT32 Then
                         sb.Append(vbLf & PLCDev.RebuildDevice(inf.Device, 1))
                     End If
                 End If
@@ -1165,7 +1165,7 @@ Public Class MultiStatus
                 If inf.Use OrElse fOnlyUse = False Then
                     ' Counts 1 device for types before ASC2LH and 2 from ASC2LH on, matching
                     ' the names from GetDeviceName.
-                    If inf.ValueType < CompareInformation.ValType.ASC2LH Then
+                    If inf.ValueType < ValueCompare.DataType.INT32 Then
                         i += 1
                     Else
                         i += 2

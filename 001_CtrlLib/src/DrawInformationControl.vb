@@ -533,6 +533,13 @@ Public Class DrawInformationControl
         pnlPreview.Invalidate()
     End Sub
 
+    Private Sub lstInfo_MouseDown(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+        If e.Button = MouseButtons.Left Then
+            _ListEdit.StartPt = e.Location
+            _ListEdit.fMoving = False
+        End If
+    End Sub
+
     Private Sub lstInfo_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles lstInfo.MouseMove
         If _ListEdit.StartPt.IsEmpty = False Then
             With SystemInformation.DragSize

@@ -7,7 +7,7 @@ Public Class DrawInformationEditor
     Inherits UITypeEditor
 
     ' 「...」のボタンを表示する
-    Public Overrides Function GetEditStyle(ByVal context As ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
+    Public Overrides Function GetEditStyle(ByVal context As System.ComponentModel.ITypeDescriptorContext) As System.Drawing.Design.UITypeEditorEditStyle
         Dim EditorStyle As UITypeEditorEditStyle
         ' Only the two drawing types get the "..." button; other types keep the base style.
         If context IsNot Nothing AndAlso context.PropertyDescriptor.PropertyType Is GetType(DrawInformation) Then
@@ -20,7 +20,7 @@ Public Class DrawInformationEditor
         Return EditorStyle
     End Function
 
-    Public Overrides Function EditValue(ByVal context As ComponentModel.ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
+    Public Overrides Function EditValue(ByVal context As System.ComponentModel.ITypeDescriptorContext, ByVal provider As IServiceProvider, ByVal value As Object) As Object
         If context IsNot Nothing AndAlso context.PropertyDescriptor.PropertyType Is GetType(DrawInformation) Then
             ' フォームを構成する
             Dim Data As DrawInformation

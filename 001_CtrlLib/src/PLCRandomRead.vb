@@ -393,7 +393,7 @@ Public Class PLCRandomRead
     Return True
   End Function
 
-  Private Function AddInfo(ByVal data As ValueCompare, ByVal dest As Dictionary(Of String, ItemInformation)) As Boolean
+  Public Function AddInfo(ByVal data As ValueCompare, ByVal dest As Dictionary(Of String, ItemInformation)) As Boolean
     Dim info As ItemInformation
     Dim id As String
     ' An entry with Use off adds nothing and still counts as success. A bad address or an
@@ -589,7 +589,7 @@ Public Class PLCRandomRead
     Return True
   End Function
 
-  Private Function AddInfo(ByVal data As DevData, ByVal dest As Dictionary(Of String, ItemInformation)) As Boolean
+  Public Function AddInfo(ByVal data As DevData, ByVal dest As Dictionary(Of String, ItemInformation)) As Boolean
     Dim info As ItemInformation
     Dim id As String
     With data

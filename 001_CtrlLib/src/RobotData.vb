@@ -913,7 +913,7 @@ Public Class RobotData
                         End If
                         ' Text types from STRING_1BYTE_LEN_INDEFINITE upward take two lines;
                         ' GetDeviceSize mirrors this.
-                        If item.Text.DataType >= DataType.STRING_1BYTE_LEN_INDEFINITE Then
+                        If item.Text.DataType >= DrawTextData.DatType.ASC4LH Then
                             sb.Append(vbLf & PLCDev.RebuildDevice(item.Text.Device, 1))
                         End If
                     End If
@@ -964,7 +964,7 @@ Public Class RobotData
                     End If
                     ' テキストデバイス取得
                     If ((item.Use AndAlso item.Text.TextType <> DrawTextData.TxtType.Fixed) OrElse Not fOnlyUse) Then
-                        size += If(item.Text.DataType < DataType.STRING_1BYTE_LEN_INDEFINITE, 1, 2)
+                        size += If(item.Text.DataType < DrawTextData.DatType.ASC4LH, 1, 2)
                     End If
                 Next
             End If

@@ -138,7 +138,7 @@ Public Class RobotPositionControl
 
         chkUse.Checked = rp.Use
         txtDevice.Text = rp.Device
-        For Each data In _TypeDic
+        For Each data As KeyValuePair(Of String, Integer) In _TypeDic
             If data.Value = rp.ValueType Then
                 ' Setting the type text fires the type handler of the active style, which sets the
                 ' judge-value limits and format; this must happen before the judge value is loaded
@@ -147,7 +147,7 @@ Public Class RobotPositionControl
                 lblType.Text = data.Key
             End If
         Next
-        For Each data In _MatchDic
+        For Each data As KeyValuePair(Of String, Integer) In _MatchDic
             If data.Value = rp.JudgeType Then
                 cmbMatch.Text = data.Key
                 lblMatch.Text = data.Key

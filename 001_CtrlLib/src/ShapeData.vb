@@ -608,7 +608,7 @@ Public Class ShapeData
 					End If
 					' Data types from FLT32 on in the enum take two words and add a second
 					' entry built by PLCDev.RebuildDevice with argument 1.
-					If (info.ValueType >= ValueCompare.DataType.FLT32) Then
+					If (info.ValueType >= ValueCompare.DataType.INT32) Then
 						builder.Append(vbLf & PLCDev.RebuildDevice(info.Device, 1))
 					End If
 				End If
@@ -621,7 +621,7 @@ Public Class ShapeData
 					Else
 						builder.Append(vbLf & info.Text.Device)
 					End If
-					If (info.Text.DataType >= DrawTextData.DatType.FLT32) Then
+					If (info.Text.DataType >= DrawTextData.DatType.ASC4LH) Then
 						builder.Append(vbLf & PLCDev.RebuildDevice(info.Text.Device, 1))
 					End If
 				End If
@@ -636,7 +636,7 @@ Public Class ShapeData
 				Else
 					builder.Append(vbLf & _View.Device)
 				End If
-				If (_View.ValueType >= ValueCompare.DataType.FLT32) Then
+				If (_View.ValueType >= ValueCompare.DataType.INT32) Then
 					builder.Append(vbLf & PLCDev.RebuildDevice(_View.Device, 1))
 				End If
 			End If
@@ -651,7 +651,7 @@ Public Class ShapeData
 				Else
 					builder.Append(vbLf & _Text.Device)
 				End If
-				If (_Text.DataType >= DrawTextData.DatType.FLT32) Then
+				If (_Text.DataType >= DrawTextData.DatType.ASC4LH) Then
 					builder.Append(vbLf & PLCDev.RebuildDevice(_Text.Device, 1))
 				End If
 			End If
@@ -674,14 +674,14 @@ Public Class ShapeData
 		If (Not _Info Is Nothing) Then
 			For Each info As CompareDrawInfo In _Info
 				If (info.Use OrElse Not fOnlyUse) Then
-					If (info.ValueType < ValueCompare.DataType.FLT32) Then
+					If (info.ValueType < ValueCompare.DataType.INT32) Then
 						size += 1
 					Else
 						size += 2
 					End If
 				End If
 				If ((info.Use AndAlso Not info.Text.TextType = DrawTextData.TxtType.Fixed) OrElse Not fOnlyUse) Then
-					If (info.Text.DataType < DrawTextData.DatType.FLT32) Then
+					If (info.Text.DataType < DrawTextData.DatType.ASC4LH) Then
 						size += 1
 					Else
 						size += 2
@@ -692,7 +692,7 @@ Public Class ShapeData
 
 		If (Not _View Is Nothing) Then
 			If (_View.Use OrElse Not fOnlyUse) Then
-				If (_View.ValueType < ValueCompare.DataType.FLT32) Then
+				If (_View.ValueType < ValueCompare.DataType.INT32) Then
 					size += 1
 				Else
 					size += 2
@@ -702,7 +702,7 @@ Public Class ShapeData
 
 		If (Not _Text Is Nothing) Then
 			If (Not _Text.TextType = DrawTextData.TxtType.Fixed) OrElse Not fOnlyUse Then
-				If (_Text.DataType < DrawTextData.DatType.FLT32) Then
+				If (_Text.DataType < DrawTextData.DatType.ASC4LH) Then
 					size += 1
 				Else
 					size += 2

@@ -20,6 +20,12 @@ Public Class frmInputText2
     Const MAPVK_VK_TO_CHAR = 2
     Const MAPVK_VSC_TO_VK_EX = 3 '/* ;win98 or higher
 
+    Const vbKeyA As Integer = Keys.A
+    Const vbKey0 As Integer = Keys.D0
+    Const vbKeySpace As Integer = Keys.Space
+    Const vbKeyCapital As Integer = Keys.Capital
+    Const vbKeyEscape As Integer = Keys.Escape
+
     Private Declare Auto Function SendInput Lib "user32.dll" ( _
         ByVal nInputs As Integer, _
         ByVal pInputs() As INPUT, _

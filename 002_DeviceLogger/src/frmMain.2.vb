@@ -643,7 +643,7 @@ Partial Public Class frmMain
         '
         'lblYMax
         '
-        Me.lblYMax._Data.DataType = Global.CtrlLib.DevData.DatType.DAT_32S
+        Me.lblYMax._Data.DataType = Global.CtrlLib.DevData.DatType.INT32
         Me.lblYMax._Data.IsSettable = True
         Me.lblYMax._Data.Maximum = 2147483647.0R
         Me.lblYMax._Data.Minimum = 1.0R
@@ -662,7 +662,7 @@ Partial Public Class frmMain
         '
         'lblYMin
         '
-        Me.lblYMin._Data.DataType = Global.CtrlLib.DevData.DatType.DAT_32S
+        Me.lblYMin._Data.DataType = Global.CtrlLib.DevData.DatType.INT32
         Me.lblYMin._Data.IsSettable = True
         Me.lblYMin._Data.Maximum = 3999.0R
         Me.lblYMin._Data.Minimum = -2147483648.0R
@@ -696,7 +696,7 @@ Partial Public Class frmMain
         '
         'lblRecNum
         '
-        Me.lblRecNum._Data.DataType = Global.CtrlLib.DevData.DatType.GRP_X_SCALE_NUM
+        Me.lblRecNum._Data.DataType = Global.CtrlLib.DevData.DatType.INT32
         Me.lblRecNum.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblRecNum.Location = New System.Drawing.Point(56, 4)
         Me.lblRecNum.Name = "lblRecNum"

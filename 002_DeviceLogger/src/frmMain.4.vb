@@ -153,9 +153,6 @@ Partial Public Class frmMain
                 l16s = _RdmRead.GetData1(cond.Device, 2)
                 s32 = DataConvert.Word2DoubleWord(h16s, l16s)
                 cond.Value = s32
-            ' For LFLT no value is read, so the stored value stays unchanged.
-            Case ValueCompare.DataType.LFLT
-                'データ取得なし
         End Select
     End Sub
 

@@ -233,14 +233,14 @@ Partial Public Class frmMain
             If PLC.IsEther(PLC.DefaultConnection) Then
                 ' Port numbers are limited to 0 to &HFFFF (65535), and COM ports are limited to 1
                 ' to 256.
-                Using dlg As New frmInputValue("接続先ポート番号入力", PLC.PortNumber(PLC.DefaultConnection), 0, &HFFFF, frmInputValue.LimitType.Full), ip As frmInputValue = dlg
+                Using dlg As New frmInputValue("接続先ポート番号入力", PLC.PortNumber(PLC.DefaultConnection), 0, &HFFFF, frmInputValue.LimitType.None), ip As frmInputValue = dlg
                     If ip.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                         PLC.PortNumber(PLC.DefaultConnection) = ip.ResultToINT32
                         stsPort.Text = "Port: " & PLC.PortNumber(PLC.DefaultConnection)
                     End If
                 End Using
             ElseIf PLC.IsSerial(PLC.DefaultConnection) Then
-                Using dlg As New frmInputValue("COMポート番号入力", PLC.COMPort(PLC.DefaultConnection), 1, 256, frmInputValue.LimitType.Full), ip As frmInputValue = dlg
+                Using dlg As New frmInputValue("COMポート番号入力", PLC.COMPort(PLC.DefaultConnection), 1, 256, frmInputValue.LimitType.None), ip As frmInputValue = dlg
                     If ip.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                         PLC.COMPort(PLC.DefaultConnection) = ip.ResultToINT32
                         stsPort.Text = "COM: " & PLC.COMPort(PLC.DefaultConnection)
@@ -401,7 +401,7 @@ Partial Public Class frmMain
                 Case 3
                     Dim fnoctrl As Boolean = False
                     Dim fctrl As Boolean = False
-                    If EditStyle.ColorSelType = EditStyle.ColorSelection.DotNet Then
+                    If EditStyle.ColorSelType = EditStyle.ColorSelection.Normal Then
                         fnoctrl = True
                     End If
                     If KeyState.IsShift = True OrElse KeyState.IsCtrl = True Then

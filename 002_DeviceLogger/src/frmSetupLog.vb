@@ -143,7 +143,7 @@ Public Class frmSetupLog
     Dim val As Integer
     If Not Integer.TryParse(txtInterval.Text, val) Then val = _Info.Interval
 
-    Dim Dlg As New CtrlLib.frmInputValue(lblInterval._Data.Title, val, MIN_LOG_INTERVAL, MAX_LOG_INTERVAL, CtrlLib.frmInputValue.LimitType.Value)
+    Dim Dlg As New CtrlLib.frmInputValue(lblInterval._Data.Title, val, MIN_LOG_INTERVAL, MAX_LOG_INTERVAL, CtrlLib.frmInputValue.LimitType.OnlyDEC)
     ' Cancel leaves the interval unchanged.
     If Dlg.ShowDialog(Me) <> Windows.Forms.DialogResult.OK Then Exit Sub
 
@@ -216,9 +216,9 @@ Public Class frmSetupLog
           Dim Dev As frmDeviceDialog
           ' The device dialog is limited to bit or word devices to match the row's data type.
           If DevInfo.ValueType = DeviceInformation.DataType.BIT Then
-            Dev = New frmDeviceDialog(DevInfo.Device, EditStyle.WithFocus, DeviceControl.LimitType.Bit)
+            Dev = New frmDeviceDialog(DevInfo.Device, EditStyle.WithFocus, DeviceControl.LimitType.OnlyBit)
           Else
-            Dev = New frmDeviceDialog(DevInfo.Device, EditStyle.WithFocus, DeviceControl.LimitType.Word)
+            Dev = New frmDeviceDialog(DevInfo.Device, EditStyle.WithFocus, DeviceControl.LimitType.OnlyWord)
           End If
           If Dev.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
             DevInfo.Device = Dev._Ctrl.Device
@@ -245,7 +245,7 @@ Public Class frmSetupLog
         Case COL_IDX_COLOR
           Dim fColorDefault As Boolean = False
           Dim fShift As Boolean = False
-          If ColorSelType = EditStyle.ColorSelection.Legacy Then
+          If ColorSelType = EditStyle.ColorSelection.Normal Then
             fColorDefault = True
           End If
           If IsShift() OrElse IsCtrl() Then

@@ -134,7 +134,7 @@ Partial Class frmSetupScale
         '
         'lblDigit
         '
-        Me.lblDigit._Data.DataType = CtrlLib.DevData.DatType.SignedDoubleWord
+        Me.lblDigit._Data.DataType = CtrlLib.DevData.DatType.INT32
         Me.lblDigit._Data.IsSettable = True
         Me.lblDigit._Data.Maximum = 17
         Me.lblDigit._Data.Title = "小数点桁数入力"
@@ -307,7 +307,7 @@ Partial Class frmSetupScale
         '
         'lblCalcValB
         '
-        Me.lblCalcValB._Data.DataType = CtrlLib.DevData.DatType.Exponent
+        Me.lblCalcValB._Data.DataType = CtrlLib.DevData.DatType.LFLT
         Me.lblCalcValB._Data.DigitNumber = 17
         Me.lblCalcValB._Data.IsSettable = True
         Me.lblCalcValB._Data.Title = "計算値(A)入力"
@@ -325,7 +325,7 @@ Partial Class frmSetupScale
         '
         'lblCalcValA
         '
-        Me.lblCalcValA._Data.DataType = CtrlLib.DevData.DatType.Exponent
+        Me.lblCalcValA._Data.DataType = CtrlLib.DevData.DatType.LFLT
         Me.lblCalcValA._Data.DigitNumber = 17
         Me.lblCalcValA._Data.IsSettable = True
         Me.lblCalcValA._Data.Title = "計算値(A)入力"

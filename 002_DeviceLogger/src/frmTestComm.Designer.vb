@@ -132,7 +132,7 @@ Partial Class frmTestComm
         '
         'lblTestNum
         '
-        Me.lblTestNum._Data.DataType = CtrlLib.DevData.DatType.uWORD
+        Me.lblTestNum._Data.DataType = CtrlLib.DevData.DatType.UINT16
         Me.lblTestNum._Data.IsSettable = True
         Me.lblTestNum._Data.Maximum = 20.0R
         Me.lblTestNum._Data.Minimum = 1.0R
