@@ -12,6 +12,7 @@ Imports System.Drawing.Design
 ''' writing to _Dat, but only when the action condition holds.
 ''' </summary>
 <Description("Ascii文字列表示・書込用のテキストボックスコントロールです。(TextBoxの継承クラス)"), ToolboxBitmap(GetType(System.Windows.Forms.TextBox)), DefaultProperty("_Data")> _
+<Designer(GetType(AsciiText.AsciiTextDesigner))> _
 Public Class AsciiText
     Inherits TextBox
     Implements ICommonAction

@@ -4,6 +4,7 @@ Option Strict On
 <System.ComponentModel.Description("コマンド出力用のボタンコントロールです。(Buttonの継承クラス)"), _
 System.ComponentModel.DefaultProperty("_Command"), _
 System.Drawing.ToolboxBitmap(GetType(System.Windows.Forms.Button))> _
+<System.ComponentModel.Designer(GetType(CommandButton.CommandButtonDesigner))> _
 Public Class CommandButton
     Inherits System.Windows.Forms.Button
     Implements ICommonAction

@@ -10,6 +10,7 @@ Imports System.Drawing.Design
 <DescriptionAttribute("数値データのステータス表示用ラベルコントロールです。(Labelの継承クラス)"),
  ToolboxBitmap(GetType(Label)),
  DefaultProperty("_Data")> _
+<Designer(GetType(DataLabel.DataLabelDesigner))> _
 Public Class DataLabel
     Inherits Label
     Implements ICommonAction    ' デバイスデータを持つ

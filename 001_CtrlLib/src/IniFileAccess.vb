@@ -3,27 +3,27 @@ Imports System.Text
 
 Public Class IniFileAccess
 
-	Private Declare Auto Function GetPrivateProfileString Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-		ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As UInt32, ByVal lpFileName As String) As UInt32
+	Private Declare Auto Function GetPrivateProfileString Lib "kernel32" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+		<MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, ByVal lpReturnedString As StringBuilder, ByVal nSize As UInt32, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInt32
 
 	Private Declare Auto Function GetPrivateProfileString2 Lib "kernel32" Alias "GetPrivateProfileString" ( _
-		ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-		ByVal lpDefault As String, ByVal lpReturnedString As IntPtr, ByVal nSize As UInt32, ByVal lpFileName As String) As UInt32
+		<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+		<MarshalAs(UnmanagedType.LPStr)> ByVal lpDefault As String, ByVal lpReturnedString As IntPtr, ByVal nSize As UInt32, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInt32
 
-	Private Declare Auto Function GetPrivateProfileInt Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-		ByVal nDefault As Integer, ByVal lpFileName As String) As Integer
+	Private Declare Auto Function GetPrivateProfileInt Lib "kernel32" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+		ByVal nDefault As Integer, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As Integer
 
-	Private Declare Auto Function WritePrivateProfileString Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpKeyName As String, _
-		ByVal lpString As String, ByVal lpFileName As String) As UInt32
+	Private Declare Auto Function WritePrivateProfileString Lib "kernel32" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpKeyName As String, _
+		<MarshalAs(UnmanagedType.LPStr)> ByVal lpString As String, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInt32
 
-	Private Declare Auto Function GetPrivateProfileSection Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpReturnedString As IntPtr, _
-		ByVal nSize As UInt32, ByVal lpFileName As String) As UInt32
+	Private Declare Auto Function GetPrivateProfileSection Lib "kernel32" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, ByVal lpReturnedString As IntPtr, _
+		ByVal nSize As UInt32, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInt32
 
-	Private Declare Auto Function WritePrivateProfileSection Lib "kernel32" (ByVal lpApplicationName As String, ByVal lpString As String, _
-		ByVal lpFileName As String) As UInt32
+	Private Declare Auto Function WritePrivateProfileSection Lib "kernel32" (<MarshalAs(UnmanagedType.LPStr)> ByVal lpApplicationName As String, ByVal lpString() As Byte, _
+		<MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInt32
 
 	Private Declare Auto Function GetPrivateProfileSectionNames Lib "kernel32" (ByVal lpszReturnBuffer As IntPtr, _
-		ByVal nSize As UInt32, ByVal lpFileName As String) As UInt32
+		ByVal nSize As UInt32, <MarshalAs(UnmanagedType.LPStr)> ByVal lpFileName As String) As UInt32
 
 
 	Private Const DEFAULT_STRING_SIZE As UInt32 = 1024
@@ -226,7 +226,7 @@ Public Class IniFileAccess
 
 			' This replaces the whole section, so keys not listed in val are removed from the
 			' file.
-			ret = WritePrivateProfileSection(sec, stbBuff.ToString(0, iLen), _IniFilePath)
+			ret = WritePrivateProfileSection(sec, Encoding.Default.GetBytes(stbBuff.ToString(0, iLen)), _IniFilePath)
 
 			If ret <> 0 Then
 				Return True

@@ -9,6 +9,7 @@ Imports System.Drawing.Design
 ''' </summary>
 <Description("アイテム選択可能なラベルコントロールです。(Labelの継承クラス)"), _
     ToolboxBitmap(GetType(Label))> _
+<Designer(GetType(ItemLabel.ItemLabelDesigner))> _
 Public Class ItemLabel
     Inherits Label
 

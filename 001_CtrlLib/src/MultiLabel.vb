@@ -10,6 +10,7 @@ Imports System.Windows.Forms.Design
 <DefaultProperty("_StateCondition"), _
  ToolboxBitmap(GetType(System.Windows.Forms.Label)), _
  Description("複数デバイスのステータス表示用ラベルコントロールです。(Labelの継承クラス)")> _
+<Designer(GetType(MultiLabel.MultiLabelDesigner))> _
 Public Class MultiLabel
     Inherits Label
     Implements ICommonMember

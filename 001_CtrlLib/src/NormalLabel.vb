@@ -10,6 +10,7 @@ Imports System.Windows.Forms.Design
 <DefaultProperty("_ViewCondition"), _
  ToolboxBitmap(GetType(System.Windows.Forms.Label)), _
  Description("文字列を表示するラベルコントロールです。(Labelの継承クラス)")> _
+<Designer(GetType(NormalLabel.NormalLabelDesigner))> _
 Public Class NormalLabel
     Inherits Label
     Implements ICommonMember

@@ -311,9 +311,9 @@ Public Class PLC
 	Private Declare  Function getPortNumber Lib "PLCLib.dll" (ByVal cn As Integer) As Integer
 	Private Declare  Sub setPortNumber Lib "PLCLib.dll" (ByVal cn As Integer,ByVal port As Integer)
     Private Declare  Sub getIPAddress Lib "PLCLib.dll" (ByVal cn As Integer,ByVal ipaddr As System.Text.StringBuilder)
-    Private Declare  Sub setIPAddress Lib "PLCLib.dll" (ByVal cn As Integer,ByVal ipaddr As String)
+    Private Declare  Sub setIPAddress Lib "PLCLib.dll" (ByVal cn As Integer,<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal ipaddr As String)
     Private Declare  Sub getBindAdapter Lib "PLCLib.dll" (ByVal cn As Integer,ByVal adapt As System.Text.StringBuilder)
-    Private Declare  Sub setBindAdapter Lib "PLCLib.dll" (ByVal cn As Integer,ByVal adapt As String)
+    Private Declare  Sub setBindAdapter Lib "PLCLib.dll" (ByVal cn As Integer,<System.Runtime.InteropServices.MarshalAs(System.Runtime.InteropServices.UnmanagedType.LPStr)> ByVal adapt As String)
 	Private Declare  Function getBindPort Lib "PLCLib.dll" (ByVal cn As Integer) As Integer
 	Private Declare  Sub setBindPort Lib "PLCLib.dll" (ByVal cn As Integer,ByVal port As Integer)
 	Private Declare  Function getCOMPort Lib "PLCLib.dll" (ByVal cn As Integer) As Integer

@@ -981,7 +981,7 @@ Public Class PLCRandomRead
   Private Function GetMaskValue(ByVal diff As Integer) As Short
     If diff < 0 Then diff = 0
     If diff > 15 Then diff = 15
-    Return CShort((1 << (diff And &HF)))
+    Return DataConvert.U2S(CUShort(1 << (diff And &HF)))
   End Function
 
   Private Sub MakeDeviceForRandomRead(ByVal src As Dictionary(Of String, ItemInformation), ByVal dest() As Dictionary(Of String, Integer), ByVal tc() As Dictionary(Of String, Integer))

@@ -5,6 +5,7 @@ Imports System.Windows.Forms.Design
 <Description("画面切替用のボタンコントロールです。(Buttonの継承クラス)")> _
 <ToolboxBitmap(GetType(System.Windows.Forms.Button))> _
 <DefaultProperty("_PageNumber")> _
+<Designer(GetType(PageButton.PageButtonDesigner))> _
 Public Class PageButton
     Inherits Button
     Implements ICommonAction

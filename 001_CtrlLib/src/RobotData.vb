@@ -614,7 +614,7 @@ Public Class RobotData
     ''' <summary>
     ''' ワーク(アーム1/ハンド1)の表示情報を示します。
     ''' </summary>
-    <Category("ワーク情報"), Description("ワーク(アーム1/ハンド1)の表示情報を示します。"), Editor(GetType(CompareInformationEditor), GetType(System.Drawing.Design.UITypeEditor))> _
+    <Category("ワーク情報"), Description("ワーク(アーム1/ハンド1)の表示情報を示します。"), Editor(GetType(CompareDrawInfoEditor), GetType(System.Drawing.Design.UITypeEditor))> _
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
     Public Property InfoWork11() As List(Of CompareDrawInfo)
         Get
@@ -646,7 +646,7 @@ Public Class RobotData
     ''' <summary>
     ''' ワーク(アーム1/ハンド2)の表示情報を示します。
     ''' </summary>
-    <Category("ワーク情報"), Description("ワーク(アーム1/ハンド2)の表示情報を示します。"), Editor(GetType(CompareInformationEditor), GetType(System.Drawing.Design.UITypeEditor))> _
+    <Category("ワーク情報"), Description("ワーク(アーム1/ハンド2)の表示情報を示します。"), Editor(GetType(CompareDrawInfoEditor), GetType(System.Drawing.Design.UITypeEditor))> _
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
     Public Property InfoWork12() As List(Of CompareDrawInfo)
         Get
@@ -678,7 +678,7 @@ Public Class RobotData
     ''' <summary>
     ''' ワーク(アーム2/ハンド1)の表示情報を示します。
     ''' </summary>
-    <Category("ワーク情報"), Description("ワーク(アーム2/ハンド1)の表示情報を示します。"), Editor(GetType(CompareInformationEditor), GetType(System.Drawing.Design.UITypeEditor))> _
+    <Category("ワーク情報"), Description("ワーク(アーム2/ハンド1)の表示情報を示します。"), Editor(GetType(CompareDrawInfoEditor), GetType(System.Drawing.Design.UITypeEditor))> _
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
     Public Property InfoWork21() As List(Of CompareDrawInfo)
         Get
@@ -710,7 +710,7 @@ Public Class RobotData
     ''' <summary>
     ''' ワーク(アーム2/ハンド2)の表示情報を示します。
     ''' </summary>
-    <Category("ワーク情報"), Description("ワーク(アーム2/ハンド2)の表示情報を示します。"), Editor(GetType(CompareInformationEditor), GetType(System.Drawing.Design.UITypeEditor))> _
+    <Category("ワーク情報"), Description("ワーク(アーム2/ハンド2)の表示情報を示します。"), Editor(GetType(CompareDrawInfoEditor), GetType(System.Drawing.Design.UITypeEditor))> _
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Content)> _
     Public Property InfoWork22() As List(Of CompareDrawInfo)
         Get

@@ -451,7 +451,7 @@ Public Class RobotData2
     End Property
 
     <Category("ワーク情報"), _
-    Editor(GetType(CompareInformationEditor), GetType(UITypeEditor)), _
+    Editor(GetType(CompareDrawInfoEditor), GetType(UITypeEditor)), _
     DesignerSerializationVisibility(DesignerSerializationVisibility.Content), _
     Description("ワーク(アーム1/ハンド1)の表示情報を示します。")> _
     Public Property InfoWork11() As List(Of CompareDrawInfo2)
@@ -478,7 +478,7 @@ Public Class RobotData2
     End Property
 
     <Category("ワーク情報"), _
-    Editor(GetType(CompareInformationEditor), GetType(UITypeEditor)), _
+    Editor(GetType(CompareDrawInfoEditor), GetType(UITypeEditor)), _
     DesignerSerializationVisibility(DesignerSerializationVisibility.Content), _
     Description("ワーク(アーム1/ハンド2)の表示情報を示します。")> _
     Public Property InfoWork12() As List(Of CompareDrawInfo2)
@@ -504,7 +504,7 @@ Public Class RobotData2
     End Property
 
     <Category("ワーク情報"), _
-    Editor(GetType(CompareInformationEditor), GetType(UITypeEditor)), _
+    Editor(GetType(CompareDrawInfoEditor), GetType(UITypeEditor)), _
     DesignerSerializationVisibility(DesignerSerializationVisibility.Content), _
     Description("ワーク(アーム2/ハンド1)の表示情報を示します。")> _
     Public Property InfoWork21() As List(Of CompareDrawInfo2)
@@ -530,7 +530,7 @@ Public Class RobotData2
     End Property
 
     <Category("ワーク情報"), _
-    Editor(GetType(CompareInformationEditor), GetType(UITypeEditor)), _
+    Editor(GetType(CompareDrawInfoEditor), GetType(UITypeEditor)), _
     DesignerSerializationVisibility(DesignerSerializationVisibility.Content), _
     Description("ワーク(アーム2/ハンド2)の表示情報を示します。")> _
     Public Property InfoWork22() As List(Of CompareDrawInfo2)

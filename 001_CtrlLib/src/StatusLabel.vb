@@ -4,6 +4,7 @@ Imports System.ComponentModel
 <DefaultProperty("_StateCondition")> _
 <Description("単一デバイスのステータス表示用ラベルコントロールです。(Labelの継承クラス)")> _
 <ToolboxBitmap(GetType(System.Windows.Forms.Label))> _
+<Designer(GetType(StatusLabel.StatusLabelDesigner))> _
 Public Class StatusLabel
     Inherits Label
     Implements ICommonMember

@@ -9,6 +9,7 @@ Imports System.ComponentModel
 ''' </summary>
 <Description("フォーカス無しのボタンコントロールです。(Buttonの継承クラス)"), _
     ToolboxBitmap(GetType(Button))> _
+<Designer(GetType(UnselectButton.UnselectButtonDesigner))> _
 Public Class UnselectButton
     Inherits Button
 

@@ -9,6 +9,7 @@ Imports System.ComponentModel
 ''' </summary>
 <Description("フォーカス無しのチェックボックスコントロールです。(CheckBoxの継承クラス)"), _
     ToolboxBitmap(GetType(CheckBox))> _
+<Designer(GetType(UnselectCheck.UnselectCheckDesigner))> _
 Public Class UnselectCheck
     Inherits CheckBox
 

@@ -9,6 +9,7 @@ Imports System.Drawing.Design
 ''' </summary>
 <Description("フォーカス無しのチェックボタンコントロールです。(CheckBoxの継承クラス)"), _
     ToolboxBitmap(GetType(CheckBox))> _
+<Designer(GetType(UnselectCheckButton.UnselectCheckButtonDesigner))> _
 Public Class UnselectCheckButton
     Inherits CheckBox
 

@@ -9,6 +9,7 @@ Imports System.ComponentModel
 ''' </summary>
 <Description("フォーカス無しのラジオボタンコントロールです。(RadioButtonの継承クラス)"), _
     ToolboxBitmap(GetType(RadioButton))> _
+<Designer(GetType(UnselectRadio.UnselectRadioDesigner))> _
 Public Class UnselectRadio
     Inherits RadioButton
 

@@ -11,6 +11,7 @@ Imports System.Drawing.Design
 ''' </summary>
 <Description("フォーカス無しのラジオボタンコントロールです。(RadioButtonの継承クラス)"), _
     ToolboxBitmap(GetType(RadioButton))> _
+<Designer(GetType(UnselectRadioButton.UnselectRadioButtonDesigner))> _
 Public Class UnselectRadioButton
     Inherits RadioButton
 

@@ -69,7 +69,8 @@ Partial Public Class frmMain
 
         If path <> "" AndAlso File.Exists(path) Then
             If OpenSettingFile(path) Then
-                Me.Text = MakeFixedTitleText() & path.Substring(path.LastIndexOf("\") + 1)
+                _AppInfo.LastFilePath = path
+                Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(path)
             End If
         Else
             Me.Text = MakeFixedTitleText() & "新規"

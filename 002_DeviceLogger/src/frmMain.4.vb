@@ -269,7 +269,7 @@ Partial Public Class frmMain
                         LogCount += 1
 
                         '登録なしの場合、規定件数に達したら停止
-                        If Not _AppInfo.fRegOK AndAlso LogCount > LOG_STOP_COUNT_BY_NOREG Then
+                        If Not _AppInfo.fRegOK AndAlso LogCount >= LOG_STOP_COUNT_BY_NOREG Then
                             MessageBox.Show("試用版のログ保存件数制限に達したため停止しました。", "試用版の制限", MessageBoxButtons.OK)
                             Invoke(_LogTh.StopMethod)
                             Exit Do
@@ -334,7 +334,7 @@ Partial Public Class frmMain
         'データ格納に必要な情報を勘定
         '日付・開始時刻を取得
         newInfo = New LoggingInformation
-        newInfo.SavePath = path.Substring(0, path.LastIndexOf("\"))
+        newInfo.SavePath = IO.Path.GetDirectoryName(path)
         tmpStatus = New LoggingStatus
 
         sep = ",".ToCharArray

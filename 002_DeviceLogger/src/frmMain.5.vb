@@ -646,13 +646,13 @@ Partial Public Class frmMain
                         If OpenSettingFile(.FileName) Then
                             _AppInfo.LastFilePath = .FileName
                             ' The title shows only the part of the path after the last backslash.
-                            Me.Text = MakeFixedTitleText() & .FileName.Substring(.FileName.LastIndexOf("\") + 1)
+                            Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(.FileName)
                             _fEdited = False
                         End If
                     ElseIf .FileName.EndsWith(".csv", StringComparison.OrdinalIgnoreCase) Then
                         'ログファイル選択時
                         If OpenLogDataFile(.FileName) Then
-                            Me.Text = MakeFixedTitleText() & .FileName.Substring(.FileName.LastIndexOf("\") + 1)
+                            Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(.FileName)
                             _fEdited = False
                         End If
                     End If
@@ -675,7 +675,7 @@ Partial Public Class frmMain
                     If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                         If SaveSettingFile(.FileName) Then
                             _AppInfo.LastFilePath = .FileName
-                            Me.Text = MakeFixedTitleText() & .FileName.Substring(.FileName.LastIndexOf("\") + 1)
+                            Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(.FileName)
                             _fEdited = False
                         End If
                     End If
@@ -688,7 +688,7 @@ Partial Public Class frmMain
                 If .ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
                     If SaveSettingFile(.FileName) Then
                         _AppInfo.LastFilePath = .FileName
-                        Me.Text = MakeFixedTitleText() & .FileName.Substring(.FileName.LastIndexOf("\") + 1)
+                        Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(.FileName)
                         _fEdited = False
                     End If
                 End If

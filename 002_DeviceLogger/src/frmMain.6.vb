@@ -183,7 +183,7 @@ Partial Public Class frmMain
                     _AppInfo.LastFilePath = File(i)
                     ' The title shows only the file name, which is the text after the last
                     ' backslash.
-                    Me.Text = MakeFixedTitleText() & File(i).Substring(File(i).LastIndexOf("\") + 1)
+                    Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(File(i))
                     _fEdited = False
                     Exit For
                 End If
@@ -192,7 +192,7 @@ Partial Public Class frmMain
                     Exit For
                 End If
                 If OpenLogDataFile(File(i)) Then
-                    Me.Text = MakeFixedTitleText() & File(i).Substring(File(i).LastIndexOf("\") + 1)
+                    Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(File(i))
                     _fEdited = False
                 End If
                 Exit For

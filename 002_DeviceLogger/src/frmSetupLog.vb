@@ -296,7 +296,7 @@ Public Class frmSetupLog
 
   Private Sub btnAdd_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAdd.Click
     Dim DevInfo As New DeviceInformation()
-    DevInfo.Device = PLCDev.DefaultWordDevice(PLC.DefaultConnection)
+    DevInfo.Device = PLCDev.DefaultWordDevice()
 
     ' The palette repeats every MAX_COL_ITEM rows; for example, the ninth device, added at Count
     ' 8, gets Lime again.

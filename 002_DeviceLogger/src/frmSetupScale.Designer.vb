@@ -310,7 +310,7 @@ Partial Class frmSetupScale
         Me.lblCalcValB._Data.DataType = CtrlLib.DevData.DatType.LFLT
         Me.lblCalcValB._Data.DigitNumber = 17
         Me.lblCalcValB._Data.IsSettable = True
-        Me.lblCalcValB._Data.Title = "計算値(A)入力"
+        Me.lblCalcValB._Data.Title = "計算値(B)入力"
         Me.lblCalcValB.BackColor = System.Drawing.SystemColors.Window
         Me.lblCalcValB.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
         Me.lblCalcValB.Cursor = System.Windows.Forms.Cursors.Hand
