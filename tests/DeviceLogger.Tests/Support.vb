@@ -89,7 +89,8 @@ Public Module Ui
                                  If queue.Count > 0 Then
                                      seen.Add(top)
                                      Application.DoEvents()
-                                     queue.Dequeue()(top)
+                                     Dim act As Action(Of Form) = queue.Dequeue()
+                                     top.BeginInvoke(act, top)
                                  Else
                                      idle += 1
                                      If idle > 40 Then seen.Add(top) : unhandled += 1 : top.DialogResult = DialogResult.Cancel
@@ -119,8 +120,17 @@ Public Module Ui
         Return DirectCast(parent.Controls.Find(name, True)(0), T)
     End Function
 
+    ''' <summary>Clicks the button whose caption is text, as in a file dialog.</summary>
+    Public Sub ClickText(ByVal parent As Control, ByVal text As String)
+        For Each c As Control In parent.Controls
+            If TypeOf c Is Button AndAlso c.Text = text Then CallPrivate(c, "OnClick", EventArgs.Empty) : Return
+        Next
+        Throw New ArgumentException(text)
+    End Sub
+
     Public Sub Click(ByVal parent As Control, ByVal name As String)
-        DirectCast(Find(Of Control)(parent, name), IButtonControl).PerformClick()
+        ' OnClick, as a mouse click does: PerformClick skips the non-selectable Unselect* buttons.
+        CallPrivate(Find(Of Control)(parent, name), "OnClick", EventArgs.Empty)
     End Sub
 
     ''' <summary>The text of a MessageBox form, or its caption for other forms.</summary>
@@ -138,8 +148,12 @@ Public Module Ui
         Loop
     End Function
 
+    Public Sub SetField(ByVal obj As Object, ByVal name As String, ByVal value As Object)
+        obj.GetType().GetField(name, BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(obj, value)
+    End Sub
+
     Public Function CallPrivate(ByVal obj As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return obj.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance).Invoke(obj, args)
+        Return obj.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Public Or BindingFlags.Instance, Nothing, args.Select(Function(a) a.GetType()).ToArray(), Nothing).Invoke(obj, args)
     End Function
 
     Public Function TempDir() As String
