@@ -187,4 +187,272 @@ Public Class AppTests
         Assert.Contains("IPAddress=127.0.0.1", keys)
         Assert.True(keys.Length > 20)
     End Sub
+    <Fact>
+    Public Sub DL8_status_bar_double_clicks_edit_the_default_line_ip_and_port()
+        Dim frm As frmMain = Start()
+        Assert.Equal(0, Ui.OnDialogs(Sub() Ui.CallPrivate(frm, "stsIP_DoubleClick", frm, EventArgs.Empty),
+                                     Sub(f)
+                                         DirectCast(f, frmInputIP)._Ctrl._Data = "127.0.0.9"
+                                         Ui.Click(f, "btnOK")
+                                     End Sub))
+        Assert.Equal("127.0.0.9", PLC.IPAddress(0))
+        Assert.Equal("IP: 127.0.0.9", frm.stsIP.Text)
+        Assert.Equal(0, Ui.OnDialogs(Sub() Ui.CallPrivate(frm, "stsPort_DoubleClick", frm, EventArgs.Empty),
+                                     Sub(f)
+                                         Ui.Find(Of TextBox)(f, "txtNewData").Text = "6000"
+                                         Ui.Click(f, "btnOK")
+                                     End Sub))
+        Assert.Equal(6000, PLC.PortNumber(0))
+    End Sub
+
+    <Fact>
+    Public Sub DL9_log_setup_adds_items_through_the_device_and_type_dialogs()
+        Dim frm As frmMain = Start()
+        Dim pick As Action(Of Form, Integer, Integer) = Sub(f, col, row)
+                                                            Dim g As DataGridView = Ui.Find(Of DataGridView)(f, "dgvItem")
+                                                            g.CurrentCell = g(col, row)
+                                                            Ui.CallPrivate(g, "OnClick", EventArgs.Empty)
+                                                        End Sub
+        Assert.Equal(0, Ui.OnDialogs(Sub() frm.mnuEdit1.PerformClick(),
+                                     Sub(f)
+                                         Ui.Click(f, "btnAdd")
+                                         Ui.Click(f, "btnAddCopy")
+                                         pick(f, 2, 1)
+                                         pick(f, 1, 1)
+                                         pick(f, 1, 0)
+                                         Ui.Find(Of TextBox)(f, "txtInterval").Text = "200"
+                                         Ui.Find(Of TextBox)(f, "txtDir").Text = _Dir
+                                         Ui.Click(f, "btnOK")
+                                     End Sub,
+                                     Sub(f)
+                                         DirectCast(f, frmSelectItem).lstItem.SelectedIndex = 0
+                                         Ui.Click(f, "btnOK")
+                                     End Sub,
+                                     Sub(f)
+                                         DirectCast(f, frmDeviceDialog)._Ctrl.Device = "M10"
+                                         Ui.Click(f, "btnOK")
+                                     End Sub,
+                                     Sub(f)
+                                         DirectCast(f, frmDeviceDialog)._Ctrl.Device = "D100"
+                                         Ui.Click(f, "btnOK")
+                                     End Sub))
+        Dim li As LoggingInformation = LogInfo(frm)
+        Assert.Equal({"D00100", "M00010"}, li.DevInfo.Select(Function(d) d.Device))
+        Assert.Equal(New DeviceInformation.DataType() {DeviceInformation.DataType.INT16, DeviceInformation.DataType.BIT}, li.DevInfo.Select(Function(d) d.ValueType).ToArray())
+        Assert.Equal(200, li.Interval)
+        Assert.Equal(_Dir, li.SavePath)
+        Assert.EndsWith(" (*)", frm.Text)
+    End Sub
+
+    <Fact>
+    Public Sub DL10_scaling_dialog_sets_the_calculation_of_an_item()
+        Dim d As DeviceInformation = Item("D00100", DeviceInformation.DataType.INT16)
+        Dim dlg As New frmSetupScale(d, True)
+        Assert.Equal(0, Ui.OnDialogs(Sub() dlg.ShowDialog(),
+                                     Sub(f)
+                                         dlg.rdoType2.Checked = True
+                                         dlg.cmbSign1.SelectedIndex = 2
+                                         dlg.txtCalcValA.Text = "0.1"
+                                         dlg.cmbSign2.SelectedIndex = 1
+                                         dlg.txtCalcValB.Text = "40"
+                                         dlg.txtDigit.Text = "1"
+                                         Ui.Click(f, "btnOK")
+                                     End Sub))
+        Assert.Equal(DialogResult.OK, dlg.DialogResult)
+        Assert.Equal(10.0, dlg.Result.CalculateValue(500), 6)
+        Assert.Equal("F1", dlg.Result.GetSacalingFormatString())
+        Assert.Equal(DeviceInformation.CalcType.None, d.CalculationType)
+    End Sub
+
+    <Fact>
+    Public Sub DL11_DL13_logging_appends_csv_rows_and_draws_the_graph()
+        Dim frm As frmMain = Start()
+        Dim li As LoggingInformation = Info(100, Item("D00100", DeviceInformation.DataType.INT16), Item("M00010", DeviceInformation.DataType.BIT), Item("D00200", DeviceInformation.DataType.INT32))
+        li.DevInfo(0).CalculationType = DeviceInformation.CalcType.Val_A
+        li.DevInfo(0).CalculationSign1 = DeviceInformation.CalcSign.Multiplication
+        li.DevInfo(0).CalculationValueA = 0.5
+        li.DevInfo(0).DigitNumber = 1
+        Apply(frm, li)
+        PLC.Open(0)
+        Mcsim.Write("D100", 21)
+        Mcsim.Write("M0", &H400)
+        Mcsim.Write("D200", 0, 1)
+        PLC.Close(0)
+        Run(frm, 3)
+        frm.mnuEdit3.PerformClick()
+        Dim lines As String() = File.ReadAllLines(CStr(Logging(frm, "Path")))
+        Assert.Equal("[DeviceLogger]", lines(0))
+        Assert.Equal("Interval,100", lines(2))
+        Assert.Equal("Device,3", lines(3))
+        Assert.StartsWith("D00100,INT16,False,True,FF00FF00,,Val_A,Multiplication,0.5,", lines(4))
+        Assert.Equal("[Data]", lines(7))
+        Assert.Equal("Time,D00100,M00010,D00200", lines(8))
+        Assert.Equal("0.000,10.5,1,65536", lines(9))
+        Assert.True(lines.Length >= 12)
+        ' The graph: the item's colour is drawn in the plot.
+        Ui.CallPrivate(frm, "ViewGraph", True)
+        Dim bmp As Bitmap = DirectCast(frm.picGraph.Image, Bitmap)
+        Dim lime As Boolean = False
+        For x As Integer = 0 To bmp.Width - 1 Step 2
+            For y As Integer = 0 To bmp.Height - 1
+                If bmp.GetPixel(x, y).ToArgb = Color.Lime.ToArgb Then lime = True : Exit For
+            Next
+            If lime Then Exit For
+        Next
+        Assert.True(lime)
+    End Sub
+
+    <Fact>
+    Public Sub DL12_logging_stops_by_hand_and_by_itself_when_the_PLC_is_gone()
+        Dim frm As frmMain = Start()
+        Apply(frm, Info(100, Item("D00100", DeviceInformation.DataType.INT16)))
+        Run(frm, 1)
+        frm.mnuEdit3.PerformClick()
+        Assert.False(CBool(Logging(frm, "fRun")))
+        Assert.False(PLC.IsOpen(0))
+
+        Run(frm, 2)
+        _Sim.Kill()
+        Assert.True(Ui.Pump(Function() Not CBool(Logging(frm, "fRun"))))
+        Assert.StartsWith("Err Code: 0x", frm.stsError.Text)
+        Assert.False(PLC.IsOpen(0))
+    End Sub
+
+    <Fact>
+    Public Sub DL14_view_menu_switches_topmost_opacity_status_items_and_legend()
+        Dim frm As frmMain = Start()
+        frm.mnuView0.PerformClick()
+        Assert.True(frm.TopMost)
+        frm.mnuView5.PerformClick()
+        Dim low As Double = frm.Opacity
+        frm.mnuView3.PerformClick()
+        Assert.True(frm.Opacity > low)
+        frm.mnuView2.PerformClick()
+        Assert.Equal(1.0, frm.Opacity, 2)
+        frm.mnuView1.PerformClick()
+        Assert.False(frm.stsApp.Visible)
+        frm.mnuView1.PerformClick()
+        frm.mnuView63.PerformClick()
+        Assert.False(frm.stsIP.Visible)
+        frm.mnuView7.PerformClick()
+        Assert.True(frm.mnuView7.Checked)
+    End Sub
+
+    <Fact>
+    Public Sub DL15_communication_test_is_refused_without_a_registered_licence()
+        Dim frm As frmMain = Start()
+        Apply(frm, Info(100, Item("D00100", DeviceInformation.DataType.INT16)))
+        Dim opened As Boolean = False
+        Ui.OnDialogs(Sub() frm.mnuEdit4.PerformClick(), Sub(f) opened = True)
+        Assert.False(opened)
+        Assert.False(AppRegistry.CheckCode(1, True))
+    End Sub
+
+    <Fact>
+    Public Sub DL16_bit_search_counts_on_and_off_periods_of_a_logged_bit()
+        ' M00010 is 0,0,1,1,0,0,0,1,1,1,0 at 0.5 s steps: ON periods of 1.0 and 1.5 s, one OFF period of 1.5 s.
+        Dim bits As Integer() = {0, 0, 1, 1, 0, 0, 0, 1, 1, 1, 0}
+        Dim csv As New Text.StringBuilder("[DeviceLogger]" & vbCrLf & "Start,2024/05/01 09:30:00.000" & vbCrLf & "Interval,500" & vbCrLf & "Device,1" & vbCrLf & "M00010,BIT,False,True,FF00FF00" & vbCrLf & "[Data]" & vbCrLf & "Time,M00010" & vbCrLf)
+        For i As Integer = 0 To bits.Length - 1
+            csv.Append((i * 0.5).ToString("F3") & "," & bits(i) & vbCrLf)
+        Next
+        Dim file As String = Path.Combine(_Dir, "bits.csv")
+        IO.File.WriteAllText(file, csv.ToString())
+        Dim frm As frmMain = Start()
+        Assert.True(CBool(Ui.CallPrivate(frm, "OpenLogDataFile", file)))
+        Dim row As DataGridViewRow = Nothing
+        Assert.Equal(0, Ui.OnDialogs(Sub() frm.mnuEdit5.PerformClick(),
+                                     Sub(f)
+                                         Ui.Click(f, "btnFind")
+                                         row = Ui.Find(Of DataGridView)(f, "dgvFind").Rows(0)
+                                         f.DialogResult = DialogResult.Cancel
+                                     End Sub))
+        Assert.Equal("M00010", CStr(row.Cells(0).Value))
+        Assert.Equal("2", CStr(row.Cells(1).Value))
+        Assert.Equal("1", CStr(row.Cells(3).Value))
+    End Sub
+
+    <Fact>
+    Public Sub DL17_communication_log_toggles_on_the_default_line()
+        Dim frm As frmMain = Start()
+        Dim was As Boolean = PLC.IsLogging(0)
+        frm.mnuTool0.PerformClick()
+        Assert.NotEqual(was, PLC.IsLogging(0))
+        frm.mnuTool0.PerformClick()
+        Assert.Equal(was, PLC.IsLogging(0))
+    End Sub
+
+    <Fact>
+    Public Sub DL18_tool_options_are_written_to_setting_ini_and_applied()
+        Dim frm As frmMain = Start()
+        Assert.Equal(0, Ui.OnDialogs(Sub() frm.mnuTool1.PerformClick(),
+                                     Sub(f)
+                                         Ui.Find(Of CheckBox)(f, "chkNoKeyBd").Checked = True
+                                         Ui.Find(Of CheckBox)(f, "chkLastView").Checked = False
+                                         Ui.Click(f, "btnOK")
+                                     End Sub))
+        Dim ini As New IniFileAccess(Path.Combine(_Dir, "setting.ini"))
+        Assert.Equal(1, ini.GetValueInt("DevLogOption", "NoKeyboard", 0))
+        Assert.Equal(0, ini.GetValueInt("DevLogOption", "LastViewState", 1))
+        Assert.False(CtrlLib.EditStyle.WithFocus)
+        Assert.Equal(_Sim.Port, ini.GetValueInt("Setting0", "Port", 0))
+    End Sub
+
+    <Fact>
+    Public Sub DL19_help_manual_ships_beside_the_exe()
+        ' Help opens this file with the desktop's viewer (Process.Start); Mono here has no viewer.
+        Dim exeDir As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
+        Dim pdf As String = File.ReadAllText(Path.Combine(exeDir, "Manual_DeviceLogger.pdf"))
+        Assert.StartsWith("%PDF-1.4", pdf)
+        Assert.Contains("/Type /Page ", pdf)
+        SharedData.DefaultPath = exeDir
+        Start().mnuHelp0.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub DL20_DL21_version_dialog_and_the_refusing_registration()
+        Dim frm As frmMain = Start()
+        Dim product As String = Nothing, code As String = Nothing
+        Assert.Equal(0, Ui.OnDialogs(Sub() frm.mnuHelp1.PerformClick(),
+                                     Sub(f)
+                                         product = Ui.Find(Of Label)(f, "lblProduct").Text
+                                         Ui.CallPrivate(f, "picLogo_DoubleClick", f, EventArgs.Empty)
+                                         f.DialogResult = DialogResult.OK
+                                     End Sub,
+                                     Sub(f)
+                                         code = Ui.Find(Of TextBox)(f, "txtCode").Text
+                                         f.DialogResult = DialogResult.OK
+                                     End Sub))
+        Assert.Equal("DeviceLogger", product)
+        Assert.Equal("正常にインストールできませんでした", code)
+        Assert.False(AppRegistry.WriteRegistryCode("0123456789ABCDEF"))
+    End Sub
+
+    <Fact>
+    Public Sub DL22_trial_mode_notice_kill_timer_and_100_record_limit()
+        Dim frm As frmMain = Start()
+        Assert.StartsWith("[試用] ", frm.Text)
+        Apply(frm, Info(50, Item("D00100", DeviceInformation.DataType.INT16)))
+        Dim okAtFirst As Boolean = True, msg As String = Nothing
+        Assert.Equal(0, Ui.OnDialogs(Sub()
+                                         frm.mnuEdit2.PerformClick()
+                                         Ui.Pump(Function() Not CBool(Logging(frm, "fRun")), 20000)
+                                     End Sub,
+                                     Sub(f)
+                                         Dim ok As Button = Ui.Find(Of Button)(f, "btnOK")
+                                         okAtFirst = ok.Enabled
+                                         Ui.Pump(Function() ok.Enabled, 7000)
+                                         Ui.Click(f, "btnOK")
+                                     End Sub,
+                                     Sub(f)
+                                         msg = Ui.MessageText(f)
+                                         f.DialogResult = DialogResult.OK
+                                     End Sub))
+        Assert.False(okAtFirst)
+        Assert.True(frm.tmrKill.Enabled)
+        Assert.Equal(300000, frm.tmrKill.Interval)
+        Assert.Equal("試用版のログ保存件数制限に達したため停止しました。", msg)
+        Dim rows As Integer = File.ReadAllLines(CStr(Logging(frm, "Path"))).Length - 7
+        Assert.Equal(100, rows)
+    End Sub
 End Class
