@@ -5,7 +5,7 @@ Imports DeviceLogger
 ''' DeviceLogger's jobs, through frmMain as EntryPoint builds it, in an application folder of
 ''' the test's own whose setting.ini points line 0 at the PLC stand-in.
 ''' </summary>
-Public Class AppTests
+Partial Public Class AppTests
     Implements IDisposable
 
     Private ReadOnly _Sim As New Mcsim()
@@ -454,5 +454,56 @@ Public Class AppTests
         Assert.Equal("試用版のログ保存件数制限に達したため停止しました。", msg)
         Dim rows As Integer = File.ReadAllLines(CStr(Logging(frm, "Path"))).Length - 7
         Assert.Equal(100, rows)
+    End Sub
+End Class
+
+Partial Public Class AppTests
+    <Fact>
+    Public Sub Csv_reader_refuses_a_comment_with_a_comma_and_keeps_the_settings()
+        Dim csv As String = Path.Combine(_Dir, "bad.csv")
+        File.WriteAllText(csv, "[DeviceLogger]" & vbCrLf & "Start,2024/05/01 09:30:00.000" & vbCrLf & "Interval,500" & vbCrLf & "Device,1" & vbCrLf & "D00100,INT16,False,True,FF00FF00,a,b,None,Addition,0,Addition,0,0,False" & vbCrLf & "[Data]" & vbCrLf & "Time,D00100" & vbCrLf)
+        Dim frm As frmMain = Start()
+        Apply(frm, Info(300, Item("D00200", DeviceInformation.DataType.INT16)))
+        Dim msg As String = Nothing
+        Dim ok As Boolean = True
+        Assert.Equal(0, Ui.OnDialogs(Sub() ok = CBool(Ui.CallPrivate(frm, "OpenLogDataFile", csv)),
+                                     Sub(f)
+                                         msg = Ui.MessageText(f)
+                                         f.DialogResult = DialogResult.OK
+                                     End Sub))
+        Assert.False(ok)
+        Assert.Contains("カンマ", msg)
+        Assert.Equal(300, LogInfo(frm).Interval)
+    End Sub
+
+    <Fact>
+    Public Sub Save_condition_episodes_each_make_a_new_file_with_one_last_row()
+        Dim frm As frmMain = Start()
+        Dim li As LoggingInformation = Info(100, Item("D00100", DeviceInformation.DataType.INT16))
+        li.SaveCondition.Use = True
+        li.SaveCondition.Device = "M00020"
+        li.SaveCondition.ValueType = ValueCompare.DataType.BIT
+        li.SaveCondition.JudgeValue = 1
+        li.SaveLastFlag = True
+        Apply(frm, li)
+        Assert.Equal(0, Ui.OnDialogs(Sub() frm.mnuEdit2.PerformClick(), Sub(f) f.DialogResult = DialogResult.OK))
+        Ui.Pump(Function() False, 400)
+        Assert.Equal("", CStr(Logging(frm, "Path")))
+        Dim files As New List(Of String)
+        For episode As Integer = 1 To 2
+            Mcsim.Write("M16", &H10)
+            Assert.True(Ui.Pump(Function() CStr(Logging(frm, "Path")) <> "" AndAlso CInt(Logging(frm, "Count")) >= 2))
+            files.Add(CStr(Logging(frm, "Path")))
+            Mcsim.Write("M16", 0)
+            Assert.True(Ui.Pump(Function() CStr(Logging(frm, "Path")) = ""))
+            Dim rows As Integer = CInt(Logging(frm, "Count"))
+            Ui.Pump(Function() False, 1100)
+            Assert.Equal(rows, CInt(Logging(frm, "Count")))
+        Next
+        frm.mnuEdit3.PerformClick()
+        Assert.NotEqual(files(0), files(1))
+        For Each f As String In files
+            Assert.True(File.ReadAllLines(f).Length >= 7 + 3)
+        Next
     End Sub
 End Class
