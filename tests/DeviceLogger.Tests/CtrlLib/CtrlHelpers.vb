@@ -1,0 +1,53 @@
+''' <summary>Small helpers for the CtrlLib tests.</summary>
+Public Module H
+    Public ReadOnly LeftClick As New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)
+
+    ''' <summary>Clicks a button as the mouse does; UnselectButton refuses PerformClick.</summary>
+    Public Sub Press(ByVal parent As Control, ByVal name As String)
+        Ui.CallPrivate(Ui.Find(Of Control)(parent, name), "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>Clicks a control with the left button (OnMouseClick, then OnClick).</summary>
+    Public Sub Click(ByVal c As Control)
+        Ui.CallPrivate(c, "OnMouseClick", LeftClick)
+        Ui.CallPrivate(c, "OnClick", EventArgs.Empty)
+    End Sub
+
+    ''' <summary>
+    ''' Ui.OnDialogs, but a dialog still open 3 s after its act is cancelled and counted, so a
+    ''' failing test does not hang.
+    ''' </summary>
+    Public Function Dialogs(ByVal body As Action, ByVal ParamArray acts() As Action(Of Form)) As Integer
+        Dim stuck As Integer = 0
+        Dim wrapped As New List(Of Action(Of Form))
+        For Each a As Action(Of Form) In acts
+            Dim act As Action(Of Form) = a
+            wrapped.Add(Sub(f)
+                            Dim t As New Timer With {.Interval = 3000}
+                            AddHandler t.Tick, Sub()
+                                                   t.Stop()
+                                                   If f.Visible AndAlso f.Modal Then stuck += 1 : f.DialogResult = DialogResult.Cancel
+                                               End Sub
+                            t.Start()
+                            act(f)
+                        End Sub)
+        Next
+        Return Ui.OnDialogs(body, wrapped.ToArray()) + stuck
+    End Function
+
+    ''' <summary>Types a value into frmInputValue and confirms it.</summary>
+    Public Function EnterValue(ByVal text As String) As Action(Of Form)
+        Return Sub(f)
+                   Ui.Find(Of TextBox)(f, "txtNewData").Text = text
+                   Press(f, "btnOK")
+               End Sub
+    End Function
+
+    ''' <summary>Reads the controls of a form once from the PLC.</summary>
+    Public Sub Refresh(ByVal f As Control)
+        Dim rr As New PLCRandomRead()
+        rr.MakeInformation(f)
+        Assert.True(rr.Execute())
+        rr.UpdateInformation(f)
+    End Sub
+End Module
