@@ -2063,7 +2063,7 @@ Public Class PLCDev
                                 ' KEYENCE relays hold 16 bits per channel written as
                                 ' channel*100+bit, so the channel start is the hundreds: R01012
                                 ' gives R01000 with Diff 12.
-                                Num = DevNum \ 100 * 100
+                                Num = (DevNum \ 100) * 100
                             Case Else
                                 ' Other KEYENCE bit devices are grouped 16 to a number: T0037
                                 ' gives T0032 with Diff 5.
@@ -2096,7 +2096,7 @@ Public Class PLCDev
                         Dim Num As Integer
                         Dim b As Integer
                         If (DevType = CInt(BitTypeYokogawa.X) OrElse DevType = CInt(BitTypeYokogawa.Y)) Then
-                            Num = DevNum \ 100 * 100
+                            Num = (DevNum \ 100) * 100
                             '10進数で1～64
                             b = ((DevNum Mod 100) - 1 And (Not 15)) + 1
                             Diff = DevNum - (Num + b)
