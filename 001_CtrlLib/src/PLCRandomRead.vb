@@ -1161,21 +1161,21 @@ Public Class PLCRandomRead
             Case ItemType.INT32, _
                  ItemType.UINT32, _
                  ItemType.FLOAT
-              ' Multi-word items take the words that follow adr in buff. This relies on the
-              ' item's words having consecutive indices in _Rdm.
+              ' Each further word is looked up by its own name: words shared with another item
+              ' keep that item's index, so an item's words need not be consecutive in buff.
               kvp.Value.Value0 = buff(con)(adr)
-              kvp.Value.Value1 = buff(con)(adr + 1)
+              kvp.Value.Value1 = buff(con)(_Rdm(con)(PLCDev.RebuildDeviceComWord(kvp.Value.Device, 1)))
 
             Case ItemType.LFLOAT
               kvp.Value.Value0 = buff(con)(adr)
-              kvp.Value.Value1 = buff(con)(adr + 1)
-              kvp.Value.Value2 = buff(con)(adr + 2)
-              kvp.Value.Value3 = buff(con)(adr + 3)
+              kvp.Value.Value1 = buff(con)(_Rdm(con)(PLCDev.RebuildDeviceComWord(kvp.Value.Device, 1)))
+              kvp.Value.Value2 = buff(con)(_Rdm(con)(PLCDev.RebuildDeviceComWord(kvp.Value.Device, 2)))
+              kvp.Value.Value3 = buff(con)(_Rdm(con)(PLCDev.RebuildDeviceComWord(kvp.Value.Device, 3)))
 
             Case ItemType.ASCII_HL, _
                  ItemType.ASCII_LH
               For i As Integer = 0 To kvp.Value.Length - 1
-                kvp.Value(i) = buff(con)(adr + i)
+                kvp.Value(i) = buff(con)(_Rdm(con)(PLCDev.RebuildDeviceComWord(kvp.Value.Device, i)))
               Next
 
             Case Else
