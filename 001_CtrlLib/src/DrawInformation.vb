@@ -386,7 +386,7 @@ Public Class DrawTextData
                 dat = (Me._Value >> 8) And 255
 
             Case DatType.BCD16  'BCD16bit
-                DataConvert.BIN2BCD(Me._Value, dat)
+                DataConvert.BCD2BIN(Me._Value, dat)
 
             Case DatType.HEX16  '16進数(符号なし16bit)
                 ' Mod and Div are never applied to HEX16, because this case returns before the
@@ -485,9 +485,9 @@ Public Class DrawTextData
                     dat = (Me._Value >> 8) And 255
 
                 Case DatType.BCD16  'BCD16bit
-                    ' The option step below works on the dat that DataConvert.BIN2BCD
+                    ' The option step below works on the dat that DataConvert.BCD2BIN
                     ' produced, not on Value.
-                    DataConvert.BIN2BCD(Me._Value, dat)
+                    DataConvert.BCD2BIN(Me._Value, dat)
 
                 Case DatType.HEX16  '16進数(符号なし16bit)
                     If Me._Option = DatOption.Mask4 Then
