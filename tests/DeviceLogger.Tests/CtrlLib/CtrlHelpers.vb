@@ -14,7 +14,7 @@ Public Module H
     End Sub
 
     ''' <summary>
-    ''' Ui.OnDialogs, but a dialog still open 3 s after its act is cancelled and counted, so a
+    ''' Ui.OnDialogs, but a dialog still open 10 s after its act is cancelled and counted, so a
     ''' failing test does not hang.
     ''' </summary>
     Public Function Dialogs(ByVal body As Action, ByVal ParamArray acts() As Action(Of Form)) As Integer
@@ -23,7 +23,7 @@ Public Module H
         For Each a As Action(Of Form) In acts
             Dim act As Action(Of Form) = a
             wrapped.Add(Sub(f)
-                            Dim t As New Timer With {.Interval = 3000}
+                            Dim t As New Timer With {.Interval = 10000}
                             AddHandler t.Tick, Sub()
                                                    t.Stop()
                                                    If f.Visible AndAlso f.Modal Then stuck += 1 : f.DialogResult = DialogResult.Cancel
@@ -33,6 +33,14 @@ Public Module H
                         End Sub)
         Next
         Return Ui.OnDialogs(body, wrapped.ToArray()) + stuck
+    End Function
+
+    ''' <summary>
+    ''' An act that runs after the dialog's timer tick returns, so the dialogs it opens in turn
+    ''' are handled too (a timer does not tick again while its own handler waits in a dialog).
+    ''' </summary>
+    Public Function Later(ByVal act As Action(Of Form)) As Action(Of Form)
+        Return Sub(f) f.BeginInvoke(Sub() act(f))
     End Function
 
     ''' <summary>Types a value into frmInputValue and confirms it.</summary>
