@@ -214,7 +214,9 @@ static int recv_exact(int fd, uint8_t *p, int n, int64_t deadline)
     while (n > 0) {
         int left = (int)(deadline - now_ms());
         struct pollfd pf = { fd, POLLIN, 0 };
-        if (left <= 0 || poll(&pf, 1, left) <= 0) return RET_COMMUNICATION_TIMEOUT;
+        int pr = left > 0 ? poll(&pf, 1, left) : 0;
+        if (pr < 0 && errno == EINTR) continue;     /* e.g. Mono's GC suspend signals */
+        if (pr <= 0) return RET_COMMUNICATION_TIMEOUT;
         ssize_t r = recv(fd, p, n, 0);
         if (r == 0) return RET_COMMUNICATION_TIMEOUT;
         if (r < 0) { if (errno == EINTR || errno == EAGAIN) continue; return RET_COMMUNICATION_TIMEOUT; }
@@ -251,7 +253,9 @@ static int txn(int cn, unsigned cmd, unsigned sub, const uint8_t *d, int dl, uin
         if (c->isudp) {
             int left = (int)(deadline - now_ms());
             struct pollfd pf = { c->fd, POLLIN, 0 };
-            if (left <= 0 || poll(&pf, 1, left) <= 0) { close_fd(c); return RET_COMMUNICATION_TIMEOUT; }
+            int pr = left > 0 ? poll(&pf, 1, left) : 0;
+            if (pr < 0 && errno == EINTR) continue;
+            if (pr <= 0) { close_fd(c); return RET_COMMUNICATION_TIMEOUT; }
             ssize_t r = recv(c->fd, rsp, sizeof rsp, 0);
             if (r < 0) { if (errno == EINTR) continue; close_fd(c); return RET_COMMUNICATION_TIMEOUT; }
             rn = (int)r;
@@ -396,7 +400,9 @@ static int do_open(int cn)
         struct pollfd pf = { fd, POLLOUT, 0 };
         int err = 0;
         socklen_t el = sizeof err;
-        if (poll(&pf, 1, tmo(c)) <= 0 || getsockopt(fd, SOL_SOCKET, SO_ERROR, &err, &el) != 0 || err) {
+        int pr;
+        do pr = poll(&pf, 1, tmo(c)); while (pr < 0 && errno == EINTR);
+        if (pr <= 0 || getsockopt(fd, SOL_SOCKET, SO_ERROR, &err, &el) != 0 || err) {
             ret = RET_CONNECTION_TIMEOUT; goto out;
         }
     }
