@@ -58,4 +58,24 @@ Public Module H
         Assert.True(rr.Execute())
         rr.UpdateInformation(f)
     End Sub
+
+    ''' <summary>The settings of an object as text: simple properties, nested objects and lists.</summary>
+    Public Function Dump(ByVal o As Object, Optional ByVal depth As Integer = 0) As String
+        If o Is Nothing Then Return "-"
+        Dim t As Type = o.GetType()
+        If TypeOf o Is String OrElse t.IsPrimitive OrElse t.IsEnum Then Return o.ToString()
+        If TypeOf o Is Color Then Return DirectCast(o, Color).ToArgb().ToString("X")
+        If depth > 5 Then Return "?"
+        Dim sb As New Text.StringBuilder(t.Name & "{")
+        If TypeOf o Is Collections.IEnumerable Then
+            For Each x As Object In DirectCast(o, Collections.IEnumerable)
+                sb.Append(Dump(x, depth + 1)).Append(";")
+            Next
+        Else
+            For Each p As Reflection.PropertyInfo In t.GetProperties()
+                If p.CanRead AndAlso p.GetIndexParameters().Length = 0 Then sb.Append(p.Name).Append("=").Append(Dump(p.GetValue(o, Nothing), depth + 1)).Append(",")
+            Next
+        End If
+        Return sb.Append("}").ToString()
+    End Function
 End Module
