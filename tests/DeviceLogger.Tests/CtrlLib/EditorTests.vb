@@ -5,183 +5,163 @@ Imports System.Windows.Forms.Design
 
 ''' <summary>L21 property-grid editors, L22 serializable copies, L25 designers.</summary>
 Public Class EditorTests
-    ''' <summary>The property grid's side of an editor call: context, provider and dialog service.</summary>
-    Private Class GridHost
-        Implements ITypeDescriptorContext, IWindowsFormsEditorService
-        Private ReadOnly _Owner As Object, _Prop As PropertyDescriptor
-        Public Sub New(ByVal owner As Object, ByVal prop As String)
-            _Owner = owner
-            _Prop = TypeDescriptor.GetProperties(owner)(prop)
-        End Sub
-        Public ReadOnly Property Container As IContainer Implements ITypeDescriptorContext.Container
-        Public ReadOnly Property Instance As Object Implements ITypeDescriptorContext.Instance
-            Get
-                Return _Owner
-            End Get
-        End Property
-        Public ReadOnly Property PropertyDescriptor As PropertyDescriptor Implements ITypeDescriptorContext.PropertyDescriptor
-            Get
-                Return _Prop
-            End Get
-        End Property
-        Public Sub OnComponentChanged() Implements ITypeDescriptorContext.OnComponentChanged
-        End Sub
-        Public Function OnComponentChanging() As Boolean Implements ITypeDescriptorContext.OnComponentChanging
-            Return True
-        End Function
-        Public Function GetService(ByVal t As Type) As Object Implements IServiceProvider.GetService
-            Return If(t Is GetType(IWindowsFormsEditorService), Me, Nothing)
-        End Function
-        Public Sub CloseDropDown() Implements IWindowsFormsEditorService.CloseDropDown
-        End Sub
-        Public Sub DropDownControl(ByVal c As Control) Implements IWindowsFormsEditorService.DropDownControl
-        End Sub
-        Public Function ShowDialog(ByVal f As Form) As DialogResult Implements IWindowsFormsEditorService.ShowDialog
-            Return f.ShowDialog()
-        End Function
-    End Class
-
-    ''' <summary>A host object with the properties that ShapeDataEditor and RobotDataEditor edit.</summary>
-    Public Class Holder
-        Public Property Shape As ShapeData
-        Public Property Robot As RobotData
-    End Class
-
-    Private Shared Function Edit(ByVal ed As UITypeEditor, ByVal owner As Object, ByVal prop As String, ByVal value As Object, ByRef shown As String, ParamArray acts() As Action(Of Form)) As Object
-        Dim host As New GridHost(owner, prop), res As Object = Nothing, name As String = Nothing
-        Assert.Equal(UITypeEditorEditStyle.Modal, ed.GetEditStyle(host))
-        Dim first As Action(Of Form) = Sub(f)
-                                           name = f.GetType().Name
-                                           If acts.Length = 0 Then H.Press(f, "btnOK") Else acts(0)(f)
-                                       End Sub
-        Dim rest As New List(Of Action(Of Form))(acts.Skip(1))
-        rest.Insert(0, first)
-        Assert.Equal(0, H.Dialogs(Sub() res = ed.EditValue(host, host, value), rest.ToArray()))
-        shown = name
-        Return res
+  ''' <summary>The property grid's side of an editor call: context, provider and dialog service.</summary>
+  Private Class GridHost
+    Implements ITypeDescriptorContext, IWindowsFormsEditorService
+    Private ReadOnly _Owner As Object, _Prop As PropertyDescriptor
+    Public Sub New(ByVal owner As Object, ByVal prop As String)
+      _Owner = owner : _Prop = TypeDescriptor.GetProperties(owner)(prop)
+    End Sub
+    Public ReadOnly Property Container As IContainer Implements ITypeDescriptorContext.Container
+    Public ReadOnly Property Instance As Object Implements ITypeDescriptorContext.Instance
+      Get
+        Return _Owner
+      End Get
+    End Property
+    Public ReadOnly Property PropertyDescriptor As PropertyDescriptor Implements ITypeDescriptorContext.PropertyDescriptor
+      Get
+        Return _Prop
+      End Get
+    End Property
+    Public Sub OnComponentChanged() Implements ITypeDescriptorContext.OnComponentChanged
+    End Sub
+    Public Function OnComponentChanging() As Boolean Implements ITypeDescriptorContext.OnComponentChanging
+      Return True
     End Function
-
-    Private Shared Function Rule() As CompareDrawInfo
-        Dim c As New CompareDrawInfo With {.Device = "D00020", .JudgeValue = 3, .BackColor = Color.Red}
-        c.Text.Text = "hot"
-        Return c
+    Public Function GetService(ByVal t As Type) As Object Implements IServiceProvider.GetService
+      Return If(t Is GetType(IWindowsFormsEditorService), Me, Nothing)
     End Function
-
-    Private Shared Function Sample() As Dictionary(Of String, Object)
-        Dim st As New Status With {.Device = "D00006", .Text = "norm", .Use = True}
-        st.JudgeInfo.AddRange({New MatchInformation With {.Value = 1, .Text = "run", .BackColor = Color.Red}, New MatchInformation With {.Value = 2, .Text = "stop"}})
-        Dim cs As New ColorStatus()
-        cs.JudgeInfo.Add(New CompareColorInfo With {.Device = "D00007", .JudgeValue = 4, .JudgeType = ValueCompare.Matching.Above, .BackColor = Color.Red})
-        Dim ms As New MultiStatus With {.Text = "n"}
-        ms.JudgeInfo.Add(New CompareInformation With {.Use = True, .Device = "D00008", .JudgeValue = 2, .Text = "x", .BackColor = Color.Red})
-        Dim cmd As New Command With {.UseDialog = True, .Message = "go?"}
-        cmd.Command1.Add(New CmdAct With {.Action = CmdAct.ActType.BitSet, .Device = "M00001"})
-        cmd.Command2.Add(New CmdAct With {.Action = CmdAct.ActType.DataINT16, .Device = "D00009", .Value = 7})
-        Dim shape As New ShapeData With {.X = 30, .Width = 40, .Type = ShapeData.ShapeType.Ellipse}
-        shape.JudgeInfo.Add(Rule())
-        shape.Text.TextType = DrawTextData.TxtType.FixDev : shape.Text.Text = "T=" : shape.Text.Device = "D00021"
-        Dim robot As New RobotData With {.Type = RobotData.RobotType.DoubleArm, .T = 45}
-        robot.PositionInfo.Add(New RobotPosition With {.Device = "D00022", .JudgeValue = 1, .T = 90, .R1 = 0.5F})
-        Dim di As New DrawInformation()
-        di.Items.AddRange({shape, robot})
-        Return New Dictionary(Of String, Object) From {
-            {"vc", New ValueCompare With {.Use = True, .Device = "D00005", .JudgeValue = 3, .JudgeType = ValueCompare.Matching.MoreThan, .ValueType = ValueCompare.DataType.UINT16}},
-            {"st", st}, {"cs", cs}, {"ms", ms}, {"cmd", cmd}, {"shape", shape}, {"robot", robot}, {"di", di},
-            {"dd", New DevData With {.Device = "D00010", .DataType = DevData.DatType.INT32, .IsSettable = True, .Maximum = 500}},
-            {"ad", New AscData With {.Device = "D00011", .MaxLength = 6, .LoToHi = True}}}
+    Public Sub CloseDropDown() Implements IWindowsFormsEditorService.CloseDropDown
+    End Sub
+    Public Sub DropDownControl(ByVal c As Control) Implements IWindowsFormsEditorService.DropDownControl
+    End Sub
+    Public Function ShowDialog(ByVal f As Form) As DialogResult Implements IWindowsFormsEditorService.ShowDialog
+      Return f.ShowDialog()
     End Function
+  End Class
 
-    <Fact>
-    Public Sub L21_each_editor_opens_its_dialog_and_returns_the_object_on_OK()
-        Dim s As Dictionary(Of String, Object) = Sample()
-        Dim st As Status = DirectCast(s("st"), Status), cmd As Command = DirectCast(s("cmd"), Command)
-        Dim shape As ShapeData = DirectCast(s("shape"), ShapeData), robot As RobotData = DirectCast(s("robot"), RobotData)
-        Dim cases As New List(Of Tuple(Of UITypeEditor, Object, String, Object, String)) From {
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New ValueCompareEditor(), New DataLabel(), "_ActCondition", s("vc"), "frmValueCompareDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New StatusEditor(), New StatusLabel(), "_StateCondition", st, "frmStatusDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New MatchInformationEditor(), st, "JudgeInfo", st.JudgeInfo, "frmMatchInformationDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New ColorStatusEditor(), New DataLabel(), "_StateCondition", s("cs"), "frmColorStatusDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New CompareColorInfoEditor(), s("cs"), "JudgeInfo", DirectCast(s("cs"), ColorStatus).JudgeInfo, "frmCompareColorInfoDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New MultiStatusEditor(), New MultiLabel(), "_StateCondition", s("ms"), "frmMultiStatusDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New CompareInformationEditor(), s("ms"), "JudgeInfo", DirectCast(s("ms"), MultiStatus).JudgeInfo, "frmCompareInformationDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New CommandEditor(), New CommandButton(), "_Command", cmd, "frmCommandDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New CmdActEditor(), cmd, "Command2", cmd.Command2, "frmCmdActDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New DrawInformationEditor(), New DrawControl(), "_Data", s("di"), "frmDrawInformationDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New ShapeDataEditor(), New Holder(), "Shape", shape, "frmShapeDataDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New CompareDrawInfoEditor(), shape, "JudgeInfo", shape.JudgeInfo, "frmCompareDrawInfoDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New DrawTextDataEditor(), shape, "Text", shape.Text, "frmDrawTextDataDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New RobotDataEditor(), New Holder(), "Robot", robot, "frmRobotDataDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New RobotPositionEditor(), robot, "PositionInfo", robot.PositionInfo, "frmRobotPositionDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New DevDataEditor(), New DataLabel(), "_Data", s("dd"), "frmDevDataDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New AsciiEditor(), New AsciiText(), "_Data", s("ad"), "frmAsciiDialog"),
-            Tuple.Create(Of UITypeEditor, Object, String, Object, String)(New DeviceEditor(), s("vc"), "Device", CObj("D00012"), "frmDeviceDialog")}
-        For Each c In cases
-            Dim before As String = H.Dump(c.Item4), shown As String = Nothing
-            Dim res As Object = Edit(c.Item1, c.Item2, c.Item3, c.Item4, shown)
-            Assert.Equal(c.Item5, shown)
-            Assert.Equal(before, H.Dump(res))
+  ''' <summary>A host object with the properties that ShapeDataEditor and RobotDataEditor edit.</summary>
+  Public Class Holder
+    Public Property Shape As ShapeData
+    Public Property Robot As RobotData
+  End Class
+
+  Private Shared Function Edit(ByVal ed As UITypeEditor, ByVal owner As Object, ByVal prop As String, ByVal value As Object, ByRef shown As String, ParamArray acts() As Action(Of Form)) As Object
+    Dim host As New GridHost(owner, prop), res As Object = Nothing, name As String = Nothing
+    Assert.Equal(UITypeEditorEditStyle.Modal, ed.GetEditStyle(host))
+    Dim first As Action(Of Form) = Sub(f)
+                     name = f.GetType().Name
+                     If acts.Length = 0 Then H.Press(f, "btnOK") Else acts(0)(f)
+                   End Sub
+    Dim rest As New List(Of Action(Of Form))(acts.Skip(1))
+    rest.Insert(0, first)
+    Assert.Equal(0, H.Dialogs(Sub() res = ed.EditValue(host, host, value), rest.ToArray()))
+    shown = name
+    Return res
+  End Function
+
+  Private Shared Function Sample() As Dictionary(Of String, Object)
+    Dim st As New Status With {.Device = "D00006", .Text = "norm", .Use = True}
+    st.JudgeInfo.AddRange({New MatchInformation With {.Value = 1, .Text = "run", .BackColor = Color.Red}, New MatchInformation With {.Value = 2, .Text = "stop"}})
+    Dim cs As New ColorStatus()
+    cs.JudgeInfo.Add(New CompareColorInfo With {.Device = "D00007", .JudgeValue = 4, .JudgeType = ValueCompare.Matching.Above, .BackColor = Color.Red})
+    Dim ms As New MultiStatus With {.Text = "n"}
+    ms.JudgeInfo.Add(New CompareInformation With {.Use = True, .Device = "D00008", .JudgeValue = 2, .Text = "x", .BackColor = Color.Red})
+    Dim cmd As New Command With {.UseDialog = True, .Message = "go?"}
+    cmd.Command1.Add(New CmdAct With {.Action = CmdAct.ActType.BitSet, .Device = "M00001"})
+    cmd.Command2.Add(New CmdAct With {.Action = CmdAct.ActType.DataINT16, .Device = "D00009", .Value = 7})
+    Dim shape As New ShapeData With {.X = 30, .Width = 40, .Type = ShapeData.ShapeType.Ellipse}
+    shape.JudgeInfo.Add(New CompareDrawInfo With {.Device = "D00020", .JudgeValue = 3, .BackColor = Color.Red})
+    shape.JudgeInfo(0).Text.Text = "hot"
+    shape.Text.TextType = DrawTextData.TxtType.FixDev : shape.Text.Text = "T=" : shape.Text.Device = "D00021"
+    Dim robot As New RobotData With {.Type = RobotData.RobotType.DoubleArm, .T = 45}
+    robot.PositionInfo.Add(New RobotPosition With {.Device = "D00022", .JudgeValue = 1, .T = 90, .R1 = 0.5F})
+    Dim di As New DrawInformation()
+    di.Items.AddRange({shape, robot})
+    Return New Dictionary(Of String, Object) From {
+      {"vc", New ValueCompare With {.Use = True, .Device = "D00005", .JudgeValue = 3, .JudgeType = ValueCompare.Matching.MoreThan, .ValueType = ValueCompare.DataType.UINT16}},
+      {"st", st}, {"cs", cs}, {"ms", ms}, {"cmd", cmd}, {"shape", shape}, {"robot", robot}, {"di", di},
+      {"dd", New DevData With {.Device = "D00010", .DataType = DevData.DatType.INT32, .IsSettable = True, .Maximum = 500}},
+      {"ad", New AscData With {.Device = "D00011", .MaxLength = 6, .LoToHi = True}}}
+  End Function
+
+  <Fact>
+  Public Sub L21_each_editor_opens_its_dialog_and_returns_the_object_on_OK()
+    Dim s As Dictionary(Of String, Object) = Sample()
+    Dim st As Status = DirectCast(s("st"), Status), cmd As Command = DirectCast(s("cmd"), Command)
+    Dim shape As ShapeData = DirectCast(s("shape"), ShapeData), robot As RobotData = DirectCast(s("robot"), RobotData)
+    Dim cs As ColorStatus = DirectCast(s("cs"), ColorStatus), ms As MultiStatus = DirectCast(s("ms"), MultiStatus)
+    Dim cases()() As Object = {
+      New Object() {"ValueCompare", New DataLabel(), "_ActCondition", s("vc")}, New Object() {"Status", New StatusLabel(), "_StateCondition", st},
+      New Object() {"MatchInformation", st, "JudgeInfo", st.JudgeInfo}, New Object() {"ColorStatus", New DataLabel(), "_StateCondition", cs},
+      New Object() {"CompareColorInfo", cs, "JudgeInfo", cs.JudgeInfo}, New Object() {"MultiStatus", New MultiLabel(), "_StateCondition", ms},
+      New Object() {"CompareInformation", ms, "JudgeInfo", ms.JudgeInfo}, New Object() {"Command", New CommandButton(), "_Command", cmd},
+      New Object() {"CmdAct", cmd, "Command2", cmd.Command2}, New Object() {"DrawInformation", New DrawControl(), "_Data", s("di")},
+      New Object() {"ShapeData", New Holder(), "Shape", shape}, New Object() {"CompareDrawInfo", shape, "JudgeInfo", shape.JudgeInfo},
+      New Object() {"DrawTextData", shape, "Text", shape.Text}, New Object() {"RobotData", New Holder(), "Robot", robot},
+      New Object() {"RobotPosition", robot, "PositionInfo", robot.PositionInfo}, New Object() {"DevData", New DataLabel(), "_Data", s("dd")},
+      New Object() {"Ascii", New AsciiText(), "_Data", s("ad")}, New Object() {"Device", s("vc"), "Device", "D00012"}}
+    For Each c As Object() In cases
+      Dim ed As UITypeEditor = DirectCast(Activator.CreateInstance(GetType(PLC).Assembly.GetType("CtrlLib." & CStr(c(0)) & "Editor")), UITypeEditor)
+      Dim before As String = H.Dump(c(3)), shown As String = Nothing
+      Dim res As Object = Edit(ed, c(1), CStr(c(2)), c(3), shown)
+      Assert.Equal("frm" & CStr(c(0)) & "Dialog", shown)
+      Assert.Equal(before, H.Dump(res))
+    Next
+  End Sub
+
+  <Fact>
+  Public Sub L21_DrawInformation_editor_moves_all_items_in_the_moving_dialog()
+    Dim di As DrawInformation = DirectCast(Sample()("di"), DrawInformation)
+    Dim shown As String = Nothing
+    Dim res As DrawInformation = DirectCast(Edit(New DrawInformationEditor(), New DrawControl(), "_Data", di, shown,
+      H.Later(Sub(f)
+            H.Press(f, "btnMove")
+            H.Press(f, "btnOK")
+          End Sub),
+      Sub(f)
+        Ui.Find(Of CheckBox)(f, "chkAll").Checked = True
+        Ui.Find(Of NumericUpDown)(f, "numInc").Value = 5
+        H.Press(f, "btnRight")
+        H.Press(f, "btnDown")
+        f.Close()
+      End Sub), DrawInformation)
+    Assert.Equal("35,15;205,205", String.Join(";", res.Items.Select(Function(i) i.X & "," & i.Y)))
+  End Sub
+
+  <Fact>
+  Public Sub L22_serializable_copies_convert_both_ways_and_survive_BinaryFormatter()
+    Dim s As Dictionary(Of String, Object) = Sample()
+    Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
+    For Each key As String In {"cmd", "st", "cs", "ms", "di"}
+      Dim v1 As Object = s(key), t2 As Type = v1.GetType().Assembly.GetType(v1.GetType().FullName & "2")
+      Using mem As New IO.MemoryStream()
+        bf.Serialize(mem, t2.GetMethod("Convert2").Invoke(Nothing, {v1}))
+        mem.Position = 0
+        Assert.Equal(H.Dump(v1), H.Dump(t2.GetMethod("Convert").Invoke(bf.Deserialize(mem), Nothing)))
+      End Using
+    Next
+  End Sub
+
+  <Fact>
+  Public Sub L25_design_host_designers_hide_the_properties_the_controls_drive()
+    Dim cases() As String = {"DataLabel BackColor BorderStyle ForeColor TextAlign", "StatusLabel BackColor ForeColor Text TextAlign",
+      "MultiLabel BackColor BorderStyle ForeColor", "NormalLabel", "PageButton Cursor", "CommandButton BackColor Cursor ForeColor Text",
+      "AsciiText Cursor ReadOnly", "ItemLabel BorderStyle Text", "ColorButton BackColor ForeColor Text", "UnselectButton _IsSelectable",
+      "UnselectCheck _IsSelectable Appearance", "UnselectCheckButton _IsSelectable BackColor", "UnselectRadio _IsSelectable Appearance",
+      "UnselectRadioButton _IsSelectable ForeColor"}
+    Using ds As New Design.DesignSurface(GetType(Form))
+      Dim host As Design.IDesignerHost = DirectCast(ds.GetService(GetType(Design.IDesignerHost)), Design.IDesignerHost)
+      For Each c As String In cases
+        Dim names() As String = c.Split(" "c), t As Type = GetType(PLC).Assembly.GetType("CtrlLib." & names(0))
+        Dim comp As IComponent = host.CreateComponent(t)
+        Assert.Same(t, host.GetDesigner(comp).GetType().DeclaringType)
+        Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(comp)
+        Assert.NotNull(props("Location"))
+        For Each name As String In names.Skip(1)
+          Assert.True(props(name) Is Nothing, c & ": " & name)
         Next
-    End Sub
-
-    <Fact>
-    Public Sub L21_DrawInformation_editor_moves_all_items_in_the_moving_dialog()
-        Dim di As DrawInformation = DirectCast(Sample()("di"), DrawInformation)
-        Dim xs As String = Nothing, shown As String = Nothing
-        Dim res As DrawInformation = DirectCast(Edit(New DrawInformationEditor(), New DrawControl(), "_Data", di, shown,
-            H.Later(Sub(f)
-                        H.Press(f, "btnMove")
-                        H.Press(f, "btnOK")
-                    End Sub),
-            Sub(f)
-                Ui.Find(Of CheckBox)(f, "chkAll").Checked = True
-                Ui.Find(Of NumericUpDown)(f, "numInc").Value = 5
-                H.Press(f, "btnRight")
-                H.Press(f, "btnDown")
-                f.Close()
-            End Sub), DrawInformation)
-        Assert.Equal("35,15;205,205", String.Join(";", res.Items.Select(Function(i) i.X & "," & i.Y)))
-    End Sub
-
-    <Fact>
-    Public Sub L22_serializable_copies_convert_both_ways_and_survive_BinaryFormatter()
-        Dim s As Dictionary(Of String, Object) = Sample()
-        Dim pairs As New List(Of Tuple(Of Object, Func(Of Object, Object), Func(Of Object, Object))) From {
-            Tuple.Create(s("cmd"), CType(Function(o) Command2.Convert2(DirectCast(o, Command)), Func(Of Object, Object)), CType(Function(o) DirectCast(o, Command2).Convert(), Func(Of Object, Object))),
-            Tuple.Create(s("st"), CType(Function(o) Status2.Convert2(DirectCast(o, Status)), Func(Of Object, Object)), CType(Function(o) DirectCast(o, Status2).Convert(), Func(Of Object, Object))),
-            Tuple.Create(s("cs"), CType(Function(o) ColorStatus2.Convert2(DirectCast(o, ColorStatus)), Func(Of Object, Object)), CType(Function(o) DirectCast(o, ColorStatus2).Convert(), Func(Of Object, Object))),
-            Tuple.Create(s("ms"), CType(Function(o) MultiStatus2.Convert2(DirectCast(o, MultiStatus)), Func(Of Object, Object)), CType(Function(o) DirectCast(o, MultiStatus2).Convert(), Func(Of Object, Object))),
-            Tuple.Create(s("di"), CType(Function(o) DrawInformation2.Convert2(DirectCast(o, DrawInformation)), Func(Of Object, Object)), CType(Function(o) DirectCast(o, DrawInformation2).Convert(), Func(Of Object, Object)))}
-        Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
-        For Each p In pairs
-            Using ms As New IO.MemoryStream()
-                bf.Serialize(ms, p.Item2(p.Item1))
-                ms.Position = 0
-                Assert.Equal(H.Dump(p.Item1), H.Dump(p.Item3(bf.Deserialize(ms))))
-            End Using
-        Next
-    End Sub
-
-    <Fact>
-    Public Sub L25_design_host_designers_hide_the_properties_the_controls_drive()
-        Dim cases As New Dictionary(Of Type, String) From {
-            {GetType(DataLabel), "BackColor BorderStyle ForeColor TextAlign"}, {GetType(StatusLabel), "BackColor ForeColor Text TextAlign"},
-            {GetType(MultiLabel), "BackColor BorderStyle ForeColor"}, {GetType(NormalLabel), ""}, {GetType(PageButton), "Cursor"},
-            {GetType(CommandButton), "BackColor Cursor ForeColor Text"}, {GetType(AsciiText), "Cursor ReadOnly"},
-            {GetType(ItemLabel), "BorderStyle Text"}, {GetType(ColorButton), "BackColor ForeColor Text"},
-            {GetType(UnselectButton), "_IsSelectable"}, {GetType(UnselectCheck), "_IsSelectable Appearance"},
-            {GetType(UnselectCheckButton), "_IsSelectable BackColor"}, {GetType(UnselectRadio), "_IsSelectable Appearance"},
-            {GetType(UnselectRadioButton), "_IsSelectable ForeColor"}}
-        Using ds As New Design.DesignSurface(GetType(Form))
-            Dim host As Design.IDesignerHost = DirectCast(ds.GetService(GetType(Design.IDesignerHost)), Design.IDesignerHost)
-            For Each c In cases
-                Dim comp As IComponent = host.CreateComponent(c.Key)
-                Assert.Same(c.Key, host.GetDesigner(comp).GetType().DeclaringType)
-                Dim props As PropertyDescriptorCollection = TypeDescriptor.GetProperties(comp)
-                Assert.NotNull(props("Location"))
-                For Each name As String In c.Value.Split({" "c}, StringSplitOptions.RemoveEmptyEntries)
-                    Assert.True(props(name) Is Nothing, c.Key.Name & "." & name)
-                Next
-            Next
-        End Using
-    End Sub
+      Next
+    End Using
+  End Sub
 End Class
