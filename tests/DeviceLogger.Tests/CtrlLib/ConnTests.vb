@@ -65,9 +65,7 @@ Public Class ConnTests
         Dim r As DialogResult
         Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
           H.Later(Sub(f)
-                H.Press(f, "btnSetup3")
-                H.Press(f, "btnSave")
-                H.Press(f, "btnOK")
+                H.Press(f, "btnSetup3", "btnSave", "btnOK")
               End Sub),
           H.Later(Sub(f)
                 Ui.Find(Of TextBox)(f, "txtName").Text = "Line D"

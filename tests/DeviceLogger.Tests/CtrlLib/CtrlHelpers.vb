@@ -2,9 +2,11 @@
 Public Module H
   Public ReadOnly LeftClick As New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)
 
-  ''' <summary>Clicks a button as the mouse does; UnselectButton refuses PerformClick.</summary>
-  Public Sub Press(ByVal parent As Control, ByVal name As String)
-    Ui.CallPrivate(Ui.Find(Of Control)(parent, name), "OnClick", EventArgs.Empty)
+  ''' <summary>Clicks buttons in turn as the mouse does; UnselectButton refuses PerformClick.</summary>
+  Public Sub Press(ByVal parent As Control, ByVal ParamArray names() As String)
+    For Each name As String In names
+      Ui.CallPrivate(Ui.Find(Of Control)(parent, name), "OnClick", EventArgs.Empty)
+    Next
   End Sub
 
   ''' <summary>Clicks a control with the left button (OnMouseClick, then OnClick).</summary>

@@ -8,13 +8,10 @@ Public Class DialogTests
 
   <Fact>
   Public Sub L16_ItemLabel_picks_from_its_list_ColorButton_shows_its_state_Unselect_controls_take_no_focus()
-    Using f As New Form()
-      Dim il As New ItemLabel With {._Item = {"A", "B", "C"}, .Text = "A"}
-      Dim cb As New ColorButton()
-      cb._StateCondition.JudgeInfo.Add(New MatchInformation With {.Value = 1, .Text = "ON", .BackColor = Color.Lime})
-      cb._StateCondition.Use = True
-      f.Controls.AddRange({il, cb, New UnselectButton(), New UnselectCheck(), New UnselectCheckButton(), New UnselectRadio(), New UnselectRadioButton()})
-      f.Show()
+    Dim il As New ItemLabel With {._Item = {"A", "B", "C"}, .Text = "A"}, cb As New ColorButton()
+    cb._StateCondition.JudgeInfo.Add(New MatchInformation With {.Value = 1, .Text = "ON", .BackColor = Color.Lime})
+    cb._StateCondition.Use = True
+    Using f As Form = H.Show(il, cb, New UnselectButton(), New UnselectCheck(), New UnselectCheckButton(), New UnselectRadio(), New UnselectRadioButton())
       Assert.Equal(0, H.Dialogs(Sub() H.Click(il), Sub(d)
                                Ui.Find(Of ListBox)(d, "lstItem").SelectedIndex = 2
                                H.Press(d, "btnOK")
@@ -39,12 +36,9 @@ Public Class DialogTests
       Dim r As DialogResult, refused As Boolean
       Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
         Sub(d)
-          For Each b As String In {"btnClear", "btnNum1", "btnNum2", "btnSign", "btnOK"}
-            H.Press(d, b)
-          Next
+          H.Press(d, "btnClear", "btnNum1", "btnNum2", "btnSign", "btnOK")
           refused = d.Visible AndAlso Txt(d).Text = "-12" AndAlso Txt(d).BackColor = Color.Yellow
-          H.Press(d, "btnBack")
-          H.Press(d, "btnOK")
+          H.Press(d, "btnBack", "btnOK")
         End Sub))
       Assert.True(refused)
       Assert.Equal(DialogResult.OK, r)
@@ -68,8 +62,7 @@ Public Class DialogTests
     Using d As New frmInputValue("", 1.0F, -100.0F, 100.0F, 1, False)
       Txt(d).Text = "1.5"
       Txt(d).SelectionStart = 3
-      H.Press(d, "btnNumE")
-      H.Press(d, "btnNum1")
+      H.Press(d, "btnNumE", "btnNum1")
       Assert.Equal("1.5E1", Txt(d).Text)
       H.Press(d, "btnSign")
       Assert.Equal("1.5E-1", Txt(d).Text)
@@ -80,12 +73,9 @@ Public Class DialogTests
   <Fact>
   Public Sub L18_text_dialog_keys_shift_length_limit_and_Enter()
     Using d As New frmInputText("", "ab", 3, frmInputText.InputLimitType.Alphabet)
-      H.Press(d, "btnShiftL")
-      H.Press(d, "btnChar2")
+      H.Press(d, "btnShiftL", "btnChar2")
       Assert.Equal("C", Txt(d).Text)
-      For Each b As String In {"btnShiftL", "btnChar0", "btnChar1", "btnChar3"}
-        H.Press(d, b)
-      Next
+      H.Press(d, "btnShiftL", "btnChar0", "btnChar1", "btnChar3")
       Assert.Equal("Cab", Txt(d).Text)
       H.Press(d, "btnBackSpace")
       Assert.False(Ui.Find(Of Button)(d, "btnChar26").Enabled)
@@ -106,9 +96,7 @@ Public Class DialogTests
         Sub(d)
           Cursor.Position = Txt(d).PointToScreen(New Point(5, 5))
           Txt(d).Focus()
-          For Each b As String In {"btnChar0", "btnChar27", "btnEx2"}
-            H.Press(d, b)
-          Next
+          H.Press(d, "btnChar0", "btnChar27", "btnEx2")
         End Sub))
       Assert.Equal(DialogResult.OK, r)
       Assert.Equal("a1", dlg.ResultText)
@@ -126,9 +114,8 @@ Public Class DialogTests
       Assert.True(d.Color.IsSystemColor)
     End Using
     Dim old As EditStyle.ColorSelection = EditStyle.ColorSelType
-    Using f As New Form(), csc As New ColorStatusControl()
-      f.Controls.Add(csc)
-      f.Show()
+    Dim csc As New ColorStatusControl()
+    Using f As Form = H.Show(csc)
       Dim seen As New List(Of String)
       Try
         For Each sel As EditStyle.ColorSelection In {EditStyle.ColorSelection.Defined, EditStyle.ColorSelection.Normal}

@@ -16,30 +16,24 @@ Public Class DrawTests
 
   <Fact>
   Public Sub L15_shapes_and_robots_follow_the_device_values()
-    Using sim As New Mcsim(), f As New Form()
-      Assert.Equal(0, PLC.Open(0))
-      Dim shape As New ShapeData With {.X = 30, .Y = 30, .Width = 40, .Height = 40, .FillColor = Color.White}
-      shape.JudgeInfo.AddRange({Rule("D60", 1, Color.Red, "hot"), Rule("D60", 1, Color.Green, "never")})
-      shape.Text.TextType = DrawTextData.TxtType.FixDev
-      shape.Text.Text = "T="
-      shape.Text.Device = "D61"
-      Dim robot As New RobotData With {.T = 0}
-      robot.PositionInfo.Add(New RobotPosition With {.Device = "D62", .JudgeValue = 1, .T = 90, .R1 = 0.5F})
-      robot.IsWork11.Device = "M20" : robot.IsWork11.ValueType = ValueCompare.DataType.BIT
-      robot.IsWork11.JudgeValue = 1 : robot.IsWork11.Use = True
-      Dim dc As New DrawControl With {.Size = New Size(100, 100)}
-      dc._Data.Items.AddRange({shape, robot})
-      f.Controls.Add(dc)
-      f.Show()
-      Mcsim.Write("D61", 7)
-      H.Refresh(f)
+    Dim shape As New ShapeData With {.X = 30, .Y = 30, .Width = 40, .Height = 40, .FillColor = Color.White}
+    shape.JudgeInfo.AddRange({Rule("D60", 1, Color.Red, "hot"), Rule("D60", 1, Color.Green, "never")})
+    shape.Text.TextType = DrawTextData.TxtType.FixDev : shape.Text.Text = "T=" : shape.Text.Device = "D61"
+    Dim robot As New RobotData With {.T = 0}
+    robot.PositionInfo.Add(New RobotPosition With {.Device = "D62", .JudgeValue = 1, .T = 90, .R1 = 0.5F})
+    With robot.IsWork11
+      .Device = "M20" : .ValueType = ValueCompare.DataType.BIT : .JudgeValue = 1 : .Use = True
+    End With
+    Dim dc As New DrawControl With {.Size = New Size(100, 100)}
+    dc._Data.Items.AddRange({shape, robot})
+    Using sim As Mcsim = H.Sim(), f As Form = H.Show(dc)
+      H.Poll(f, "D61", 7)
       Assert.Equal("T=7", shape._MemText)
       Assert.Equal(Color.White.ToArgb(), Pixel(shape, 14, 14))
       Assert.Equal(0.0F, robot.__MemT)
       Assert.False(robot.__Mem11.fView)
       Mcsim.Write("D60", 1, 7, 1)
-      Mcsim.Write("M16", &H10)
-      H.Refresh(f)
+      H.Poll(f, "M16", &H10)
       Assert.Equal("hot", shape._MemText)
       Assert.Equal(Color.Red.ToArgb(), Pixel(shape, 14, 14))
       Assert.Equal(90.0F, robot.__MemT)
@@ -62,15 +56,12 @@ Public Class DrawTests
     Assert.Equal(-1, shape.CheckStatus())
     shape.ViewCondition.Use = True
     Assert.Equal(-1, shape.CheckStatus())
-    Using f As New Form()
-      Dim dc As New DrawControl()
-      dc._Data.Items.AddRange({New ShapeData(), New ShapeData()})
-      f.Controls.Add(dc)
-      f.Show()
-      DirectCast(dc._Data.Items(0), ShapeData).JudgeInfo.Add(Rule("D1", 0, Color.Red, ""))
+    Dim s1 As New ShapeData(), s2 As New ShapeData(), dc As New DrawControl()
+    dc._Data.Items.AddRange({s1, s2})
+    Using f As Form = H.Show(dc)
+      s1.JudgeInfo.Add(Rule("D1", 0, Color.Red, ""))
       Assert.Equal(1, dc._CheckDrawingData())
-      DirectCast(dc._Data.Items(1), ShapeData).ViewCondition.JudgeValue = 1
-      DirectCast(dc._Data.Items(1), ShapeData).ViewCondition.Use = True
+      s2.ViewCondition.JudgeValue = 1 : s2.ViewCondition.Use = True
       Assert.Equal(-1, dc._CheckDrawingData())
       Assert.Equal(0, dc._CheckDrawingData())
     End Using

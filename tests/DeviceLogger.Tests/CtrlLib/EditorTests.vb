@@ -116,14 +116,12 @@ Public Class EditorTests
     Dim shown As String = Nothing
     Dim res As DrawInformation = DirectCast(Edit(New DrawInformationEditor(), New DrawControl(), "_Data", di, shown,
       H.Later(Sub(f)
-            H.Press(f, "btnMove")
-            H.Press(f, "btnOK")
+            H.Press(f, "btnMove", "btnOK")
           End Sub),
       Sub(f)
         Ui.Find(Of CheckBox)(f, "chkAll").Checked = True
         Ui.Find(Of NumericUpDown)(f, "numInc").Value = 5
-        H.Press(f, "btnRight")
-        H.Press(f, "btnDown")
+        H.Press(f, "btnRight", "btnDown")
         f.Close()
       End Sub), DrawInformation)
     Assert.Equal("35,15;205,205", String.Join(";", res.Items.Select(Function(i) i.X & "," & i.Y)))
