@@ -49,13 +49,13 @@ Public Class EditorTests
   Private Shared Function Edit(ByVal ed As UITypeEditor, ByVal owner As Object, ByVal prop As String, ByVal value As Object, ByRef shown As String, ParamArray acts() As Action(Of Form)) As Object
     Dim host As New GridHost(owner, prop), res As Object = Nothing, name As String = Nothing
     Assert.Equal(UITypeEditorEditStyle.Modal, ed.GetEditStyle(host))
-    Dim first As Action(Of Form) = Sub(f)
-                     name = f.GetType().Name
-                     If acts.Length = 0 Then H.Press(f, "btnOK") Else acts(0)(f)
-                   End Sub
-    Dim rest As New List(Of Action(Of Form))(acts.Skip(1))
-    rest.Insert(0, first)
-    Assert.Equal(0, H.Dialogs(Sub() res = ed.EditValue(host, host, value), rest.ToArray()))
+    If acts.Length = 0 Then acts = {Sub(f) H.Press(f, "btnOK")}
+    Dim first As Action(Of Form) = acts(0)
+    acts(0) = Sub(f)
+                name = f.GetType().Name
+                first(f)
+              End Sub
+    Assert.Equal(0, H.Dialogs(Sub() res = ed.EditValue(host, host, value), acts))
     shown = name
     Return res
   End Function

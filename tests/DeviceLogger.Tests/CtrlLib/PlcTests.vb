@@ -1,49 +1,43 @@
 ''' <summary>L4 device reads and writes by address, L5 address parsing and offsets.</summary>
 Public Class PlcTests
+  ''' <summary>A device list with one device per line.</summary>
+  Private Shared Function L(ByVal devs As String) As String
+    Return devs.Replace(",", vbLf)
+  End Function
+
   <Fact>
   Public Sub L4_read_and_write_devices_by_address()
-    Using sim As New Mcsim()
-      Assert.Equal(0, PLC.Open(0))
+    Using sim As Mcsim = H.Sim()
       Mcsim.Write("D200", 1, -2, 3)
       Assert.Equal(New Short() {1, -2, 3}, Mcsim.Read("D200", 3))
-      Assert.Equal(0, PLC.SetBitDevice("M3"))
-      Assert.Equal(0, PLC.SetBitDevice("M17"))
-      Assert.Equal(0, PLC.ReverseBitDevice("M4"))
+      Assert.Equal({0, 0, 0}, {PLC.SetBitDevice("M3"), PLC.SetBitDevice("M17"), PLC.ReverseBitDevice("M4")})
       Assert.Equal(New Short() {&H18, 2}, Mcsim.Read("M0", 2))
-      Assert.Equal(0, PLC.ResetBitDevice("M3"))
-      Assert.Equal(0, PLC.ReverseBitDevice("M4"))
+      Assert.Equal({0, 0}, {PLC.ResetBitDevice("M3"), PLC.ReverseBitDevice("M4")})
       Assert.Equal(0S, Mcsim.Read("M0")(0))
       Dim d(1) As Short
-      Assert.Equal(0, PLC.ReadDeviceRandom("D202" & vbLf & "D200", 2, d))
+      Assert.Equal(0, PLC.ReadDeviceRandom(L("D202,D200"), 2, d))
       Assert.Equal(New Short() {3, 1}, d)
-      Assert.Equal(0, PLC.WriteDeviceRandom("D300" & vbLf & "D310", 2, New Short() {7, 8}))
-      Assert.Equal(0, PLC.WriteBitDeviceRandom("M1" & vbLf & "M5", 2, New Short() {1, 1}))
-      Assert.Equal(New Short() {7}, Mcsim.Read("D300"))
-      Assert.Equal(New Short() {8}, Mcsim.Read("D310"))
-      Assert.Equal(New Short() {&H22}, Mcsim.Read("M0"))
+      Assert.Equal(0, PLC.WriteDeviceRandom(L("D300,D310"), 2, New Short() {7, 8}))
+      Assert.Equal(0, PLC.WriteBitDeviceRandom(L("M1,M5"), 2, New Short() {1, 1}))
+      Assert.Equal({7S, 8S, &H22S}, {Mcsim.Read("D300")(0), Mcsim.Read("D310")(0), Mcsim.Read("M0")(0)})
     End Using
   End Sub
 
   <Fact>
   Public Sub L4_argument_and_line_checks_refuse_before_sending()
-    Dim errs As Integer = 0
+    Const BAD As Integer = PLC.RET_INVALID_ARGUMENT, SHUT As Integer = PLC.RET_NOT_OPENED
+    Dim errs As Integer = 0, d(1) As Short
     Dim h As PLC.ErrorOccurredEventHandler = Sub(s, e) errs += 1
     AddHandler PLC.ErrorOccurred, h
     Try
       Using sim As New Mcsim()
-        Dim d(1) As Short
-        Assert.Equal(PLC.RET_NOT_OPENED, PLC.ReadDeviceBlock("D0", 1, d))
+        Assert.Equal(SHUT, PLC.ReadDeviceBlock("D0", 1, d))
         Assert.Equal(0, PLC.Open(0))
-        Assert.Equal(PLC.RET_INVALID_ARGUMENT, PLC.ReadDeviceBlock("Q0", 1, d))
-        Assert.Equal(PLC.RET_INVALID_ARGUMENT, PLC.WriteDeviceBlock("D0|8", 1, d))
-        Assert.Equal(PLC.RET_NOT_OPENED, PLC.ReadDeviceBlock("D0|1", 1, d))
-        Assert.Equal(PLC.RET_INVALID_ARGUMENT, PLC.SetBitDevice("TN0"))
-        Assert.Equal(PLC.RET_INVALID_ARGUMENT, PLC.ReadDeviceRandom("D0" & vbLf & vbLf & "D1", 3, d))
-        Assert.Equal(0, PLC.ReadDeviceRandom("D0" & vbLf & vbLf & "D1", 2, d))
-        Assert.Equal(PLC.RET_INVALID_ARGUMENT, PLC.ReadDeviceRandom("D0", 0, d))
-        Assert.Equal(PLC.RET_INVALID_ARGUMENT, PLC.WriteDeviceRandom("D0" & vbLf & "D1|0" & vbLf & "D2|2", 3, d))
-        Assert.Equal(PLC.RET_INVALID_ARGUMENT, PLC.WriteBitDeviceRandom("M0" & vbLf & "TN1", 2, d))
-        Assert.Equal(PLC.RET_NOT_OPENED, PLC.WriteDeviceRandom("D0|3" & vbLf & "Q", 2, d))
+        Assert.Equal({BAD, BAD, SHUT, BAD, BAD, 0, BAD, BAD, BAD, SHUT},
+                     {PLC.ReadDeviceBlock("Q0", 1, d), PLC.WriteDeviceBlock("D0|8", 1, d), PLC.ReadDeviceBlock("D0|1", 1, d),
+                      PLC.SetBitDevice("TN0"), PLC.ReadDeviceRandom(L("D0,,D1"), 3, d), PLC.ReadDeviceRandom(L("D0,,D1"), 2, d),
+                      PLC.ReadDeviceRandom("D0", 0, d), PLC.WriteDeviceRandom(L("D0,D1|0,D2|2"), 3, d),
+                      PLC.WriteBitDeviceRandom(L("M0,TN1"), 2, d), PLC.WriteDeviceRandom(L("D0|3,Q"), 2, d)})
         Assert.Equal(0, errs)
       End Using
     Finally
