@@ -64,10 +64,10 @@ Public Class ConnTests
       Using dlg As New frmSetupPLC(ini)
         Dim r As DialogResult
         Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
-          H.Later(Sub(f)
+          Sub(f)
                 H.Press(f, "btnSetup3", "btnSave", "btnOK")
-              End Sub),
-          H.Later(Sub(f)
+              End Sub,
+          Sub(f)
                 Ui.Find(Of TextBox)(f, "txtName").Text = "Line D"
                 H.Click(Ui.Find(Of Label)(f, "lblVender"))
                 H.Click(Ui.Find(Of ItemLabel)(f, "lblProtocol"))
@@ -77,7 +77,7 @@ Public Class ConnTests
                 Ui.Find(Of Serial)(f, "ucSerial")._COMPort = 4
                 Ui.Find(Of Serial)(f, "ucSerial")._Ctrl._BaudRate = 19200
                 H.Press(f, "btnOK")
-              End Sub),
+              End Sub,
           Sub(f)
             Ui.Find(Of RadioButton)(f, "rdoPLC2").Checked = True
             H.Press(f, "btnOK")

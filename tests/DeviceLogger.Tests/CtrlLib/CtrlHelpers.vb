@@ -5,7 +5,7 @@ Public Module H
   ''' <summary>Clicks buttons in turn as the mouse does; UnselectButton refuses PerformClick.</summary>
   Public Sub Press(ByVal parent As Control, ByVal ParamArray names() As String)
     For Each name As String In names
-      Ui.CallPrivate(Ui.Find(Of Control)(parent, name), "OnClick", EventArgs.Empty)
+      Ui.Click(parent, name)
     Next
   End Sub
 
@@ -35,14 +35,6 @@ Public Module H
             End Sub)
     Next
     Return Ui.OnDialogs(body, wrapped.ToArray()) + stuck
-  End Function
-
-  ''' <summary>
-  ''' An act that runs after the dialog's timer tick returns, so the dialogs it opens in turn
-  ''' are handled too (a timer does not tick again while its own handler waits in a dialog).
-  ''' </summary>
-  Public Function Later(ByVal act As Action(Of Form)) As Action(Of Form)
-    Return Sub(f) f.BeginInvoke(Sub() act(f))
   End Function
 
   ''' <summary>Types a value into frmInputValue and confirms it.</summary>

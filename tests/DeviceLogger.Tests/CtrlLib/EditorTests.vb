@@ -115,9 +115,9 @@ Public Class EditorTests
     Dim di As DrawInformation = DirectCast(Sample()("di"), DrawInformation)
     Dim shown As String = Nothing
     Dim res As DrawInformation = DirectCast(Edit(New DrawInformationEditor(), New DrawControl(), "_Data", di, shown,
-      H.Later(Sub(f)
+      Sub(f)
             H.Press(f, "btnMove", "btnOK")
-          End Sub),
+          End Sub,
       Sub(f)
         Ui.Find(Of CheckBox)(f, "chkAll").Checked = True
         Ui.Find(Of NumericUpDown)(f, "numInc").Value = 5
