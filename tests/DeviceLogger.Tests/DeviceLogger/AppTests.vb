@@ -339,13 +339,36 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL15_communication_test_is_refused_without_a_registered_licence()
+    Public Sub DL15_communication_test_is_refused_without_a_registered_licence_and_runs_behind_it()
         Dim frm As frmMain = Start()
-        Apply(frm, Info(100, Item("D00100", DeviceInformation.DataType.INT16)))
+        Apply(frm, Info(100, Item("D00100", DeviceInformation.DataType.INT16), Item("D00101", DeviceInformation.DataType.INT16), Item("M00010", DeviceInformation.DataType.BIT)))
         Dim opened As Boolean = False
         Ui.OnDialogs(Sub() frm.mnuEdit4.PerformClick(), Sub(f) opened = True)
         Assert.False(opened)
         Assert.False(AppRegistry.CheckCode(1, True))
+
+        ' Behind the check: the dialog as frmMain makes it, 開始 reads 3 times against the PLC.
+        Dim dlg As New frmTestComm(LogInfo(frm))
+        dlg.Show(frm)
+        Assert.Equal(3, CInt(dlg.lblDevNum._Data.Value))
+        Assert.Equal(3, CInt(dlg.lblReadNum._Data.Value))
+        Ui.Click(dlg, "btnStart")
+        Assert.True(Ui.Pump(Function() dlg.btnStart.Enabled))
+        Dim rows As Func(Of String()) = Function() dlg.dgvTest.Rows.Cast(Of DataGridViewRow)().Select(Function(r) CStr(r.Cells(0).Value)).ToArray()
+        Assert.Equal({"平均", "1回目", "2回目", "3回目"}, rows())
+        Assert.False(PLC.IsOpen(0))
+
+        ' With no PLC listening, 開始 tells the line failed, adds no rows and stays enabled.
+        _Sim.Kill()
+        Dim msg As String = Nothing
+        Assert.Equal(0, Ui.OnDialogs(Sub() Ui.Click(dlg, "btnStart"),
+                                     Sub(f)
+                                         msg = Ui.MessageText(f)
+                                         f.DialogResult = DialogResult.OK
+                                     End Sub))
+        Assert.Equal("回線の接続に失敗しました。(No.1)", msg)
+        Assert.Equal(4, rows().Length)
+        Assert.True(dlg.btnStart.Enabled)
     End Sub
 
     <Fact>
