@@ -220,7 +220,7 @@ Public Class CompareColorInfo2
 
 			Select Case _ValueType
 				Case ValueCompare.DataType.BIT
-					If _Value = 0 Then ret.Append("Off, ") Else ret.Append("On, ")
+					If _JudgeValue = 0 Then ret.Append("Off, ") Else ret.Append("On, ")
 				Case ValueCompare.DataType.INT16, _
 				 ValueCompare.DataType.UINT16, _
 				 ValueCompare.DataType.INT32
@@ -416,7 +416,7 @@ Public Class CompareDrawInfo2
 
 	<Description("一致判断時の文字色を示します。")> _
 	<Category("ステータス判定")> _
-	<DefaultValue(GetType(Color), "Black")> _
+	<DefaultValue(GetType(Color), "ControlText")> _
 	Public Property ForeColor() As Color
 		Get
 			Return _Fore
@@ -586,7 +586,7 @@ Public Class CompareDrawInfo2
 
 			Select Case _ValueType
 				Case ValueCompare.DataType.BIT
-					If _Value = 0 Then ret.Append("Off, ") Else ret.Append("On, ")
+					If _JudgeValue = 0 Then ret.Append("Off, ") Else ret.Append("On, ")
 				Case ValueCompare.DataType.INT16, _
 				 ValueCompare.DataType.UINT16, _
 				 ValueCompare.DataType.INT32
@@ -905,7 +905,7 @@ Public Class CompareInformation2
 
 			Select Case _ValueType
 				Case ValueCompare.DataType.BIT
-					If _Value = 0 Then ret.Append("Off, ") Else ret.Append("On, ")
+					If _JudgeValue = 0 Then ret.Append("Off, ") Else ret.Append("On, ")
 				Case ValueCompare.DataType.INT16, _
 				 ValueCompare.DataType.UINT16, _
 				 ValueCompare.DataType.INT32
