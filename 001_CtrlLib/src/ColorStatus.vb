@@ -190,6 +190,7 @@ Public Class ColorStatus
         Dim fChange As Boolean = False
         '
         '判定
+        If _Info IsNot Nothing Then
         For Each itm As CompareColorInfo In _Info
             If itm.Use Then
                 If itm.Compare() Then
@@ -201,6 +202,7 @@ Public Class ColorStatus
                 End If
             End If
         Next
+        End If
         '
         '設定
         If Not _ArgInfo.BackColor.Equals(BackColor) Then
@@ -303,6 +305,7 @@ Public Class ColorStatus
     '
     Public Sub CoptyTo(ByVal dest As ColorStatus)
         With dest
+            ._Info.Clear()
             For i As Integer = 0 To _Info.Count - 1
                 ._Info.Add(CType(_Info(i).Clone, CompareColorInfo))
             Next
