@@ -575,7 +575,7 @@ Public Class CompareColorInfo
             '対象値
             Select Case _ValueType
                 Case ValueCompare.DataType.BIT
-                    If _Value = 0 Then
+                    If _JudgeValue = 0 Then
                         txt.Append("Off, ")
                     Else
                         txt.Append("On, ")
@@ -961,7 +961,7 @@ Public Class CompareDrawInfo
             '対象値
             Select Case _ValueType
                 Case ValueCompare.DataType.BIT
-                    If _Value = 0 Then
+                    If _JudgeValue = 0 Then
                         txt.Append("Off, ")
                     Else
                         txt.Append("On, ")
