@@ -79,6 +79,7 @@ Public Class CompareColorInfoControl
             Return _Info
         End Get
         Set(ByVal value As List(Of CompareColorInfo))
+            If value Is _Info Then value = New List(Of CompareColorInfo)(value)
             ' 内容をクリア
             _Info.Clear()
             ' 内容をコピー
@@ -522,6 +523,9 @@ Public Class CompareColorInfoControl
                 If Not _MatchDic.TryGetValue(lblMatch.Text, dictype2) Then
                     Return False
                 End If
+            End If
+            If .Use <> chkUse.Checked Then
+                Return False
             End If
             ' デバイスが異なる
             If .Device <> PLCDev.RebuildDevice(txtDevice.Text, 0) Then

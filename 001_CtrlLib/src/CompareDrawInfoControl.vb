@@ -77,6 +77,7 @@ Public Class CompareDrawInfoControl
             ' The list object itself is kept. Callers holding the reference from the getter see
             ' the new contents, and the rule objects are shared with the given list, not cloned.
             ' Passing Nothing just clears it.
+            If value Is Me._Info Then value = New List(Of CompareDrawInfo)(value)
             Me._Info.Clear()
             If value IsNot Nothing Then
                 Me._Info.AddRange(value.ToArray)
@@ -570,6 +571,9 @@ Public Class CompareDrawInfoControl
             End If
         End If
 
+        If ci.Use <> Me.chkUse.Checked Then
+            Return False
+        End If
         If ci.Device <> PLCDev.RebuildDevice(Me.txtDevice.Text, 0) Then
             Return False
         End If
