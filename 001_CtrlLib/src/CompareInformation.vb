@@ -284,7 +284,7 @@ Public Class CompareInformation
 			End Select
 			Select Case _ValueType
 				Case ValueCompare.DataType.BIT
-					If _Value = 0 Then
+					If _JudgeValue = 0 Then
 						Str.Append("Off, ")
 					Else
 						Str.Append("On, ")
