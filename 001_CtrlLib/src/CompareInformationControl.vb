@@ -67,8 +67,8 @@ Public Class CompareInformationControl
             Return _Info
         End Get
         Set(ByVal value As List(Of CompareInformation))
-            ' The getter returns this same list, so the value must not be that list. Clear runs
-            ' first and would empty it before AddRange copies anything.
+            ' The getter returns this same list, so that list is copied before Clear empties it.
+            If value Is _Info Then value = New List(Of CompareInformation)(value)
             _Info.Clear()
 
             If value IsNot Nothing Then
@@ -236,8 +236,8 @@ Public Class CompareInformationControl
         '選択中データと設定値が異なれば、比較される単一データが現在のコントロールの入力内容と異なるため
         '入力値チェックすると現在のコントロールの入力内容に対してチェックが行われてしまう。
         If _Info.Count > 0 AndAlso IsSameItem() = False Then
-            If IsItemOK() Then
-                UpdateItem()
+            If IsItemOK(fNoDeviceOK) Then
+                UpdateItem(fNoDeviceOK)
             End If
             Return False
         End If
@@ -368,12 +368,12 @@ Public Class CompareInformationControl
 
 
     'データを更新
-    Private Sub UpdateItem()
+    Private Sub UpdateItem(Optional ByVal fNoDeviceOK As Boolean = False)
         'データ変更時
         Dim idx As Integer = lstInfo.SelectedIndex
 
         If idx < 0 Then Exit Sub
-        If IsItemOK() = False Then Exit Sub
+        If IsItemOK(fNoDeviceOK) = False Then Exit Sub
 
         With _Info(idx)
             .Use = chkUse.Checked
@@ -567,6 +567,7 @@ Public Class CompareInformationControl
 
             ' The stored device has already been normalised by IsItemOK, so the typed text is
             ' normalised the same way before comparing.
+            If .Use <> chkUse.Checked Then Return False
             If .Device <> PLCDev.RebuildDevice(txtDevice.Text, 0) Then Return False
             If .ValueType <> CType(typ, ValueCompare.DataType) Then Return False
             If .JudgeType <> CType(mtch, ValueCompare.Matching) Then Return False
