@@ -1140,16 +1140,16 @@ ScanEnd:
     End Function
     Public Shared Function BCD2BIN(ByVal bcd As Long, ByRef bin As Long) As Boolean
         Dim digit As Integer
-        Dim conv_res As Double
+        Dim conv_res As Decimal
         Dim i As Integer
 
-        conv_res = 0.0
+        conv_res = 0D
 
         ' A Long holds sixteen BCD digits, so all sixteen nibbles must be 0-9.
         For i = 0 To 16 - 1
             digit = CInt(bcd And 15) '&H000f
             If IsBCDDigit(digit) Then
-                conv_res = conv_res + (10.0 ^ i) * digit
+                conv_res = conv_res + CDec(10.0 ^ i) * digit
             Else
                 Return False
             End If
@@ -1168,15 +1168,15 @@ ScanEnd:
     End Function
     Public Shared Function BCD2BIN(ByVal bcd As ULong, ByRef bin As ULong) As Boolean
         Dim digit As Integer
-        Dim conv_res As Double
+        Dim conv_res As Decimal
         Dim i As Integer
 
-        conv_res = 0.0
+        conv_res = 0D
 
         For i = 0 To 16 - 1
             digit = CInt(bcd And 15UL) '&H000f
             If IsBCDDigit(digit) Then
-                conv_res = conv_res + (10.0 ^ i) * digit
+                conv_res = conv_res + CDec(10.0 ^ i) * digit
             Else
                 Return False
             End If
