@@ -594,7 +594,7 @@ Public Class ShapeData2
       dest._Y = .Y
       dest._Width = .Width
       dest._Height = .Height
-      dest._Text = .Text
+      dest._Text = CType(.Text.Clone, DrawTextData)
       dest._ForeColor = .ForeColor
       dest._TextAlign = .TextAlign
       dest._XAdjust = .XAdjust
