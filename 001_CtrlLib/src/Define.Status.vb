@@ -148,9 +148,11 @@ Public Class Status2
       ._fUse = Me._fUse
       ._Device = Me._Device
       ._ValueType = Me._ValueType
-      For i As Integer = 0 To Me._Info.Count - 1
-        ._Info.Add(CType(Me._Info(i).Clone, MatchInformation2))
-      Next
+      If Me._Info IsNot Nothing Then
+        For i As Integer = 0 To Me._Info.Count - 1
+          ._Info.Add(CType(Me._Info(i).Clone, MatchInformation2))
+        Next
+      End If
       ._Value = Me._Value
       ._Back = Me._Back
       ._Fore = Me._Fore
@@ -176,9 +178,11 @@ Public Class Status2
       Else
         ._Info.Clear()
       End If
-      For i As Integer = 0 To Me._Info.Count - 1
-        ._Info.Add(CType(Me._Info(i).Clone, MatchInformation2))
-      Next
+      If Me._Info IsNot Nothing Then
+        For i As Integer = 0 To Me._Info.Count - 1
+          ._Info.Add(CType(Me._Info(i).Clone, MatchInformation2))
+        Next
+      End If
       ._Value = Me._Value
       ._Back = Me._Back
       ._Fore = Me._Fore
