@@ -1361,7 +1361,7 @@ Public Class DevData
                     dlgIVal = New frmInputValue(dlgTtl, val0, _
                             CShort(Me._Min), CShort(Me._Max), frmInputValue.LimitType.None)
                     If dlgIVal.ShowDialog(owner) = DialogResult.OK Then
-                        WriteData(0) = (val1 And (dlgIVal.ResultToINT16 And 255))
+                        WriteData(0) = ((val1 << 8) Or (dlgIVal.ResultToINT16 And 255))
                         fExec = True
                     End If
 
@@ -1374,7 +1374,7 @@ Public Class DevData
                     dlgIVal = New frmInputValue(dlgTtl, val1, _
                             CShort(Me._Min), CShort(Me._Max), frmInputValue.LimitType.None)
                     If dlgIVal.ShowDialog(owner) = DialogResult.OK Then
-                        WriteData(0) = ((dlgIVal.ResultToINT16 << 8) And 255) Or val0
+                        WriteData(0) = (CShort(dlgIVal.ResultToINT16 And 255) << 8) Or val0
                         fExec = True
                     End If
 

@@ -33,7 +33,7 @@ Public Class LabelTests
 
   <Fact>
   Public Sub L8_scaled_entry_is_written_raw_and_a_field_without_device_keeps_the_value_locally()
-    Dim scaled As New DataLabel(), local As New DataLabel(), locked As New DataLabel()
+    Dim scaled As New DataLabel(), local As New DataLabel(), locked As New DataLabel(), lo As New DataLabel(), hi As New DataLabel()
     With scaled._Data
       .Device = "D7" : .IsSettable = True : .DataType = DevData.DatType.INT16CAL : .Maximum = 100
       .CalculationType = DevData.CalcType.Val_A : .CalculationSign1 = DevData.CalcSign.Multiplication : .CalculationValueA = 0.1
@@ -41,12 +41,17 @@ Public Class LabelTests
     local._Data.IsSettable = True
     locked._Data.Device = "D8" : locked._Data.IsSettable = True
     locked._ActCondition.Use = True : locked._ActCondition.JudgeValue = 1
-    Using sim As Mcsim = H.Sim(), f As Form = H.Show(scaled, local, locked)
+    lo._Data.Device = "D20" : lo._Data.IsSettable = True : lo._Data.DataType = DevData.DatType.UINT16LB : lo._Data.Maximum = 255
+    hi._Data.Device = "D21" : hi._Data.IsSettable = True : hi._Data.DataType = DevData.DatType.UINT16HB : hi._Data.Maximum = 255
+    Using sim As Mcsim = H.Sim(), f As Form = H.Show(scaled, local, locked, lo, hi)
+      H.Poll(f, "D20", &H12AB, &H12AB)
       Assert.Equal(0, H.Dialogs(Sub()
-                     H.Click(scaled) : H.Click(local) : H.Click(locked)
-                   End Sub, H.EnterValue("12.5"), H.EnterValue("7")))
+                     H.Click(scaled) : H.Click(local) : H.Click(locked) : H.Click(lo) : H.Click(hi)
+                   End Sub, H.EnterValue("12.5"), H.EnterValue("7"), H.EnterValue("205"), H.EnterValue("52")))
       Assert.Equal(New Short() {125, 0, 0}, Mcsim.Read("D7", 3))
       Assert.Equal("7", local.Text)
+      ' A byte entry replaces only its own byte of the word.
+      Assert.Equal(New Short() {&H12CD, &H34AB}, Mcsim.Read("D20", 2))
     End Using
   End Sub
 
