@@ -209,6 +209,7 @@ Public Class DrawControl
 
     ' コントロールを再描画
     Protected Overrides Sub OnPaint(ByVal e As System.Windows.Forms.PaintEventArgs)
+        MyBase.OnPaint(e)
         ' 図形の再描画
         Call _DrawAllData()
 
@@ -289,6 +290,7 @@ Public Class DrawControl
                     If .Items(int).ViewCondition.Compare() Then .Items(int).Draw(g)
                 Next
             End With
+            g.Dispose()
         End If
     End Sub
     ' 一部図形を再描画する
@@ -313,6 +315,7 @@ Public Class DrawControl
                     If .Items(int).ViewCondition.Compare() Then .Items(int).Draw(g)
                 Next
             End With
+            g.Dispose()
         End If
     End Sub
 End Class
