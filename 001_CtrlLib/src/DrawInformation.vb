@@ -1206,6 +1206,7 @@ Public Class MultiStatus
     ''' <param name="dest">コピー先オブジェクト [ in/out ]</param>
     Public Sub CoptyTo(ByVal dest As MultiStatus)
         With dest
+            ._Info.Clear()
             For n As Integer = 0 To Me._Info.Count - 1
                 ._Info.Add(DirectCast(Me._Info(n).Clone(), CompareInformation))
             Next
