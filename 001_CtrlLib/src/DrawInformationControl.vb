@@ -100,11 +100,13 @@ Public Class DrawInformationControl
             Return di
         End Get
         Set(ByVal value As DrawInformation)
+            Dim items() As IDrawItem = Nothing
+            If value IsNot Nothing Then items = value.Items.ToArray
             _Info.Clear()
             If value IsNot Nothing Then
                 ' A null value just clears the list. Selecting entry 0 loads it into the edit
                 ' fields; with no items the selection stays cleared.
-                _Info.AddRange(value.Items.ToArray)
+                _Info.AddRange(items)
             End If
             ViewToListBox(_Info)
             If _Info.Count > 0 Then
@@ -961,6 +963,7 @@ Public Class DrawInformationControl
             fm.Text = "選択図形 枠線色の選択"
             If fm.ShowDialog(Me) = DialogResult.OK Then
                 lblSelColor.BackColor = fm.Color
+                __SelColor = lblSelColor.BackColor
                 pnlPreview.Invalidate()
             End If
             fm.Dispose()
@@ -970,6 +973,7 @@ Public Class DrawInformationControl
             cdlg.Color = lblSelColor.BackColor
             If cdlg.ShowDialog(Me) = DialogResult.OK Then
                 lblSelColor.BackColor = cdlg.Color
+                __SelColor = lblSelColor.BackColor
                 pnlPreview.Invalidate()
             End If
             cdlg = Nothing
