@@ -233,9 +233,9 @@ Public Class DrawTextDataControl
         cmbTextType.Visible = fFocus
         lblTextType.Visible = Not fFocus
         If fFocus = True Then
-            txtText.Width = 152
-        Else
             txtText.Width = 172
+        Else
+            txtText.Width = 152
         End If
         btnText._IsSelectable = fFocus
         btnText.Visible = Not fFocus
