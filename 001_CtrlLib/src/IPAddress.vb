@@ -99,10 +99,13 @@ Public Class IPAddress
                 Dim arr As String() = value.Split(".".ToCharArray())
                 Dim cnt As Integer
                 Dim iPart As Integer
+                Dim parts(_IP.Length - 1) As Integer
                 For cnt = 0 To _IP.Length - 1
-                    ' A missing or non-numeric part throws and ends the loop, leaving earlier
-                    ' octets already changed: "10.0" updates only the first two.
-                    iPart = Integer.Parse(arr(cnt))
+                    ' A missing or non-numeric part throws before any octet is changed.
+                    parts(cnt) = Integer.Parse(arr(cnt))
+                Next
+                For cnt = 0 To _IP.Length - 1
+                    iPart = parts(cnt)
                     If (0 <= iPart) AndAlso (iPart <= 255) Then
                         _IP(cnt)._Data.Value = iPart
                     End If

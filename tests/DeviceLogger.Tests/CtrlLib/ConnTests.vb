@@ -123,7 +123,7 @@ Public Class ConnTests
       H.Press(f, "btnOK")
       Assert.Equal(DialogResult.OK, f.DialogResult)
     End Using
-    Assert.Equal({"10.0.0.9", "4464", "500", "True"}, {d.IPAddress, d.Port.ToString(), d.Timeout.ToString(), d.IsUDP.ToString()})
+    Assert.Equal({"192.168.0.9", "4464", "500", "True"}, {d.IPAddress, d.Port.ToString(), d.Timeout.ToString(), d.IsUDP.ToString()})
     Using ss As New SerialSetup With {._BaudRate = 19200, ._DataLength = 7, ._StopBit = 1, ._ParityBit = 2}
       Assert.Equal("19200,7,1.5,E", ss._SettingString)
     End Using
