@@ -116,7 +116,7 @@ Public Class MultiStatusControl
     ''' accepted.
     ''' </summary>
     Public Function IsInputOK(Optional ByVal fNoDeviceOK As Boolean = False) As Boolean
-        If Me.ucInfo.IsInputOK(False) = False Then
+        If Me.ucInfo.IsInputOK(fNoDeviceOK) = False Then
             Return False
         End If
 
