@@ -1999,7 +1999,7 @@ Public Class PLCDev
             Case Else
                 Return ""
         End Select
-        If Cnn <> PLC.DefaultConnection Then
+        If res <> "" AndAlso Cnn <> PLC.DefaultConnection Then
             res += CONN_SEPARATOR & Cnn.ToString()
         End If
         Return res
