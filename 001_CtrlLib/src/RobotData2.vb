@@ -1031,10 +1031,10 @@ Public Class RobotData2
             If .__Mem22 Is Nothing Then .__Mem22 = New RobotData.WorkInfoMemory
 
             rd.__MemView = .__MemView
-            rd.__Mem11.CopyTo(.__Mem11)
-            rd.__Mem12.CopyTo(.__Mem12)
-            rd.__Mem21.CopyTo(.__Mem21)
-            rd.__Mem22.CopyTo(.__Mem22)
+            .__Mem11.CopyTo(rd.__Mem11)
+            .__Mem12.CopyTo(rd.__Mem12)
+            .__Mem21.CopyTo(rd.__Mem21)
+            .__Mem22.CopyTo(rd.__Mem22)
         End With
         Return rd
     End Function
