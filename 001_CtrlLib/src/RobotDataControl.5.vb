@@ -263,7 +263,9 @@ Partial Public Class RobotDataControl
       If wid < 0 Then _PrevRobot.X = sz.Width \ 2
       If hgt < 0 Then _PrevRobot.Y = sz.Height \ 2
 
-      .Draw(Me.pnlPreview.CreateGraphics)
+      Using g As Graphics = Me.pnlPreview.CreateGraphics
+        .Draw(g)
+      End Using
     End With
   End Sub
 

@@ -647,7 +647,10 @@ Public Class ShapeDataControl
             ' moves; the control's X/Y are left as entered. For example, with panel width 472,
             ' sz.Width 40 and X 460, locX 480 > 471, so X becomes 471 - 20 = 451. With X 5, 5 - 20
             ' < 0, so X becomes 20.
-            Dim sz As Size = .GetSizeWithText(Me.pnlPreview.CreateGraphics)
+            Dim sz As Size
+            Using g As Graphics = Me.pnlPreview.CreateGraphics
+                sz = .GetSizeWithText(g)
+            End Using
             Dim locX As Integer = .X + sz.Width \ 2
             Dim locY As Integer = .Y + sz.Height \ 2
             If locX > Me.pnlPreview.Width - 1 Then
@@ -665,7 +668,9 @@ Public Class ShapeDataControl
                 .Y = sz.Height \ 2
             End If
 
-            .Draw(Me.pnlPreview.CreateGraphics)
+            Using g As Graphics = Me.pnlPreview.CreateGraphics
+                .Draw(g)
+            End Using
 
         End With
 
