@@ -361,7 +361,7 @@ Imports System.ComponentModel
             End Select
             Select Case _ValueType
                 Case ValueCompare.DataType.BIT
-                    If _Value = 0 Then
+                    If _JudgeValue = 0 Then
                         sb.Append("Off, ")
                     Else
                         sb.Append("On, ")

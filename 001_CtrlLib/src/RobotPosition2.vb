@@ -362,7 +362,7 @@ Public Class RobotPosition2
 			Select Case _ValueType
 				' BIT shows the current Value as On/Off, while the other types show JudgeValue.
 				Case ValueCompare.DataType.BIT
-					If _Value = 0 Then
+					If _JudgeValue = 0 Then
 						buf.Append("Off, ")
 					Else
 						buf.Append("On, ")
