@@ -52,6 +52,7 @@ Public Class RobotPositionControl
             ' The setter copies entries into the existing list instead of keeping the passed one,
             ' so the getter always returns the same instance. Nothing gives an empty list.
             ' Changing the returned list directly does not refresh the list box.
+            If value Is _Info Then value = New List(Of RobotPosition)(value)
             _Info.Clear()
             If value IsNot Nothing Then _Info.AddRange(value.ToArray)
             ViewToListBox(_Info)
@@ -129,7 +130,7 @@ Public Class RobotPositionControl
                     Dim val As Single = DataConvert.DoubleWord2Single(.JudgeValue)
                     str.Append(val.ToString)
             End Select
-            str.Append(", " + .R1.ToString("F3") + "/" + .R2.ToString("") + "/" + .T.ToString("F1"))
+            str.Append(", " + .R1.ToString("F3") + "/" + .R2.ToString("F3") + "/" + .T.ToString("F1"))
         End With
         Return str.ToString
     End Function
@@ -219,8 +220,8 @@ Public Class RobotPositionControl
         If _Info.Count > 0 Then
             Dim fIgnore As Boolean = IsSameItem()
             If Not fIgnore Then
-                If IsItemOK() Then
-                    UpdateItem()
+                If IsItemOK(fNoDeviceOK) Then
+                    UpdateItem(fNoDeviceOK)
                 End If
                 Return False
             End If
@@ -339,13 +340,13 @@ Public Class RobotPositionControl
     End Function
 
     ' 対象のコマンドにパラメータを設定
-    Private Sub UpdateItem()
+    Private Sub UpdateItem(Optional ByVal fNoDeviceOK As Boolean = False)
 
         Dim idx As Integer = lstInfo.SelectedIndex
         If idx < 0 Then
             Return
         End If
-        If Not IsItemOK() Then
+        If Not IsItemOK(fNoDeviceOK) Then
             Return
         End If
         With _Info(idx)
@@ -500,6 +501,9 @@ Public Class RobotPositionControl
                 If Not _MatchDic.TryGetValue(lblMatch.Text, mode) Then
                     Return False
                 End If
+            End If
+            If .Use <> chkUse.Checked Then
+                Return False
             End If
             If .Device <> PLCDev.RebuildDevice(txtDevice.Text, 0) Then
                 Return False
