@@ -233,6 +233,7 @@ Public Class SetupCommData
         Dim Value As String
         Dim ia As New IniFileAccess(path)
         Dim lines() As String = ia.GetValueSection(INI_SECTION & cn.ToString)
+        If lines Is Nothing Then Exit Sub
         For Each line As String In lines
             ' A position greater than 0 means there must be a non-empty key before the "=". Lines
             ' with no "=" or a leading "=" are skipped.
@@ -280,7 +281,11 @@ Public Class SetupCommData
                         Case INI_KEY_MC_SUM
                             If tmp <> 0 Then Me.NoSumCheckFlag = True Else Me.NoSumCheckFlag = False
 
+                        Case INI_KEY_FINS_GCT : Me.GCT = tmp
                         Case INI_KEY_FINS_DNA : Me.DNA = tmp
+                        Case INI_KEY_FINS_SNA : Me.SNA = tmp
+                        Case INI_KEY_FINS_SA1 : Me.SA1 = tmp
+                        Case INI_KEY_FINS_SA2 : Me.SA2 = tmp
                         Case INI_KEY_FINS_DA1 : Me.DA1 = tmp
                         Case INI_KEY_FINS_DA2 : Me.DA2 = tmp
                         Case INI_KEY_FINS_UNIT : Me.UnitNumber = tmp
@@ -343,7 +348,11 @@ Public Class SetupCommData
         lines.Add(INI_KEY_MC_C24 & "=" & Me.StnNoC24.ToString)
         If Me.NoSumCheckFlag Then lines.Add(INI_KEY_MC_SUM & "=1") Else lines.Add(INI_KEY_MC_SUM & "=0")
 
+        lines.Add(INI_KEY_FINS_GCT & "=" & Me.GCT.ToString)
         lines.Add(INI_KEY_FINS_DNA & "=" & Me.DNA.ToString)
+        lines.Add(INI_KEY_FINS_SNA & "=" & Me.SNA.ToString)
+        lines.Add(INI_KEY_FINS_SA1 & "=" & Me.SA1.ToString)
+        lines.Add(INI_KEY_FINS_SA2 & "=" & Me.SA2.ToString)
         lines.Add(INI_KEY_FINS_DA1 & "=" & Me.DA1.ToString)
         lines.Add(INI_KEY_FINS_DA2 & "=" & Me.DA2.ToString)
         lines.Add(INI_KEY_FINS_UNIT & "=" & Me.UnitNumber.ToString)
@@ -419,7 +428,11 @@ Public Class SetupCommData
                                 Case INI_KEY_MC_SUM
                                     If tmp <> 0 Then PLC.NoSumCheckFlag(cn) = True Else PLC.NoSumCheckFlag(cn) = False
 
+                                Case INI_KEY_FINS_GCT : PLC.GCT(cn) = tmp
                                 Case INI_KEY_FINS_DNA : PLC.DNA(cn) = tmp
+                                Case INI_KEY_FINS_SNA : PLC.SNA(cn) = tmp
+                                Case INI_KEY_FINS_SA1 : PLC.SA1(cn) = tmp
+                                Case INI_KEY_FINS_SA2 : PLC.SA2(cn) = tmp
                                 Case INI_KEY_FINS_DA1 : PLC.DA1(cn) = tmp
                                 Case INI_KEY_FINS_DA2 : PLC.DA2(cn) = tmp
                                 Case INI_KEY_FINS_UNIT : PLC.UnitNumber(cn) = tmp

@@ -7,14 +7,14 @@ Public Class ConnTests
     Dim ini As String = Path.Combine(Ui.TempDir(), "setting.ini")
     Dim d As New SetupCommData(5)
     d.Name = "Line F" : d.Vender = 1 : d.Protocol = 3 : d.Timeout = 2500 : d.IsUDP = True
-    d.IPAddress = "10.1.2.3" : d.Port = 9600 : d.COMPort = 3 : d.BaudRate = 19200 : d.DNA = 7
+    d.IPAddress = "10.1.2.3" : d.Port = 9600 : d.COMPort = 3 : d.BaudRate = 19200 : d.DNA = 7 : d.SA1 = 9
     d.WriteToFile(ini, 5)
     Call New IniFileAccess(ini).SetValue("Common", "Default", 5)
     Dim names() As String = SetupCommData.ReadAndApplyAllSettings(ini)
     Try
       Assert.Equal("Line F", names(5))
       Assert.Null(names(4))
-      Assert.Equal({1, 3, 2500, 9600, 3, 19200, 7}, {PLC.PLCVender(5), PLC.Protocol(5), PLC.Timeout(5), PLC.PortNumber(5), PLC.COMPort(5), PLC.BaudRate(5), PLC.DNA(5)})
+      Assert.Equal({1, 3, 2500, 9600, 3, 19200, 7, 9}, {PLC.PLCVender(5), PLC.Protocol(5), PLC.Timeout(5), PLC.PortNumber(5), PLC.COMPort(5), PLC.BaudRate(5), PLC.DNA(5), PLC.SA1(5)})
       Assert.True(PLC.IsUDP(5))
       Assert.Equal("10.1.2.3", PLC.IPAddress(5))
       frmSetupPLC.ReadDefaultConnection(ini)
