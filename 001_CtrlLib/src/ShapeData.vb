@@ -363,7 +363,6 @@ Public Class ShapeData
 		Set(ByVal Value As DrawTextData)
 			' Compared by value, so assigning an equal copy raises nothing.
 			If (_Text.EqualsValue(Value) = False) Then
-				_Text = Value
 				' 参照先変更を避けます
 				Value.CoptyTo(_Text)
 				If (Me.CheckStatus()) Then
@@ -1008,10 +1007,10 @@ Public Class ShapeData
 				r = rect.Width / 2
 			End If
 			For i As Integer = 0 To Vertices - 1
-				' Vertices are spaced evenly from 90° before Angle is added, which with the y
-				' axis pointing down puts the first one below the centre. Six vertices step
-				' 60°.
-				Dim a As Double = 90 + 360 / Vertices * i + Angle
+				' Vertices are spaced evenly from 90°, which with the y axis pointing down puts
+				' the first one below the centre; the transform above turns them by Angle. Six
+				' vertices step 60°.
+				Dim a As Double = 90 + 360 / Vertices * i
 				pt(i).X = CSng(r * Math.Cos(a * Math.PI / 180) + (rect.X + r))
 				pt(i).Y = CSng(r * Math.Sin(a * Math.PI / 180) + (rect.Y + r))
 			Next
@@ -1128,6 +1127,7 @@ Public Class ShapeData
 			ShapeData.ShapeType.XLine
 			' Lines are stroked in the remembered fill colour, so condition colours apply to
 			' them. LineColor is not used for line shapes.
+			pen.Dispose()
 			pen = New Pen(_MemFill, LineWidth)
 
 			' Moving back by half the line width makes rect.X equal -Width/2. With Width 20
