@@ -124,6 +124,7 @@ Public Class ValueCompare
     ''' Holds the combined handler list for ConditionChanged, and is Nothing while no handler is
     ''' attached.
     ''' </summary>
+    <NonSerialized> _
     Private _Event As EventHandler
     ''' <summary>比較判定の状態・条件が変更された場合に発生します。</summary>
     <Description("比較判定の状態・条件が変更された場合に発生します。")> _
