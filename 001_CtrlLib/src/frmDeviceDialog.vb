@@ -105,6 +105,7 @@ Public Class frmDeviceDialog
             (Me.DeviceOffset(Me._Info.Offset) = False) Then
 
             '警告: ここは停止処理を行います
+            Me._Info.State = IncState.Idle
             Me.StopIncrement()
             ' Exit is needed because StopIncrement has reset the state to Idle, which the final
             ' assignment would otherwise overwrite with the old state.
