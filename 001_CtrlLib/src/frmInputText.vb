@@ -185,6 +185,7 @@ Public Class frmInputText
         ' start.
         lCA = txtNewData.SelectionStart - 1
         If lCA < 0 Then lCA = 0
+        If txtNewData.SelectionLength > 0 Then lCA = txtNewData.SelectionStart
         With txtNewData
             '範囲選択されている？
             If .SelectionLength = 0 Then
@@ -527,6 +528,8 @@ Public Class frmInputText
         ' The text box takes focus so that typing on a physical keyboard goes through the KeyPress
         ' filter.
         Me.ActiveControl = Me.txtNewData
+        '入力文字と制限を初期状態に反映
+        ChangeCharacter()
     End Sub
 
 #End Region
