@@ -36,13 +36,16 @@ Public Class frmInputText2
         ByVal uMapType As Integer) As Integer
 
     ''' <summary>
-    ''' Size 28 pads the structure past KEYBDINPUT to the full INPUT size. Marshal.SizeOf passes
-    ''' this as cbsize, and SendInput rejects a size it does not expect.
+    ''' The two padding fields extend the structure past KEYBDINPUT to the full INPUT size
+    ''' (28 bytes in a 32-bit process, 40 in a 64-bit one). Marshal.SizeOf passes this as
+    ''' cbsize, and SendInput rejects a size it does not expect.
     ''' </summary>
-    <StructLayout(LayoutKind.Sequential, Size:=28)> _
+    <StructLayout(LayoutKind.Sequential)> _
     Private Structure INPUT
         Dim type As Integer
         Dim ki As KEYBDINPUT
+        Dim padding1 As Integer
+        Dim padding2 As Integer
     End Structure
 
     <StructLayout(LayoutKind.Sequential, CharSet:=CharSet.Auto)> _
