@@ -507,6 +507,8 @@ Public Class frmInputValue
 
         'Max,Min更新後に入力Textに表示
         txtNewData.Text = sInit
+        ' The shown text may be rounded, so Result keeps the exact value passed in until edited.
+        _DlgData.Result = _DlgData.Current
         ' The initial value is fully selected, so the first key replaces it.
         txtNewData.SelectionStart = 0
         txtNewData.SelectionLength = txtNewData.Text.Length
@@ -730,6 +732,7 @@ Public Class frmInputValue
                     .Text = sWork & Strings.Right(.Text, Len(.Text) - .SelectionStart)
                 End If
             Else
+                iPos = .SelectionStart
                 sWork = Strings.Left(.Text, .SelectionStart)
                 .Text = sWork & Strings.Right(.Text, Len(.Text) - .SelectionStart - .SelectionLength)
             End If
@@ -911,6 +914,13 @@ Public Class frmInputValue
 
                 If iExp <> -1 Then
                     'E以降の数値にMinus符号付与
+
+                    If (.Text.Length > iExp + 1) AndAlso (.Text.Substring(iExp + 1, 1) = "+") Then
+                        iPos = .SelectionStart : iSelCount = .SelectionLength
+                        .Text = Mid(.Text, 1, iExp + 1) & "-" & .Text.Substring(iExp + 2)
+                        .SelectionStart = iPos : .SelectionLength = iSelCount
+                        Exit Sub
+                    End If
 
                     If (.Text.Length = iExp + 1) OrElse _
                         (.Text.Substring(iExp + 1, 1) <> "-") Then
