@@ -30,8 +30,8 @@ Public Class frmSelectColor
             Return Me.lblColor.BackColor
         End Get
         Set(ByVal value As Color)
-            Me.lblColor.BackColor = value
             Me.InitializeColorInfo(value.Name)
+            Me.lblColor.BackColor = value
         End Set
     End Property
     '
@@ -192,22 +192,30 @@ Public Class frmSelectColor
         ' The swatch is a square as wide as the item is tall. For example, a 16 px item gets a 16
         ' px swatch and its text starts at X+18.
         rc.Width = e.Bounds.Height
-        e.Graphics.FillRectangle(New SolidBrush(clr), rc)
+        Using brColor As New SolidBrush(clr)
+            e.Graphics.FillRectangle(brColor, rc)
+        End Using
         '
         'テキスト表示
         rc = e.Bounds
         rc.X += e.Bounds.Height + 2
         rc.Width -= e.Bounds.Height + 2
         If cmb.Enabled Then
-            e.Graphics.FillRectangle(New SolidBrush(e.BackColor), rc)
+            Using brBack As New SolidBrush(e.BackColor)
+                e.Graphics.FillRectangle(brBack, rc)
+            End Using
         Else
-            e.Graphics.FillRectangle(New SolidBrush(SystemColors.InactiveBorder), rc)
+            Using brBack As New SolidBrush(SystemColors.InactiveBorder)
+                e.Graphics.FillRectangle(brBack, rc)
+            End Using
         End If
         e.DrawFocusRectangle()
         '
         Dim textSize As SizeF = TextRenderer.MeasureText(itemText, e.Font)
         '
-        e.Graphics.DrawString(itemText, e.Font, New SolidBrush(e.ForeColor), rc.Left, rc.Top + (e.Bounds.Height - textSize.Height) / 2)
+        Using brText As New SolidBrush(e.ForeColor)
+            e.Graphics.DrawString(itemText, e.Font, brText, rc.Left, rc.Top + (e.Bounds.Height - textSize.Height) / 2)
+        End Using
     End Sub
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click
