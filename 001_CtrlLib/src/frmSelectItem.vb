@@ -206,16 +206,22 @@ Public Class frmSelectItem
         ' ----- 背景色を表示 --------
         r = e.Bounds
         r.Width = e.Bounds.Height
-        e.Graphics.FillRectangle(New SolidBrush(clr), r)
+        Using br As New SolidBrush(clr)
+            e.Graphics.FillRectangle(br, r)
+        End Using
 
         ' ---- 文字列表示部分を塗りつぶし ---------
         r = e.Bounds
         r.X = r.X + (e.Bounds.Height + 2)
         r.Width = r.Width - (e.Bounds.Height + 2)
         If lstItem.Enabled Then
-            e.Graphics.FillRectangle(New SolidBrush(e.BackColor), r)
+            Using br As New SolidBrush(e.BackColor)
+                e.Graphics.FillRectangle(br, r)
+            End Using
         Else
-            e.Graphics.FillRectangle(New SolidBrush(SystemColors.InactiveBorder), r)
+            Using br As New SolidBrush(SystemColors.InactiveBorder)
+                e.Graphics.FillRectangle(br, r)
+            End Using
         End If
 
 
@@ -224,7 +230,9 @@ Public Class frmSelectItem
 
         ' ----- 文字列表示 ------
         sz = TextRenderer.MeasureText(ItemData, e.Font)
-        e.Graphics.DrawString(ItemData, e.Font, New SolidBrush(e.ForeColor), r.Left, r.Top + (e.Bounds.Height - sz.Height) / 2)
+        Using br As New SolidBrush(e.ForeColor)
+            e.Graphics.DrawString(ItemData, e.Font, br, r.Left, r.Top + (e.Bounds.Height - sz.Height) / 2)
+        End Using
 
     End Sub
 End Class
