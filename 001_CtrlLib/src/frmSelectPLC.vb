@@ -79,9 +79,14 @@ Public Class frmSelectPLC
                 End If
             Next
             ' The loop leaves i equal to the array length only when value is out of range or its
-            ' button is disabled; the first brand is then checked.
+            ' button is disabled; the first enabled brand is then checked.
             If i >= _rdoPLC.Length Then
-                _rdoPLC(0).Checked = True
+                For i = 0 To _rdoPLC.Length - 1
+                    If _rdoPLC(i).Enabled Then
+                        _rdoPLC(i).Checked = True
+                        Exit For
+                    End If
+                Next
             End If
         End Set
     End Property

@@ -42,7 +42,7 @@ Public Class ConnTests
       frmSelectPLC._SetupAvailableVender()
       Assert.Equal({False, False, True, True}, sel)
       Using f As New frmSelectPLC("OMRON")
-        Assert.Equal(0, f._Vender)
+        Assert.Equal(2, f._Vender)
         f._Vender = 3
         Assert.Equal(3, f._Vender)
       End Using
