@@ -75,6 +75,7 @@ Public Class frmSetupPLC
             _lblName(no).Text = _ComData(no).Name
         End If
         dlg.Close()
+        dlg.Dispose()
         dlg = Nothing
     End Sub
 
@@ -135,5 +136,6 @@ Public Class frmSetupPLC
             _SettingNames(no) = dlg.ResultText
             _lblName(no).Text = dlg.ResultText
         End If
+        dlg.Dispose()
     End Sub
 End Class
