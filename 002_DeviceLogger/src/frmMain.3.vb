@@ -696,9 +696,9 @@ Partial Public Class frmMain
                           _LogInfo.DevInfo(i).Text & "," & _
                           _LogInfo.DevInfo(i).CalculationType.ToString() & "," & _
                           _LogInfo.DevInfo(i).CalculationSign1.ToString() & "," & _
-                          _LogInfo.DevInfo(i).CalculationValueA.ToString() & "," & _
+                          _LogInfo.DevInfo(i).CalculationValueA.ToString(Globalization.CultureInfo.InvariantCulture) & "," & _
                           _LogInfo.DevInfo(i).CalculationSign2.ToString() & "," & _
-                          _LogInfo.DevInfo(i).CalculationValueB.ToString() & "," & _
+                          _LogInfo.DevInfo(i).CalculationValueB.ToString(Globalization.CultureInfo.InvariantCulture) & "," & _
                           _LogInfo.DevInfo(i).DigitNumber.ToString() & "," & _
                           _LogInfo.DevInfo(i).IsExponential.ToString() _
                           )

@@ -30,7 +30,7 @@ Partial Public Class frmMain
         ' The first column is the number of seconds since _LogTh.StartTime, to three decimals; for
         ' example, 12.3456 s is written as 12.346.
         ts = tm.Subtract(_LogTh.StartTime)
-        sb.Append(ts.TotalSeconds.ToString("F3"))
+        sb.Append(ts.TotalSeconds.ToString("F3", Globalization.CultureInfo.InvariantCulture))
 
         ' X is rounded the same way, so the graph matches the saved text.
         _Logging.X.Add(Math.Round(ts.TotalSeconds, 3))
@@ -54,7 +54,7 @@ Partial Public Class frmMain
                         cs16 = _LogInfo.DevInfo(i).CalculateValue(s16)
                         ' Calculated values use the device's format string, while raw values use
                         ' the default ToString.
-                        sb.Append("," & cs16.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString))
+                        sb.Append("," & cs16.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString, Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add(cs16)
                     End If
                 Case DeviceInformation.DataType.UINT16
@@ -64,7 +64,7 @@ Partial Public Class frmMain
                         _Logging.Y(i).Add(u16)
                     Else
                         cu16 = _LogInfo.DevInfo(i).CalculateValue(u16)
-                        sb.Append("," & cu16.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString))
+                        sb.Append("," & cu16.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString, Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add(cu16)
                     End If
                 Case DeviceInformation.DataType.INT32
@@ -76,7 +76,7 @@ Partial Public Class frmMain
                         _Logging.Y(i).Add(s32)
                     Else
                         cs32 = _LogInfo.DevInfo(i).CalculateValue(s32)
-                        sb.Append("," & cs32.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString))
+                        sb.Append("," & cs32.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString, Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add(cs32)
                     End If
                 Case DeviceInformation.DataType.UINT32
@@ -88,7 +88,7 @@ Partial Public Class frmMain
                         _Logging.Y(i).Add(u32)
                     Else
                         cu32 = _LogInfo.DevInfo(i).CalculateValue(u32)
-                        sb.Append("," & cu32.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString))
+                        sb.Append("," & cu32.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString, Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add(cu32)
                     End If
                 Case DeviceInformation.DataType.FLT
@@ -96,11 +96,11 @@ Partial Public Class frmMain
                     hls16 = _RdmRead.GetData1(_LogInfo.DevInfo(i).Device, 2)
                     flt = DataConvert.Word2Single(hhs16, hls16)
                     If _LogInfo.DevInfo(i).CalculationType = DeviceInformation.CalcType.None Then
-                        sb.Append("," & flt.ToString)
+                        sb.Append("," & flt.ToString(Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add(flt)
                     Else
                         cflt = _LogInfo.DevInfo(i).CalculateValue(flt)
-                        sb.Append("," & cflt.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString))
+                        sb.Append("," & cflt.ToString(_LogInfo.DevInfo(i).GetSacalingFormatString, Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add(cflt)
                     End If
                 Case DeviceInformation.DataType.LFLT
@@ -110,11 +110,11 @@ Partial Public Class frmMain
                     lls16 = _RdmRead.GetData3(_LogInfo.DevInfo(i).Device, 4)
                     dbl = DataConvert.Word2Double(hhs16, hls16, lhs16, lls16)
                     If _LogInfo.DevInfo(i).CalculationType = DeviceInformation.CalcType.None Then
-                        sb.Append("," & dbl.ToString)
+                        sb.Append("," & dbl.ToString(Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add(dbl)
                     Else
                         [cdbl] = _LogInfo.DevInfo(i).CalculateValue(dbl)
-                        sb.Append("," & [cdbl].ToString(_LogInfo.DevInfo(i).GetSacalingFormatString))
+                        sb.Append("," & [cdbl].ToString(_LogInfo.DevInfo(i).GetSacalingFormatString, Globalization.CultureInfo.InvariantCulture))
                         _Logging.Y(i).Add([cdbl])
                     End If
             End Select
@@ -254,14 +254,17 @@ Partial Public Class frmMain
                     ' Without the flag, the path was already cleared above and no row is written
                     ' on this tick.
                     If _Logging.fRunLog OrElse bQueSave Then
-                        ' Write failures other than a thread abort are ignored. The row still
-                        ' counts toward LogCount, and its values have already been added to
-                        ' _Logging.
+                        ' Other write failures show a message and stop the process, the same way
+                        ' as a failure to create the file.
                         Try
                             File.AppendAllText(_Logging.Path, MakeRecordData(tsCurr) & vbCrLf, System.Text.Encoding.Default)
                         Catch ex As Threading.ThreadAbortException
                             Exit Do
                         Catch ex As Exception
+                            MessageBox.Show("ログファイルへの書込みに失敗しました。" & vbCrLf & _
+                                 "*処理を停止します", "エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Invoke(_LogTh.StopMethod)
+                            Exit Do
                         End Try
                         If bQueSave Then
                             _Logging.Path = ""
@@ -342,7 +345,7 @@ Partial Public Class frmMain
         ' File layout: a "[DEVICELOGGER]" marker, the start time, the save interval, the device
         ' count, one line per device, a "[DATA]" marker, a header row, and then the data rows. The
         ' value on each of the three settings lines is in the second field.
-        If rec(0).ToUpper <> "[DEVICELOGGER]" Then
+        If rec.Length < 4 OrElse rec(0).ToUpper <> "[DEVICELOGGER]" Then
             GoTo ERR_EXIT
         End If
 
@@ -371,6 +374,9 @@ Partial Public Class frmMain
         ' the error message.
         If devNum < 1 Then
             Return False
+        End If
+        If rec.Length < 6 + devNum Then
+            GoTo ERR_EXIT
         End If
 
         tmpStatus.Reset(devNum)
@@ -493,7 +499,7 @@ Partial Public Class frmMain
 
                 ' 2007.12.30 変更START-----------------------------------------------------------*****
                 '演算値1
-                If Double.TryParse(tmpRow(8), dbl) = False Then
+                If Double.TryParse(tmpRow(8), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                     GoTo ERR_EXIT
                 End If
                 devinf.CalculationValueA = dbl
@@ -515,7 +521,7 @@ Partial Public Class frmMain
 
                 ' 2007.12.30 変更START-----------------------------------------------------------*****
                 '演算値2
-                If Double.TryParse(tmpRow(10), dbl) = False Then
+                If Double.TryParse(tmpRow(10), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                     GoTo ERR_EXIT
                 End If
                 devinf.CalculationValueB = dbl
@@ -564,7 +570,7 @@ Partial Public Class frmMain
             End If
 
             'X軸
-            If Double.TryParse(tmpRow(0), dbl) = False Then
+            If Double.TryParse(tmpRow(0), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                 GoTo ERR_EXIT
             End If
             tmpStatus.X.Add(dbl)
@@ -589,7 +595,7 @@ Partial Public Class frmMain
                             End If
                             tmpStatus.Y(j).Add(CDbl(s))
                         Else
-                            If Double.TryParse(tmpRow(1 + j), dbl) = False Then
+                            If Double.TryParse(tmpRow(1 + j), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                                 GoTo ERR_EXIT
                             End If
                             tmpStatus.Y(j).Add(dbl)
@@ -602,7 +608,7 @@ Partial Public Class frmMain
                             End If
                             tmpStatus.Y(j).Add(CDbl(us))
                         Else
-                            If Double.TryParse(tmpRow(1 + j), dbl) = False Then
+                            If Double.TryParse(tmpRow(1 + j), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                                 GoTo ERR_EXIT
                             End If
                             tmpStatus.Y(j).Add(dbl)
@@ -615,7 +621,7 @@ Partial Public Class frmMain
                             End If
                             tmpStatus.Y(j).Add(CDbl(s32))
                         Else
-                            If Double.TryParse(tmpRow(1 + j), dbl) = False Then
+                            If Double.TryParse(tmpRow(1 + j), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                                 GoTo ERR_EXIT
                             End If
                             tmpStatus.Y(j).Add(dbl)
@@ -628,7 +634,7 @@ Partial Public Class frmMain
                             End If
                             tmpStatus.Y(j).Add(CDbl(us))
                         Else
-                            If Double.TryParse(tmpRow(1 + j), dbl) = False Then
+                            If Double.TryParse(tmpRow(1 + j), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                                 GoTo ERR_EXIT
                             End If
                             tmpStatus.Y(j).Add(dbl)
@@ -636,18 +642,18 @@ Partial Public Class frmMain
                     Case DeviceInformation.DataType.FLT
                         If newInfo.DevInfo(j).CalculationType = DeviceInformation.CalcType.None Then
                             Dim flt As Single
-                            If Single.TryParse(tmpRow(1 + j), flt) = False Then
+                            If Single.TryParse(tmpRow(1 + j), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, flt) = False Then
                                 GoTo ERR_EXIT
                             End If
                             tmpStatus.Y(j).Add(CDbl(flt))
                         Else
-                            If Double.TryParse(tmpRow(1 + j), dbl) = False Then
+                            If Double.TryParse(tmpRow(1 + j), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                                 GoTo ERR_EXIT
                             End If
                             tmpStatus.Y(j).Add(dbl)
                         End If
                     Case DeviceInformation.DataType.LFLT
-                        If Double.TryParse(tmpRow(1 + j), dbl) = False Then
+                        If Double.TryParse(tmpRow(1 + j), Globalization.NumberStyles.Float, Globalization.CultureInfo.InvariantCulture, dbl) = False Then
                             GoTo ERR_EXIT
                         End If
                         tmpStatus.Y(j).Add(dbl)

@@ -278,7 +278,14 @@ Partial Public Class AppTests
         Mcsim.Write("M0", &H400)
         Mcsim.Write("D200", 0, 1)
         PLC.Close(0)
-        Run(frm, 3)
+        ' The logging thread writes the same text under a culture whose decimal separator is a comma.
+        Dim culture As Globalization.CultureInfo = Globalization.CultureInfo.DefaultThreadCurrentCulture
+        Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("de-DE")
+        Try
+            Run(frm, 3)
+        Finally
+            Globalization.CultureInfo.DefaultThreadCurrentCulture = culture
+        End Try
         frm.mnuEdit3.PerformClick()
         Dim lines As String() = File.ReadAllLines(CStr(Logging(frm, "Path")))
         Assert.Equal("[DeviceLogger]", lines(0))
@@ -482,21 +489,23 @@ End Class
 
 Partial Public Class AppTests
     <Fact>
-    Public Sub Csv_reader_refuses_a_comment_with_a_comma_and_keeps_the_settings()
+    Public Sub Csv_reader_refuses_a_comment_with_a_comma_or_an_empty_file_and_keeps_the_settings()
         Dim csv As String = Path.Combine(_Dir, "bad.csv")
-        File.WriteAllText(csv, "[DeviceLogger]" & vbCrLf & "Start,2024/05/01 09:30:00.000" & vbCrLf & "Interval,500" & vbCrLf & "Device,1" & vbCrLf & "D00100,INT16,False,True,FF00FF00,a,b,None,Addition,0,Addition,0,0,False" & vbCrLf & "[Data]" & vbCrLf & "Time,D00100" & vbCrLf)
         Dim frm As frmMain = Start()
         Apply(frm, Info(300, Item("D00200", DeviceInformation.DataType.INT16)))
-        Dim msg As String = Nothing
-        Dim ok As Boolean = True
-        Assert.Equal(0, Ui.OnDialogs(Sub() ok = CBool(Ui.CallPrivate(frm, "OpenLogDataFile", csv)),
-                                     Sub(f)
-                                         msg = Ui.MessageText(f)
-                                         f.DialogResult = DialogResult.OK
-                                     End Sub))
-        Assert.False(ok)
-        Assert.Contains("カンマ", msg)
-        Assert.Equal(300, LogInfo(frm).Interval)
+        For Each text As String In {"[DeviceLogger]" & vbCrLf & "Start,2024/05/01 09:30:00.000" & vbCrLf & "Interval,500" & vbCrLf & "Device,1" & vbCrLf & "D00100,INT16,False,True,FF00FF00,a,b,None,Addition,0,Addition,0,0,False" & vbCrLf & "[Data]" & vbCrLf & "Time,D00100" & vbCrLf, ""}
+            File.WriteAllText(csv, text)
+            Dim msg As String = Nothing
+            Dim ok As Boolean = True
+            Assert.Equal(0, Ui.OnDialogs(Sub() ok = CBool(Ui.CallPrivate(frm, "OpenLogDataFile", csv)),
+                                         Sub(f)
+                                             msg = Ui.MessageText(f)
+                                             f.DialogResult = DialogResult.OK
+                                         End Sub))
+            Assert.False(ok)
+            Assert.Contains(If(text = "", "読出に失敗", "カンマ"), msg)
+            Assert.Equal(300, LogInfo(frm).Interval)
+        Next
     End Sub
 
     <Fact>
