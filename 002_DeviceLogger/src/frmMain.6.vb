@@ -186,6 +186,8 @@ Partial Public Class frmMain
                     Me.Text = MakeFixedTitleText() & IO.Path.GetFileName(File(i))
                     _fEdited = False
                     Exit For
+                Else
+                    Exit For
                 End If
             ElseIf File(i).ToUpper.EndsWith(".CSV") Then
                 If ConfirmEditInfo() = False Then
