@@ -272,6 +272,7 @@ Public Class frmTestComm
     ''' <param name="sender">呼び出し元</param>
     ''' <param name="e">イベント情報</param>
     Private Sub frmTestComm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If _Test.fRun Then CheckStop()
         __TestNum = Me.lblTestNum._Data.Value
     End Sub
 
