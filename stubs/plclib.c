@@ -1,5 +1,5 @@
 /* plclib.c - libPLCLib.so: a stand-in for the Windows PLCLib.dll, written from the callers in
- * 001_CtrlLib/src (PLC.vb, AppRegistry.vb) and the project notes (native-spec.md, sections 2-3).
+ * CtrlLib/src (PLC.vb, AppRegistry.vb) and the project notes (native-spec.md, sections 2-3).
  * It speaks MC protocol 3E (or 4E) binary frames over TCP/UDP to the configured IP:port, for
  * vendor MITSUBISHI (0) and KEYENCE (2, limited device set mapped to MC codes). Every other
  * protocol is refused at PLC_Open. The licence functions always refuse.
