@@ -1,5 +1,0 @@
-Partial Public Class RobotDataControl
-    Inherits System.Windows.Forms.UserControl
-
-
-End Class
