@@ -1,5 +1,5 @@
 /* kernel32.c - libkernel32.so: a stand-in for the profile (INI file) functions of the Windows
- * kernel32.dll, as called by CtrlLib/src/IniFileAccess.vb (native-spec.md section 4).
+ * kernel32.dll, as called by CtrlLib/src/IniFileAccess.vb.
  * Strings are UTF-8 and all sizes are bytes. Names are matched case-insensitively (ASCII),
  * names and values are trimmed, ';' lines are comments, CRLF and LF are read; an existing file
  * keeps its line ending (new files get LF). A relative path is relative to the current

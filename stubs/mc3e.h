@@ -1,11 +1,10 @@
 /* mc3e.h - shared codec for the stand-ins libPLCLib.so (stand-in for the Windows PLCLib.dll)
- * and mcsim (stand-in PLC). MC protocol 3E/4E binary frames, written from the project notes
- * (native-spec.md sections 2.6 and 2.11). Little endian on the wire. */
+ * and mcsim (stand-in PLC). MC protocol 3E/4E binary frames. Little endian on the wire. */
 #ifndef MC3E_H
 #define MC3E_H
 #include <stdint.h>
 
-/* per-request limits (kept as constants, native-spec 2.11) */
+/* per-request limits (kept as constants) */
 #define MC_BLK_WORDS_MAX   960   /* 0401/1401 word units */
 #define MC_BLK_BITS_MAX    7168  /* 0401/1401 bit units */
 #define MC_RND_READ_MAX    192   /* 0403 word points */

@@ -1,5 +1,5 @@
 /* mcsim.c - a stand-in for the PLC device: a small MC protocol 3E/4E binary server that holds
- * device memory, for testing libPLCLib.so (native-spec.md section 2.12). It listens on
+ * device memory, for testing libPLCLib.so. It listens on
  * 127.0.0.1 only, TCP and UDP on the same port.
  * Usage: mcsim [--port N] [--max-seconds N]      (defaults 5000 and 3600)
  * Memory: 65536 points (bit devices) or words (word devices) per MC device code, all zero at

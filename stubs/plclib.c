@@ -1,5 +1,5 @@
 /* plclib.c - libPLCLib.so: a stand-in for the Windows PLCLib.dll, written from the callers in
- * CtrlLib/src (PLC.vb, AppRegistry.vb) and the project notes (native-spec.md, sections 2-3).
+ * CtrlLib/src (PLC.vb, AppRegistry.vb).
  * It speaks MC protocol 3E (or 4E) binary frames over TCP/UDP to the configured IP:port, for
  * vendor MITSUBISHI (0) and KEYENCE (2, limited device set mapped to MC codes). Every other
  * protocol is refused at PLC_Open. The licence functions always refuse.
@@ -285,7 +285,7 @@ static int txn(int cn, unsigned cmd, unsigned sub, const uint8_t *d, int dl, uin
     return 0;
 }
 
-/* Vendor device index -> MC code. KEYENCE (limited set, native-spec 2.6): relays arrive packed
+/* Vendor device index -> MC code. KEYENCE (limited set): relays arrive packed
  * channel*16+bit; EM has no agreed MC counterpart and is refused. */
 static int map_dev(int cn, int devcode, uint8_t *code, int *isword)
 {

@@ -1,5 +1,5 @@
 /* user32.c - libuser32.so: a stand-in for three functions of the Windows user32.dll, as called
- * by CtrlLib/src/frmInputText2.vb and KeyState.vb (native-spec.md section 5).
+ * by CtrlLib/src/frmInputText2.vb and KeyState.vb.
  * SendInput injects keys with the X test extension, GetKeyState reads XQueryKeymap,
  * MapVirtualKeyA returns 0. libX11.so.6 and libXtst.so.6 are opened at run time, so the library
  * loads (and returns 0) where there is no display or no X library. */
