@@ -1,9 +1,9 @@
 ''' <summary>
-''' L3, L4: lines of PLCLib against the PLC stand-in.
+''' Lines of PLCLib against the PLC stand-in.
 ''' </summary>
 Public Class CommTests
     <Fact>
-    Public Sub L3_open_close_and_ErrorOccurred_when_the_PLC_is_gone()
+    Public Sub open_close_and_ErrorOccurred_when_the_PLC_is_gone()
         Using sim As New Mcsim()
             Assert.Equal(0, PLC.Open(0))
             Assert.True(PLC.IsOpen(0))

@@ -1,4 +1,4 @@
-''' <summary>L11: CommandButton writes, sets, resets and reverses on click.</summary>
+''' <summary>CommandButton writes, sets, resets and reverses on click.</summary>
 Public Class CommandTests
   ''' <summary>A command button with "action device value" acts for press (1) and release (2).</summary>
   Private Shared Function Button(ByVal cmd1() As String, ByVal cmd2() As String) As CommandButton
@@ -18,7 +18,7 @@ Public Class CommandTests
   End Sub
 
   <Fact>
-  Public Sub L11_press_sends_the_first_command_and_release_the_second()
+  Public Sub press_sends_the_first_command_and_release_the_second()
     Dim cb As CommandButton = Button({"BitOnOff M10", "DataINT16 D30 -5", "BitReverse M11"}, {"DataUINT32 D32 65538", "BitSet M12"})
     With cb._StateCondition
       .Device = "M10" : .ValueType = ValueCompare.DataType.BIT : .Text = "off" : .BackColor = Color.Gray
@@ -42,7 +42,7 @@ Public Class CommandTests
   End Sub
 
   <Fact>
-  Public Sub L11_confirmation_dialog_then_the_second_command_after_the_interval()
+  Public Sub confirmation_dialog_then_the_second_command_after_the_interval()
     Dim cb As CommandButton = Button({"BitSet M1"}, {"BitReset M1"}), seen As String = Nothing
     cb._Command.UseDialog = True : cb._Command.Message = "start?"
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(cb)
@@ -66,7 +66,7 @@ Public Class CommandTests
   End Sub
 
   <Fact>
-  Public Sub L11_blocked_or_failed_commands_send_nothing_more()
+  Public Sub blocked_or_failed_commands_send_nothing_more()
     Dim cb As CommandButton = Button({"BitSet M1", "BitSet TN5", "BitSet M2"}, {"BitSet M3"})
     cb._ActCondition.JudgeValue = 1 : cb._ActCondition.Use = True
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(cb)

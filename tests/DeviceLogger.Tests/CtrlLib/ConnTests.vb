@@ -1,9 +1,9 @@
 Imports System.IO
 
-''' <summary>L1 connection settings from an INI, L2 the connection settings dialogs.</summary>
+''' <summary>Connection settings from an INI, the connection settings dialogs.</summary>
 Public Class ConnTests
   <Fact>
-  Public Sub L1_settings_written_to_an_INI_are_applied_to_their_line()
+  Public Sub settings_written_to_an_INI_are_applied_to_their_line()
     Dim ini As String = Path.Combine(Ui.TempDir(), "setting.ini")
     Dim d As New SetupCommData(5)
     d.Name = "Line F" : d.Vender = 1 : d.Protocol = 3 : d.Timeout = 2500 : d.IsUDP = True
@@ -30,7 +30,7 @@ Public Class ConnTests
   End Sub
 
   <Fact>
-  Public Sub L1_config_ini_vendor_mask_limits_the_selectable_makers()
+  Public Sub config_ini_vendor_mask_limits_the_selectable_makers()
     Dim sel() As Boolean = DirectCast(GetType(frmSelectPLC).GetField("_fSelectable", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), Boolean())
     Dim saved() As Boolean = DirectCast(sel.Clone(), Boolean())
     Dim oldPath As String = SharedData.DefaultPath
@@ -56,7 +56,7 @@ Public Class ConnTests
   End Sub
 
   <Fact>
-  Public Sub L2_a_line_set_up_in_the_dialogs_is_saved_and_applied()
+  Public Sub a_line_set_up_in_the_dialogs_is_saved_and_applied()
     Dim ini As String = Path.Combine(Ui.TempDir(), "setting.ini")
     frmSetupPLC.StoreSettingNames(New String() {"A", "B"})
     Dim serialShown As Boolean, etherShown As Boolean = True, saved As String = Nothing
@@ -108,7 +108,7 @@ Public Class ConnTests
   End Sub
 
   <Fact>
-  Public Sub L2_the_settings_page_refuses_out_of_range_values_and_maps_the_Ethernet_and_serial_pages()
+  Public Sub the_settings_page_refuses_out_of_range_values_and_maps_the_Ethernet_and_serial_pages()
     Dim d As New SetupCommData(2)
     d.Timeout = 50 : d.IPAddress = "192.168.0.9" : d.Vender = 0 : d.Protocol = 1
     Using f As New frmSetupComm(d, 2)

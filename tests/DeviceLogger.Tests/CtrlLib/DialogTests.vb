@@ -1,13 +1,13 @@
 Imports System.Linq
 
-''' <summary>L16-L20, L23: helper controls, input, colour, device and licence dialogs.</summary>
+''' <summary>Helper controls, input, colour, device and licence dialogs.</summary>
 Public Class DialogTests
   Private Shared Function Txt(ByVal f As Control) As TextBox
     Return Ui.Find(Of TextBox)(f, "txtNewData")
   End Function
 
   <Fact>
-  Public Sub L16_ItemLabel_picks_from_its_list_ColorButton_shows_its_state_Unselect_controls_take_no_focus()
+  Public Sub ItemLabel_picks_from_its_list_ColorButton_shows_its_state_Unselect_controls_take_no_focus()
     Dim il As New ItemLabel With {._Item = {"A", "B", "C"}, .Text = "A"}, cb As New ColorButton()
     cb._StateCondition.JudgeInfo.Add(New MatchInformation With {.Value = 1, .Text = "ON", .BackColor = Color.Lime})
     cb._StateCondition.Use = True
@@ -31,7 +31,7 @@ Public Class DialogTests
   End Sub
 
   <Fact>
-  Public Sub L17_number_dialog_takes_keypad_input_and_refuses_values_out_of_range()
+  Public Sub number_dialog_takes_keypad_input_and_refuses_values_out_of_range()
     Using dlg As New frmInputValue("t", CShort(5), CShort(-10), CShort(100))
       Dim r As DialogResult, refused As Boolean
       Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
@@ -47,7 +47,7 @@ Public Class DialogTests
   End Sub
 
   <Fact>
-  Public Sub L17_number_dialog_bases_limits_and_exponent()
+  Public Sub number_dialog_bases_limits_and_exponent()
     Using d As New frmInputValue("", CUShort(255), CUShort(0), CUShort(1000))
       Txt(d).Text = "255"
       Ui.Find(Of RadioButton)(d, "rdoHEX").Checked = True
@@ -71,7 +71,7 @@ Public Class DialogTests
   End Sub
 
   <Fact>
-  Public Sub L18_text_dialog_keys_shift_length_limit_and_Enter()
+  Public Sub text_dialog_keys_shift_length_limit_and_Enter()
     Using d As New frmInputText("", "ab", 3, frmInputText.InputLimitType.Alphabet)
       H.Press(d, "btnShiftL", "btnChar2")
       Assert.Equal("C", Txt(d).Text)
@@ -89,7 +89,7 @@ Public Class DialogTests
   End Sub
 
   <Fact>
-  Public Sub L18_on_screen_keyboard_types_through_SendInput()
+  Public Sub on_screen_keyboard_types_through_SendInput()
     Using dlg As New frmInputText2("t", "", 8)
       Dim r As DialogResult
       Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
@@ -104,7 +104,7 @@ Public Class DialogTests
   End Sub
 
   <Fact>
-  Public Sub L19_colour_dialog_selects_named_colours_and_EditStyle_picks_the_dialog()
+  Public Sub colour_dialog_selects_named_colours_and_EditStyle_picks_the_dialog()
     Using d As New frmSelectColor(Color.Blue)
       Assert.Equal(Color.Blue, d.Color)
       Assert.True(Ui.Find(Of RadioButton)(d, "rdoSystem").Checked)
@@ -134,7 +134,7 @@ Public Class DialogTests
   End Sub
 
   <Fact>
-  Public Sub L20_device_picker_steps_the_number_adds_a_bit_and_checks_the_kind()
+  Public Sub device_picker_steps_the_number_adds_a_bit_and_checks_the_kind()
     Using dlg As New frmDeviceDialog("D100", False)
       Dim r As DialogResult
       Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
@@ -161,7 +161,7 @@ Public Class DialogTests
   End Sub
 
   <Fact>
-  Public Sub L23_licence_always_refused_version_and_registration_dialogs()
+  Public Sub licence_always_refused_version_and_registration_dialogs()
     Dim oldCfg As String = Environment.GetEnvironmentVariable("XDG_CONFIG_HOME")
     Environment.SetEnvironmentVariable("XDG_CONFIG_HOME", Ui.TempDir())
     Try

@@ -1,4 +1,4 @@
-''' <summary>L15: DrawControl draws shapes and robots from device values.</summary>
+''' <summary>DrawControl draws shapes and robots from device values.</summary>
 Public Class DrawTests
   Private Shared Function Pixel(ByVal item As IDrawItem, ByVal x As Integer, ByVal y As Integer) As Integer
     Using bmp As New Bitmap(100, 100), g As Graphics = Graphics.FromImage(bmp)
@@ -15,7 +15,7 @@ Public Class DrawTests
   End Function
 
   <Fact>
-  Public Sub L15_shapes_and_robots_follow_the_device_values()
+  Public Sub shapes_and_robots_follow_the_device_values()
     Dim shape As New ShapeData With {.X = 30, .Y = 30, .Width = 40, .Height = 40, .FillColor = Color.White}
     shape.JudgeInfo.AddRange({Rule("D60", 1, Color.Red, "hot"), Rule("D60", 1, Color.Green, "never")})
     shape.Text.TextType = DrawTextData.TxtType.FixDev : shape.Text.Text = "T=" : shape.Text.Device = "D61"
@@ -43,7 +43,7 @@ Public Class DrawTests
   End Sub
 
   <Fact>
-  Public Sub L15_CheckStatus_tells_redraw_from_full_repaint()
+  Public Sub CheckStatus_tells_redraw_from_full_repaint()
     Dim shape As New ShapeData With {.FillColor = Color.White}
     Dim r As CompareDrawInfo = Rule("D1", 1, Color.Red, "")
     shape.JudgeInfo.Add(r)
@@ -68,7 +68,7 @@ Public Class DrawTests
   End Sub
 
   <Fact>
-  Public Sub L15_DrawTextData_formats_device_values()
+  Public Sub DrawTextData_formats_device_values()
     Dim t As New DrawTextData With {.TextType = DrawTextData.TxtType.Device, .DataType = DrawTextData.DatType.BCD16, .Value = &H1234}
     Assert.Equal("1234", t.MakeText())
     t.DataType = DrawTextData.DatType.INT16 : t.Value = -1234

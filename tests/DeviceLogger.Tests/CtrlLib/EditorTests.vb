@@ -3,7 +3,7 @@ Imports System.ComponentModel
 Imports System.Drawing.Design
 Imports System.Windows.Forms.Design
 
-''' <summary>L21 property-grid editors, L22 serializable copies, L25 designers.</summary>
+''' <summary>Property-grid editors, serializable copies, designers.</summary>
 Public Class EditorTests
   ''' <summary>The property grid's side of an editor call: context, provider and dialog service.</summary>
   Private Class GridHost
@@ -86,7 +86,7 @@ Public Class EditorTests
   End Function
 
   <Fact>
-  Public Sub L21_each_editor_opens_its_dialog_and_returns_the_object_on_OK()
+  Public Sub each_editor_opens_its_dialog_and_returns_the_object_on_OK()
     Dim s As Dictionary(Of String, Object) = Sample()
     Dim st As Status = DirectCast(s("st"), Status), cmd As Command = DirectCast(s("cmd"), Command)
     Dim shape As ShapeData = DirectCast(s("shape"), ShapeData), robot As RobotData = DirectCast(s("robot"), RobotData)
@@ -111,7 +111,7 @@ Public Class EditorTests
   End Sub
 
   <Fact>
-  Public Sub L21_DrawInformation_editor_moves_all_items_in_the_moving_dialog()
+  Public Sub DrawInformation_editor_moves_all_items_in_the_moving_dialog()
     Dim di As DrawInformation = DirectCast(Sample()("di"), DrawInformation)
     Dim shown As String = Nothing
     Dim res As DrawInformation = DirectCast(Edit(New DrawInformationEditor(), New DrawControl(), "_Data", di, shown,
@@ -128,7 +128,7 @@ Public Class EditorTests
   End Sub
 
   <Fact>
-  Public Sub L22_serializable_copies_convert_both_ways_and_survive_BinaryFormatter()
+  Public Sub serializable_copies_convert_both_ways_and_survive_BinaryFormatter()
     Dim s As Dictionary(Of String, Object) = Sample()
     Dim bf As New Runtime.Serialization.Formatters.Binary.BinaryFormatter()
     For Each key As String In {"cmd", "st", "cs", "ms", "di"}
@@ -142,7 +142,7 @@ Public Class EditorTests
   End Sub
 
   <Fact>
-  Public Sub L25_design_host_designers_hide_the_properties_the_controls_drive()
+  Public Sub design_host_designers_hide_the_properties_the_controls_drive()
     Dim cases() As String = {"DataLabel BackColor BorderStyle ForeColor TextAlign", "StatusLabel BackColor ForeColor Text TextAlign",
       "MultiLabel BackColor BorderStyle ForeColor", "NormalLabel", "PageButton Cursor", "CommandButton BackColor Cursor ForeColor Text",
       "AsciiText Cursor ReadOnly", "ItemLabel BorderStyle Text", "ColorButton BackColor ForeColor Text", "UnselectButton _IsSelectable",

@@ -1,7 +1,7 @@
-''' <summary>L8-L14: PLC-bound labels of CtrlLib against the PLC stand-in.</summary>
+''' <summary>PLC-bound labels of CtrlLib against the PLC stand-in.</summary>
 Public Class LabelTests
   <Fact>
-  Public Sub L8_DataLabel_shows_the_PLC_value_and_a_click_writes_the_entered_value()
+  Public Sub DataLabel_shows_the_PLC_value_and_a_click_writes_the_entered_value()
     Dim dl As New DataLabel()
     dl._Data.Device = "D100" : dl._Data.IsSettable = True
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(dl)
@@ -14,7 +14,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L8_DevData_formats_each_data_type()
+  Public Sub DevData_formats_each_data_type()
     For Each c As String In {"UINT16 -1 65535", "UINT16LB 4779 171", "UINT16HB 4779 18", "BCD16 4660 1234", "BCD16 171 Err(0x00AB)",
                 "HEX16 255 0x00FF", "INT32 0,1 65536", "UINT32 -1,-1 4294967295", "HEX32 -1,-1 0xFFFFFFFF",
                 "BCD32 22136,4660 12345678", "FLT 0,16416 3"}
@@ -32,7 +32,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L8_scaled_entry_is_written_raw_and_a_field_without_device_keeps_the_value_locally()
+  Public Sub scaled_entry_is_written_raw_and_a_field_without_device_keeps_the_value_locally()
     Dim scaled As New DataLabel(), local As New DataLabel(), locked As New DataLabel(), lo As New DataLabel(), hi As New DataLabel()
     With scaled._Data
       .Device = "D7" : .IsSettable = True : .DataType = DevData.DatType.INT16CAL : .Maximum = 100
@@ -56,7 +56,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L9_StatusLabel_turns_the_value_into_colour_and_text()
+  Public Sub StatusLabel_turns_the_value_into_colour_and_text()
     Dim sl As New StatusLabel()
     With sl._StateCondition
       .Device = "D50" : .Text = "idle" : .BackColor = Color.Gray
@@ -80,7 +80,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L10_MultiLabel_shows_the_first_condition_that_holds()
+  Public Sub MultiLabel_shows_the_first_condition_that_holds()
     Dim ml As New MultiLabel()
     ml._StateCondition.Text = "normal"
     For Each r As String In {"D12 0 unused", "D10 5 high", "D11 1 on"}
@@ -102,7 +102,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L12_PageButton_raises_PageChanging_with_its_page_only_while_allowed()
+  Public Sub PageButton_raises_PageChanging_with_its_page_only_while_allowed()
     Dim pb As New PageButton With {._PageNumber = 3}, pages As New List(Of Integer)
     AddHandler pb.PageChanging, Sub(s, e) pages.Add(e.Page)
     H.Click(pb)
@@ -114,7 +114,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L13_AsciiText_shows_and_writes_an_ASCII_string()
+  Public Sub AsciiText_shows_and_writes_an_ASCII_string()
     Dim at As New AsciiText()
     at._Data.Device = "D400" : at._Data.MaxLength = 4 : at._Data.LoToHi = True : at._Data.IsSettable = True
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(at)
@@ -131,7 +131,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L14_view_and_act_conditions_set_Visible_and_Enabled()
+  Public Sub view_and_act_conditions_set_Visible_and_Enabled()
     Dim grp As New NormalGroup(), pnl As New NormalPanel(), dl As New DataLabel()
     For Each vc As ValueCompare In {grp._ViewCondition, pnl._ViewCondition}
       vc.Device = "M3" : vc.ValueType = ValueCompare.DataType.BIT : vc.JudgeValue = 1 : vc.Use = True
@@ -152,7 +152,7 @@ Public Class LabelTests
   End Sub
 
   <Fact>
-  Public Sub L14_ValueCompare_rules_per_data_type()
+  Public Sub ValueCompare_rules_per_data_type()
     Dim vc As New ValueCompare With {.Use = True, .ValueType = ValueCompare.DataType.BIT, .JudgeType = ValueCompare.Matching.Above, .JudgeValue = 1}
     Assert.True(vc.Compare(0) AndAlso Not vc.Compare(1))
     vc.ValueType = ValueCompare.DataType.INT16

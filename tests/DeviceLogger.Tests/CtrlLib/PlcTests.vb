@@ -1,4 +1,4 @@
-''' <summary>L4 device reads and writes by address, L5 address parsing and offsets.</summary>
+''' <summary>Device reads and writes by address, address parsing and offsets.</summary>
 Public Class PlcTests
   ''' <summary>A device list with one device per line.</summary>
   Private Shared Function L(ByVal devs As String) As String
@@ -6,7 +6,7 @@ Public Class PlcTests
   End Function
 
   <Fact>
-  Public Sub L4_read_and_write_devices_by_address()
+  Public Sub read_and_write_devices_by_address()
     Using sim As Mcsim = H.Sim()
       Mcsim.Write("D200", 1, -2, 3)
       Assert.Equal(New Short() {1, -2, 3}, Mcsim.Read("D200", 3))
@@ -24,7 +24,7 @@ Public Class PlcTests
   End Sub
 
   <Fact>
-  Public Sub L4_argument_and_line_checks_refuse_before_sending()
+  Public Sub argument_and_line_checks_refuse_before_sending()
     Const BAD As Integer = PLC.RET_INVALID_ARGUMENT, SHUT As Integer = PLC.RET_NOT_OPENED
     Dim errs As Integer = 0, d(1) As Short
     Dim h As PLC.ErrorOccurredEventHandler = Sub(s, e) errs += 1
@@ -69,7 +69,7 @@ Public Class PlcTests
   End Function
 
   <Fact>
-  Public Sub L5_each_vendor_parses_checks_and_offsets_its_addresses()
+  Public Sub each_vendor_parses_checks_and_offsets_its_addresses()
     For Each line As String In {
       "0 P d100.f 0 9,100,15,0", "0 R D100 1 D00101", "0 R X1F 1 X0020", "0 R D100.2|0 -5 D00099.D|0", "0 R D0 -1 ",
       "0 B M37 0 M00032/5", "0 B D100.F 0 D00100/15", "0 W M100 2 M00132", "0 W TS10 2 TS0012",
@@ -88,7 +88,7 @@ Public Class PlcTests
   End Sub
 
   <Fact>
-  Public Sub L5_bit_and_word_kinds_and_type_lists_follow_the_vendor()
+  Public Sub bit_and_word_kinds_and_type_lists_follow_the_vendor()
     Dim t, n, b, c As Integer, isBit As Boolean
     WithVendor(0, Sub()
              Assert.True(PLCDev.DivideAddress2("D1.3", t, n, b, c, isBit) AndAlso isBit)

@@ -1,4 +1,4 @@
-''' <summary>L6/L7: PLCRandomRead polls devices in one batch, by dictionary or by form.</summary>
+''' <summary>PLCRandomRead polls devices in one batch, by dictionary or by form.</summary>
 Public Class RandomReadTests
   Private ReadOnly rr As New PLCRandomRead(), dic As New Dictionary(Of String, PLCRandomRead.ItemInformation)
 
@@ -20,7 +20,7 @@ Public Class RandomReadTests
   End Function
 
   <Fact>
-  Public Sub L6_a_device_list_is_read_in_one_batch_and_given_back_by_word()
+  Public Sub a_device_list_is_read_in_one_batch_and_given_back_by_word()
     Using sim As Mcsim = H.Sim()
       Mcsim.Write("D10", 5, 6, 7, 8)
       Mcsim.Write("M0", &H20)
@@ -33,7 +33,7 @@ Public Class RandomReadTests
   End Sub
 
   <Fact>
-  Public Sub L6_bit_masks_up_to_bit_F_shared_words_and_word_counts()
+  Public Sub bit_masks_up_to_bit_F_shared_words_and_word_counts()
     Using sim As Mcsim = H.Sim()
       Mcsim.Write("D100", &H8000S, 3)
       Mcsim.Write("TS0", &H20)
@@ -51,7 +51,7 @@ Public Class RandomReadTests
   End Sub
 
   <Fact>
-  Public Sub L6_items_sharing_a_word_each_get_their_own_words()
+  Public Sub items_sharing_a_word_each_get_their_own_words()
     Using sim As Mcsim = H.Sim()
       Mcsim.Write("D9", 1, 2, 3)
       Add("D10 INT16", "D9 INT32", "D8 LFLT")
@@ -62,7 +62,7 @@ Public Class RandomReadTests
   End Sub
 
   <Fact>
-  Public Sub L6_failed_or_closed_lines_keep_the_last_values()
+  Public Sub failed_or_closed_lines_keep_the_last_values()
     Using sim As Mcsim = H.Sim()
       Mcsim.Write("D1", 9)
       Add("D1 INT16", "D2|1 INT16")
@@ -75,7 +75,7 @@ Public Class RandomReadTests
   End Sub
 
   <Fact>
-  Public Sub L7_every_PLC_bound_control_of_a_form_is_refreshed_also_in_nested_containers()
+  Public Sub every_PLC_bound_control_of_a_form_is_refreshed_also_in_nested_containers()
     Dim pnl As New NormalPanel(), dl As New DataLabel(), sl As New StatusLabel(), nl As New NormalLabel()
     dl._Data.Device = "D100"
     sl._StateCondition.Device = "D101"

@@ -1,11 +1,11 @@
 Imports System.IO
 
-''' <summary>L24: INI access, error log, data conversion, key state and key limits.</summary>
+''' <summary>INI access, error log, data conversion, key state and key limits.</summary>
 Public Class UtilTests
   Private Declare Function SendInput Lib "user32.dll" (ByVal n As Integer, ByVal inputs() As Byte, ByVal cb As Integer) As Integer
 
   <Fact>
-  Public Sub L24_IniFileAccess_keeps_sections_and_values()
+  Public Sub IniFileAccess_keeps_sections_and_values()
     Dim path As String = IO.Path.Combine(Ui.TempDir(), "t.ini")
     File.WriteAllText(path, "[B]" & vbLf & "x=1" & vbLf)
     Dim ini As New IniFileAccess(path)
@@ -22,14 +22,14 @@ Public Class UtilTests
   End Sub
 
   <Fact>
-  Public Sub L24_DebugLog_appends_indented_entries_to_Error_log()
+  Public Sub DebugLog_appends_indented_entries_to_Error_log()
     Dim old As String = SharedData.DefaultPath
     SharedData.DefaultPath = Ui.TempDir()
     Try
       DebugLog.WriteMessage("first" & vbCrLf & "  second")
       DebugLog.WriteMessage(New InvalidOperationException("broken"))
       Dim lines() As String = File.ReadAllLines(Path.Combine(SharedData.DefaultPath, "Error.log"))
-      Assert.Matches("^\d{4}/\d\d/\d\d \d\d:\d\d:\d\d\.\d{3} \[UtilTests\.L24_DebugLog\w+\]$", lines(0))
+      Assert.Matches("^\d{4}/\d\d/\d\d \d\d:\d\d:\d\d\.\d{3} \[UtilTests\.DebugLog\w+\]$", lines(0))
       Assert.Equal({vbTab & "first", vbTab & "second", vbTab & "broken"}, {lines(1), lines(2), lines(4)})
     Finally
       SharedData.DefaultPath = old
@@ -37,7 +37,7 @@ Public Class UtilTests
   End Sub
 
   <Fact>
-  Public Sub L24_DataConvert_round_trips_words_numbers_BCD_and_ASCII()
+  Public Sub DataConvert_round_trips_words_numbers_BCD_and_ASCII()
     Dim lo, hi As Short
     DataConvert.DoubleWord2Word(&H12345678, lo, hi)
     Assert.Equal({&H5678S, &H1234S}, {lo, hi})
@@ -68,7 +68,7 @@ Public Class UtilTests
   End Sub
 
   <Fact>
-  Public Sub L24_KeyState_reads_held_modifiers_and_KeyLimit_filters_keystrokes()
+  Public Sub KeyState_reads_held_modifiers_and_KeyLimit_filters_keystrokes()
     Assert.False(KeyState.IsShift() OrElse KeyState.IsCtrl())
     Key(16, False)
     Try

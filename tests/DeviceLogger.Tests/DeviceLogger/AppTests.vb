@@ -77,7 +77,7 @@ Partial Public Class AppTests
     End Function
 
     <Fact>
-    Public Sub DL1_starts_from_the_command_line_with_a_dls_and_restores_window_settings()
+    Public Sub starts_from_the_command_line_with_a_dls_and_restores_window_settings()
         Dim frm As frmMain = Start()
         Apply(frm, Info(250, Item("D00100", DeviceInformation.DataType.INT16)))
         Dim dls As String = SaveAs(frm, "start.dls")
@@ -102,7 +102,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL2_new_clears_the_settings()
+    Public Sub new_clears_the_settings()
         Dim frm As frmMain = Start()
         Apply(frm, Info(100, Item("D00100", DeviceInformation.DataType.INT16)))
         frm.mnuFile0.PerformClick()
@@ -111,7 +111,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL3_DL4_save_as_then_open_a_dls_gives_the_same_settings()
+    Public Sub save_as_then_open_a_dls_gives_the_same_settings()
         Dim frm As frmMain = Start()
         Dim li As LoggingInformation = Info(700, Item("D00100", DeviceInformation.DataType.INT32), Item("M00010", DeviceInformation.DataType.BIT))
         li.DevInfo(0).Color = Color.Red
@@ -142,7 +142,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL5_a_dropped_csv_log_is_opened()
+    Public Sub a_dropped_csv_log_is_opened()
         Dim csv As String = Path.Combine(_Dir, "drop.csv")
         File.WriteAllText(csv, "[DeviceLogger]" & vbCrLf & "Start,2024/05/01 09:30:00.000" & vbCrLf & "Interval,500" & vbCrLf & "Device,1" & vbCrLf & "D00100,INT16,False,True,FF00FF00" & vbCrLf & "[Data]" & vbCrLf & "Time,D00100" & vbCrLf & "0.000,5" & vbCrLf & "0.500,6" & vbCrLf)
         Dim frm As frmMain = Start()
@@ -155,7 +155,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL6_exit_writes_history_ini()
+    Public Sub exit_writes_history_ini()
         Dim frm As frmMain = Start()
         frm.mnuView0.PerformClick()
         frm.mnuFile4.PerformClick()
@@ -166,7 +166,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL7_communication_setup_saves_every_key_of_a_line_and_applies_it()
+    Public Sub communication_setup_saves_every_key_of_a_line_and_applies_it()
         Dim frm As frmMain = Start()
         Dim setLine1 As Action(Of Form) = Sub(f)
                                              Dim c As frmSetupComm = DirectCast(f, frmSetupComm)
@@ -188,7 +188,7 @@ Partial Public Class AppTests
         Assert.True(keys.Length > 20)
     End Sub
     <Fact>
-    Public Sub DL8_status_bar_double_clicks_edit_the_default_line_ip_and_port()
+    Public Sub status_bar_double_clicks_edit_the_default_line_ip_and_port()
         Dim frm As frmMain = Start()
         Assert.Equal(0, Ui.OnDialogs(Sub() Ui.CallPrivate(frm, "stsIP_DoubleClick", frm, EventArgs.Empty),
                                      Sub(f)
@@ -206,7 +206,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL9_log_setup_adds_items_through_the_device_and_type_dialogs()
+    Public Sub log_setup_adds_items_through_the_device_and_type_dialogs()
         Dim frm As frmMain = Start()
         Dim pick As Action(Of Form, Integer, Integer) = Sub(f, col, row)
                                                             Dim g As DataGridView = Ui.Find(Of DataGridView)(f, "dgvItem")
@@ -245,7 +245,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL10_scaling_dialog_sets_the_calculation_of_an_item()
+    Public Sub scaling_dialog_sets_the_calculation_of_an_item()
         Dim d As DeviceInformation = Item("D00100", DeviceInformation.DataType.INT16)
         Dim dlg As New frmSetupScale(d, True)
         Assert.Equal(0, Ui.OnDialogs(Sub() dlg.ShowDialog(),
@@ -265,7 +265,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL11_DL13_logging_appends_csv_rows_and_draws_the_graph()
+    Public Sub logging_appends_csv_rows_and_draws_the_graph()
         Dim frm As frmMain = Start()
         Dim li As LoggingInformation = Info(100, Item("D00100", DeviceInformation.DataType.INT16), Item("M00010", DeviceInformation.DataType.BIT), Item("D00200", DeviceInformation.DataType.INT32))
         li.DevInfo(0).CalculationType = DeviceInformation.CalcType.Val_A
@@ -310,7 +310,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL12_logging_stops_by_hand_and_by_itself_when_the_PLC_is_gone()
+    Public Sub logging_stops_by_hand_and_by_itself_when_the_PLC_is_gone()
         Dim frm As frmMain = Start()
         Apply(frm, Info(100, Item("D00100", DeviceInformation.DataType.INT16)))
         Run(frm, 1)
@@ -326,7 +326,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL14_view_menu_switches_topmost_opacity_status_items_and_legend()
+    Public Sub view_menu_switches_topmost_opacity_status_items_and_legend()
         Dim frm As frmMain = Start()
         frm.mnuView0.PerformClick()
         Assert.True(frm.TopMost)
@@ -346,7 +346,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL15_communication_test_is_refused_without_a_registered_licence_and_runs_behind_it()
+    Public Sub communication_test_is_refused_without_a_registered_licence_and_runs_behind_it()
         Dim frm As frmMain = Start()
         Apply(frm, Info(100, Item("D00100", DeviceInformation.DataType.INT16), Item("D00101", DeviceInformation.DataType.INT16), Item("M00010", DeviceInformation.DataType.BIT)))
         Dim opened As Boolean = False
@@ -379,7 +379,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL16_bit_search_counts_on_and_off_periods_of_a_logged_bit()
+    Public Sub bit_search_counts_on_and_off_periods_of_a_logged_bit()
         ' M00010 is 0,0,1,1,0,0,0,1,1,1,0 at 0.5 s steps: ON periods of 1.0 and 1.5 s, one OFF period of 1.5 s.
         Dim bits As Integer() = {0, 0, 1, 1, 0, 0, 0, 1, 1, 1, 0}
         Dim csv As New Text.StringBuilder("[DeviceLogger]" & vbCrLf & "Start,2024/05/01 09:30:00.000" & vbCrLf & "Interval,500" & vbCrLf & "Device,1" & vbCrLf & "M00010,BIT,False,True,FF00FF00" & vbCrLf & "[Data]" & vbCrLf & "Time,M00010" & vbCrLf)
@@ -403,7 +403,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL17_communication_log_toggles_on_the_default_line()
+    Public Sub communication_log_toggles_on_the_default_line()
         Dim frm As frmMain = Start()
         Dim was As Boolean = PLC.IsLogging(0)
         frm.mnuTool0.PerformClick()
@@ -413,7 +413,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL18_tool_options_are_written_to_setting_ini_and_applied()
+    Public Sub tool_options_are_written_to_setting_ini_and_applied()
         Dim frm As frmMain = Start()
         Assert.Equal(0, Ui.OnDialogs(Sub() frm.mnuTool1.PerformClick(),
                                      Sub(f)
@@ -429,7 +429,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL19_help_manual_ships_beside_the_exe()
+    Public Sub help_manual_ships_beside_the_exe()
         ' Help opens this file with the desktop's viewer (Process.Start); Mono here has no viewer.
         Dim exeDir As String = Path.GetDirectoryName(GetType(frmMain).Assembly.Location)
         Dim pdf As String = File.ReadAllText(Path.Combine(exeDir, "Manual_DeviceLogger.pdf"))
@@ -440,7 +440,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL20_DL21_version_dialog_and_the_refusing_registration()
+    Public Sub version_dialog_and_the_refusing_registration()
         Dim frm As frmMain = Start()
         Dim product As String = Nothing, code As String = Nothing
         Assert.Equal(0, Ui.OnDialogs(Sub() frm.mnuHelp1.PerformClick(),
@@ -459,7 +459,7 @@ Partial Public Class AppTests
     End Sub
 
     <Fact>
-    Public Sub DL22_trial_mode_notice_kill_timer_and_100_record_limit()
+    Public Sub trial_mode_notice_kill_timer_and_100_record_limit()
         Dim frm As frmMain = Start()
         Assert.StartsWith("[試用] ", frm.Text)
         Apply(frm, Info(50, Item("D00100", DeviceInformation.DataType.INT16)))
