@@ -29,10 +29,10 @@ Public Class frmCmdActDialog
 
 #Region "KeyDowOK/Cancelイベントのハンドラ"
     Private Sub DialogOK_KeyDownOK(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click, ucAct.KeyDownOK
-        Dim fNoDeviceOK As Boolean
+        Dim fBitOnOff As Boolean
         ' The dialog stays open when the input check fails, because btnOK sets no DialogResult of
         ' its own.
-        If ucAct.IsInputOK(fNoDeviceOK) Then Me.DialogResult = Windows.Forms.DialogResult.OK
+        If ucAct.IsInputOK(fBitOnOff) Then Me.DialogResult = Windows.Forms.DialogResult.OK
     End Sub
     Private Sub DialogCancel_KeyDownCancel(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucAct.KeyDownCancel
         Me.DialogResult = Windows.Forms.DialogResult.Cancel

@@ -22,10 +22,10 @@ Public Class frmCompareColorInfoDialog
 
     ''OKボタンを押した
     Private Sub DialogOK_KeyDownOK(ByVal sender As Object, ByVal e As EventArgs) Handles btnOK.Click, ucInfo.KeyDownOK
-        Dim fAutoRead As Boolean
+        Dim fNoDeviceOK As Boolean
         ' The dialog closes with OK only when the control accepts the input; otherwise it stays
         ' open for correction.
-        If Me.ucInfo.IsInputOK(fAutoRead) Then
+        If Me.ucInfo.IsInputOK(fNoDeviceOK) Then
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         End If
     End Sub

@@ -25,9 +25,9 @@ Public Class frmCompareDrawInfoDialog
     ''' returns True; otherwise it stays open for correction.
     ''' </summary>
     Private Sub DialogOK_KeyDownOK(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOK.Click, ucInfo.KeyDownOK
-        Dim Extractor As Boolean
+        Dim fNoDeviceOK As Boolean
 
-        If ucInfo.IsInputOK(Extractor) = True Then
+        If ucInfo.IsInputOK(fNoDeviceOK) = True Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
 

@@ -24,8 +24,8 @@ Partial Public Class frmCompareInformationDialog
     ''' btnOK sets no DialogResult, so the dialog closes only when IsInputOK returns True.
     ''' </summary>
     Private Sub DialogOK_KeyDownOK(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click, ucInfo.KeyDownOK
-        Dim AtLeastOneEditedRecodeFlag As Boolean
-        If Me.ucInfo.IsInputOK(AtLeastOneEditedRecodeFlag) = True Then
+        Dim fNoDeviceOK As Boolean
+        If Me.ucInfo.IsInputOK(fNoDeviceOK) = True Then
             'OK
             Me.DialogResult = System.Windows.Forms.DialogResult.OK
         End If

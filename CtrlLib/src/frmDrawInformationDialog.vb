@@ -37,11 +37,11 @@ Public Class frmDrawInformationDialog
     End Sub
 
     Private Sub DialogOK_KeyDownOK(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucInfo.KeyDownOK, btnOK.Click
-        Dim IllegalControl As Boolean
+        Dim fNoDeviceOK As Boolean
         ' btnOK has no DialogResult, so invalid input leaves the dialog open until corrected or
         ' cancelled.
-        If Me.ucInfo.IsInputOK(IllegalControl) Then
-            Me.DialogResult = CType(Windows.Forms.DialogResult.OK, Windows.Forms.DialogResult)
+        If Me.ucInfo.IsInputOK(fNoDeviceOK) Then
+            Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub
 

@@ -38,8 +38,8 @@ Public Class frmMatchInformationDialog
     ''' </summary>
     Private Sub DialogOK_KeyDownOK(ByVal sender As Object, ByVal e As System.EventArgs) _
     Handles btnOK.Click, ucInfo.KeyDownOK
-        Dim fBlank As Boolean
-        If Me.ucInfo.IsInputOK(fBlank) Then
+        Dim fRange As Boolean
+        If Me.ucInfo.IsInputOK(fRange) Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
         End If
     End Sub

@@ -27,8 +27,8 @@ Public Class frmRobotPositionDialog
     ''' dialog stays open for correction.
     ''' </summary>
     Private Sub DialogOK_KeyDownOK(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOK.Click, ucInfo.KeyDownOK
-        Dim fNoInputBox As Boolean
-        If ucInfo.IsInputOK(fNoInputBox) = True Then
+        Dim fNoDeviceOK As Boolean
+        If ucInfo.IsInputOK(fNoDeviceOK) = True Then
             DialogResult = DialogResult.OK
         End If
     End Sub
