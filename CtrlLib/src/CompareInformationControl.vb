@@ -589,8 +589,8 @@ Public Class CompareInformationControl
         End If
         If KeyState.IsShift OrElse KeyState.IsCtrl() Then fKey = True
 
-        ' Shift or Ctrl swaps the dialog. With the Normal style and no key held, or any other
-        ' style with Shift or Ctrl held, frmSelectColor is shown; otherwise the shared colour
+        ' Shift or Ctrl swaps the dialog. With the Normal style and Shift or Ctrl held, or any other
+        ' style with no key held, frmSelectColor is shown; otherwise the shared colour
         ' dialog from EditStyle is shown.
         If fStyle = fKey Then
             Dim f As frmSelectColor

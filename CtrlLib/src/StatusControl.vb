@@ -302,8 +302,8 @@ Public Class StatusControl
         If EditStyle.ColorSelType = EditStyle.ColorSelection.Normal Then isNormal = True
         If KeyState.IsShift OrElse KeyState.IsCtrl Then isShort = True
 
-        ' Shift or Ctrl swaps the dialog. frmSelectColor opens for the Normal style without a
-        ' modifier key, or for the other style with Shift or Ctrl held.
+        ' Shift or Ctrl swaps the dialog. frmSelectColor opens for the Normal style with Shift or
+        ' Ctrl held, or for the other style without a modifier key.
         If isNormal = isShort Then
             'コンストラクタを使いたいので記述が多少長くなる
             Dim frm As frmSelectColor
