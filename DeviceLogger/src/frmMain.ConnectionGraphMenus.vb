@@ -184,7 +184,7 @@ Partial Public Class frmMain
         _GrpInfo.ViewCount = 0
 
         For i = 0 To dgvItem.RowCount - 1
-            If CBool(dgvItem.Item(2, i).Value) Then _GrpInfo.ViewCount += 1
+            If CBool(dgvItem.Item(COL_IDX_VIEW, i).Value) Then _GrpInfo.ViewCount += 1
         Next
 
         If _GrpInfo.ViewCount < 1 Then
@@ -195,7 +195,7 @@ Partial Public Class frmMain
             ReDim _GrpInfo.VIdx(_GrpInfo.ViewCount - 1), _GrpInfo.VDev(_GrpInfo.ViewCount - 1), _GrpInfo.VBit(_GrpInfo.ViewCount - 1), _GrpInfo.VClr(_GrpInfo.ViewCount - 1)
 
             For i = 0 To dgvItem.RowCount - 1
-                If CBool(dgvItem.Item(2, i).Value) Then
+                If CBool(dgvItem.Item(COL_IDX_VIEW, i).Value) Then
                     _GrpInfo.VIdx(c) = i
                     _GrpInfo.VDev(c) = _LogInfo.DevInfo(i).Device
                     ' AndAlso binds tighter than OrElse. The test is therefore BIT, or (not FLT
@@ -206,7 +206,7 @@ Partial Public Class frmMain
                     Else
                         _GrpInfo.VBit(c) = False
                     End If
-                    _GrpInfo.VClr(c) = dgvItem.Item(3, i).Style.BackColor
+                    _GrpInfo.VClr(c) = dgvItem.Item(COL_IDX_COLOR, i).Style.BackColor
                     c += 1
                 End If
             Next
@@ -268,28 +268,28 @@ Partial Public Class frmMain
         rc.Width = siz.Width - mgn - mgn : rc.X = mgn
 
         mgn = siz.Height / 10
-        If mgn < 20 Then mgn = 20
+        If mgn < GRP_MIN_MARGIN_Y Then mgn = GRP_MIN_MARGIN_Y
         If mgn > GRP_MAX_MARGIN_Y Then mgn = GRP_MAX_MARGIN_Y
         rc.Height = siz.Height - mgn - mgn : rc.Y = mgn
 
-        Dim p As Pen = New Pen(GRP_SCALE_LINE_COLOR, 0.5F)
+        Dim p As Pen = New Pen(GRP_SCALE_LINE_COLOR, GRP_SCALE_LINE_WIDTH)
         p.DashStyle = Drawing2D.DashStyle.Dot
 
         '目盛点線描画（縦）
-        mgn = rc.Width / 10 '1インターバルあたりの幅を取得
+        mgn = rc.Width / GRP_X_SCALE_NUM '1インターバルあたりの幅を取得
 
         Dim p1f As New PointF(rc.X + mgn, rc.Y), p2f As New PointF(rc.X + mgn, rc.Y + rc.Height)
-        For i As Integer = 1 To 9
+        For i As Integer = 1 To GRP_X_SCALE_NUM - 1
             g.DrawLine(p, p1f, p2f)
             p1f.X += mgn : p2f.X += mgn
         Next
 
         '目盛点線描画（横）
-        mgn = rc.Height / 8 '1インターバルあたりの幅を取得
+        mgn = rc.Height / GRP_Y_SCALE_NUM '1インターバルあたりの幅を取得
 
         p1f.X = rc.X : p1f.Y = rc.Y + mgn
         p2f.X = rc.X + rc.Width : p2f.Y = rc.Y + mgn
-        For i As Integer = 1 To 7
+        For i As Integer = 1 To GRP_Y_SCALE_NUM - 1
             g.DrawLine(p, p1f, p2f)
             p1f.Y += mgn : p2f.Y += mgn
         Next
@@ -297,7 +297,7 @@ Partial Public Class frmMain
         p.Dispose()
 
         'グラフ枠描画
-        p = New Pen(GRP_AXIS_LINE_COLOR, 1.0F)
+        p = New Pen(GRP_AXIS_LINE_COLOR, GRP_AXIS_LINE_WIDTH)
         g.DrawRectangle(p, rc.X, rc.Y, rc.Width, rc.Height)
         p.Dispose()
 
@@ -379,7 +379,7 @@ Partial Public Class frmMain
                     p1f.Y = t
                 End If
 
-                p = New Pen(_GrpInfo.VClr(i), 1.0F)
+                p = New Pen(_GrpInfo.VClr(i), GRP_DATA_LINE_WIDTH)
 
                 For x = 1 To _GrpInfo.XAxis * GRP_X_SCALE_NUM
 
@@ -429,7 +429,7 @@ Partial Public Class frmMain
                 p1f.X = CSng((_Logging.X(r0) - ofsXValue) * xs) + p0f.X
                 p1f.Y = CSng((_Logging.Y(_GrpInfo.VIdx(i))(r0) - y0) * ys) + p0f.Y
 
-                p = New Pen(_GrpInfo.VClr(i), 1.0F)
+                p = New Pen(_GrpInfo.VClr(i), GRP_DATA_LINE_WIDTH)
 
                 For x = 1 To _GrpInfo.XAxis * GRP_X_SCALE_NUM
 
@@ -483,7 +483,7 @@ Partial Public Class frmMain
 
     Private Sub __DrawScaleNumber(ByVal g As Graphics)
 
-        Dim f As New Font(__FONT_NAME, 9)
+        Dim f As New Font(__FONT_NAME, __FONT_SIZE)
         Dim rc As RectangleF
         Dim fmt As New StringFormat()
         Dim i As Integer
@@ -493,9 +493,9 @@ Partial Public Class frmMain
         fmt.LineAlignment = StringAlignment.Center
 
         'グラフ描画エリア下部に時間軸スケール描画
-        rc.X = _GrpInfo.AxisRC.X - _GrpInfo.AxisRC.Width / 10 / 2
+        rc.X = _GrpInfo.AxisRC.X - _GrpInfo.AxisRC.Width / GRP_X_SCALE_NUM / 2
         rc.Y = _GrpInfo.AxisRC.Y + _GrpInfo.AxisRC.Height
-        rc.Width = _GrpInfo.AxisRC.Width / 10
+        rc.Width = _GrpInfo.AxisRC.Width / GRP_X_SCALE_NUM
         rc.Height = g.VisibleClipBounds.Height - _GrpInfo.AxisRC.Y - _GrpInfo.AxisRC.Height
 
         Dim dd As Double = CDbl(_GrpInfo.XAxis * _LogInfo.Interval)
@@ -503,14 +503,14 @@ Partial Public Class frmMain
         For i = 0 To GRP_X_SCALE_NUM
             ' Labels are start time + i screen divisions, in seconds. With scrRec.Value 40,
             ' Interval 100 and XAxis 5, i = 2 gives (4000 + 1000) / 1000 = 5.
-            str = ((scrRec.Value * _LogInfo.Interval + CDbl(dd * i)) / 1000).ToString()
+            str = ((scrRec.Value * _LogInfo.Interval + dd * i) / 1000).ToString()
             If i = 0 OrElse i = GRP_X_SCALE_NUM Then str &= "s"
             g.DrawString(str, f, GRP_SCALE_STRING_COLOR, rc, fmt)
             rc.X += rc.Width
         Next
 
         'グラフ描画エリア左部にオンオフスケール描画
-        rc.X = 0 : rc.Y = _GrpInfo.AxisRC.Y : rc.Width = _GrpInfo.AxisRC.X : rc.Height = _GrpInfo.AxisRC.Height / 8
+        rc.X = 0 : rc.Y = _GrpInfo.AxisRC.Y : rc.Width = _GrpInfo.AxisRC.X : rc.Height = _GrpInfo.AxisRC.Height / GRP_Y_SCALE_NUM
 
         For i = 0 To _GrpInfo.ViewCount - 1
             If _LogInfo.DevInfo(_GrpInfo.VIdx(i)).ValueType = DeviceInformation.DataType.BIT Then
@@ -525,13 +525,13 @@ Partial Public Class frmMain
         rc.X = _GrpInfo.AxisRC.X + _GrpInfo.AxisRC.Width
         ' The first box sits half a row below the bottom line. Moving up one eighth at a time, the
         ' 9 labels centre on the 8 divisions.
-        rc.Y = _GrpInfo.AxisRC.Y + _GrpInfo.AxisRC.Height - _GrpInfo.AxisRC.Height / 8 / 2
-        rc.Width = g.VisibleClipBounds.Width - _GrpInfo.AxisRC.X - _GrpInfo.AxisRC.Width : rc.Height = _GrpInfo.AxisRC.Height / 8
+        rc.Y = _GrpInfo.AxisRC.Y + _GrpInfo.AxisRC.Height - _GrpInfo.AxisRC.Height / GRP_Y_SCALE_NUM / 2
+        rc.Width = g.VisibleClipBounds.Width - _GrpInfo.AxisRC.X - _GrpInfo.AxisRC.Width : rc.Height = _GrpInfo.AxisRC.Height / GRP_Y_SCALE_NUM
 
-        dd = (lblYMax._Data.Value - lblYMin._Data.Value) / 8
+        dd = (lblYMax._Data.Value - lblYMin._Data.Value) / GRP_Y_SCALE_NUM
 
-        For i = 0 To 8
-            str = (lblYMin._Data.Value + CDbl(dd * i)).ToString()
+        For i = 0 To GRP_Y_SCALE_NUM
+            str = (lblYMin._Data.Value + dd * i).ToString()
             g.DrawString(str, f, GRP_SCALE_STRING_COLOR, rc, fmt)
             rc.Y -= rc.Height
         Next
@@ -543,7 +543,7 @@ Partial Public Class frmMain
 
     Private Sub __DrawLegend(ByVal g As Graphics)
 
-        Dim f As New Font(__FONT_NAME, 9)
+        Dim f As New Font(__FONT_NAME, __FONT_SIZE)
         Dim p As Pen
         Dim rc() As RectangleF
         Dim fmt As New StringFormat()
@@ -568,7 +568,7 @@ Partial Public Class frmMain
             sz = g.MeasureString(str(i), f)
 
             ' 20 px is reserved for the colour sample line to the left of the right-aligned text.
-            rc(i).Width = 20.0F + CSng(Math.Ceiling(sz.Width)) : rc(i).Height = CSng(Math.Ceiling(sz.Height))
+            rc(i).Width = GRP_LEGEND_LINE_LENGTH + CSng(Math.Ceiling(sz.Width)) : rc(i).Height = CSng(Math.Ceiling(sz.Height))
 
             If i = 0 Then
                 rc(i).X = 4 : rc(i).Y = 4
@@ -589,8 +589,8 @@ Partial Public Class frmMain
             ' Row numbers never decrease, so the loop ends at the first item on row 3. Only two
             ' rows of legend are drawn.
             If rn(j) >= 3 Then Exit For
-            p = New Pen(_GrpInfo.VClr(j), 1.0F)
-            g.DrawLine(p, rc(j).X, rc(j).Y + rc(j).Height / 2 - 1, rc(j).X + 20, rc(j).Y + rc(j).Height / 2 - 1)
+            p = New Pen(_GrpInfo.VClr(j), GRP_LEGEND_LINE_WIDTH)
+            g.DrawLine(p, rc(j).X, rc(j).Y + rc(j).Height / 2 - 1, rc(j).X + GRP_LEGEND_LINE_LENGTH, rc(j).Y + rc(j).Height / 2 - 1)
             p.Dispose()
             g.DrawString(str(j), f, GRP_LEGEND_STRING_COLOR, rc(j), fmt)
         Next
@@ -749,7 +749,7 @@ Partial Public Class frmMain
                     End If
                 End If
 
-                dlg.Close() : CType(dlg, IComponent).Dispose() : dlg = Nothing
+                dlg.Close() : dlg.Dispose() : dlg = Nothing
             End If
 
         ElseIf ndx = 1 Then
@@ -834,13 +834,13 @@ Partial Public Class frmMain
 
             '100%
 
-            Me.Opacity = 1.0
+            Me.Opacity = MAX_OPACITY
 
         ElseIf ndx = 3 Then
 
             '不透明度アップ(+10)
 
-            If Me.Opacity < 1.0 Then Me.Opacity += INC_OPACITY
+            If Me.Opacity < MAX_OPACITY Then Me.Opacity += INC_OPACITY
 
         ElseIf ndx = 4 Then
 
@@ -875,9 +875,9 @@ Partial Public Class frmMain
 
         ' The Ethernet label (3) and serial label (5) stay hidden when the default line is not of
         ' that kind, even though the menu check toggles.
-        If ndx = 3 AndAlso Not PLC.IsEther(PLC.DefaultConnection) Then
+        If ndx = STS_BAR_IDX_IP AndAlso Not PLC.IsEther(PLC.DefaultConnection) Then
             fChecked = False
-        ElseIf ndx = 5 AndAlso Not PLC.IsSerial(PLC.DefaultConnection) Then
+        ElseIf ndx = STS_BAR_IDX_COM AndAlso Not PLC.IsSerial(PLC.DefaultConnection) Then
             fChecked = False
         End If
 

@@ -86,19 +86,19 @@ Partial Public Class frmMain
     Private Sub InitializeControlArray()
         'コントロールを配列へ関連づけ
         Call _StsBar.Initialize()
-        _StsBar.Menu(0) = Me.mnuView60
-        _StsBar.Menu(1) = Me.mnuView61
-        _StsBar.Menu(2) = Me.mnuView62
-        _StsBar.Menu(3) = Me.mnuView63
-        _StsBar.Menu(4) = Me.mnuView64
-        _StsBar.Menu(5) = Me.mnuView65
+        _StsBar.Menu(STS_BAR_IDX_MODE) = Me.mnuView60
+        _StsBar.Menu(STS_BAR_IDX_TIME) = Me.mnuView61
+        _StsBar.Menu(STS_BAR_IDX_ERR) = Me.mnuView62
+        _StsBar.Menu(STS_BAR_IDX_IP) = Me.mnuView63
+        _StsBar.Menu(STS_BAR_IDX_PORT) = Me.mnuView64
+        _StsBar.Menu(STS_BAR_IDX_COM) = Me.mnuView65
 
-        _StsBar.Lbl(0) = Me.stsRun
-        _StsBar.Lbl(1) = Me.stsProcessing
-        _StsBar.Lbl(2) = Me.stsError
-        _StsBar.Lbl(3) = Me.stsIP
-        _StsBar.Lbl(4) = Me.stsPort
-        _StsBar.Lbl(5) = Me.stsComm
+        _StsBar.Lbl(STS_BAR_IDX_MODE) = Me.stsRun
+        _StsBar.Lbl(STS_BAR_IDX_TIME) = Me.stsProcessing
+        _StsBar.Lbl(STS_BAR_IDX_ERR) = Me.stsError
+        _StsBar.Lbl(STS_BAR_IDX_IP) = Me.stsIP
+        _StsBar.Lbl(STS_BAR_IDX_PORT) = Me.stsPort
+        _StsBar.Lbl(STS_BAR_IDX_COM) = Me.stsComm
     End Sub
 
     Private Sub InitializeVal()
@@ -178,15 +178,15 @@ Partial Public Class frmMain
         Me.stsComm.Text = str
 
         If PLC.IsEther(no) Then
-            Me.stsIP.Visible = _StsBar.Menu(3).Checked
-            Me.stsPort.Visible = _StsBar.Menu(4).Checked
+            Me.stsIP.Visible = _StsBar.Menu(STS_BAR_IDX_IP).Checked
+            Me.stsPort.Visible = _StsBar.Menu(STS_BAR_IDX_PORT).Checked
 
             Me.stsComm.Visible = False
         Else
             Me.stsIP.Visible = False
-            Me.stsPort.Visible = _StsBar.Menu(4).Checked
+            Me.stsPort.Visible = _StsBar.Menu(STS_BAR_IDX_PORT).Checked
 
-            Me.stsComm.Visible = _StsBar.Menu(5).Checked
+            Me.stsComm.Visible = _StsBar.Menu(STS_BAR_IDX_COM).Checked
         End If
     End Sub
 
@@ -256,7 +256,7 @@ Partial Public Class frmMain
 
                         Case "Opacity"
                             Double.TryParse(val, digVal)
-                            If digVal < MIN_OPACITY OrElse digVal > 1 Then digVal = 1
+                            If digVal < MIN_OPACITY OrElse digVal > MAX_OPACITY Then digVal = MAX_OPACITY
                             Me.Opacity = digVal
 
                         Case "Minimized"
@@ -313,7 +313,7 @@ Partial Public Class frmMain
                             End If
 
                         Case Else
-                            If key.StartsWith("StatusLabel") AndAlso Integer.TryParse(key.Substring(11), intIdx) AndAlso intIdx >= 0 AndAlso intIdx < 6 Then
+                            If key.StartsWith("StatusLabel") AndAlso Integer.TryParse(key.Substring(11), intIdx) AndAlso intIdx >= 0 AndAlso intIdx < MAX_STATUS_BAR_ITEM Then
                                 If intVal <> 0 Then
                                     _StsBar.Lbl(intIdx).Visible = True
                                     _StsBar.Menu(intIdx).Checked = True
@@ -360,7 +360,7 @@ Partial Public Class frmMain
             lstVal.Add("TopMost=0")
         End If
 
-        lstVal.Add("Opacity=" & CType(Me.Opacity, Double).ToString("F2"))
+        lstVal.Add("Opacity=" & Me.Opacity.ToString("F2"))
 
         Call iniFile.SetValueSection("DevLogForm", lstVal.ToArray())
 

@@ -76,9 +76,9 @@ Partial Public Class frmMain
         Public Menu() As ToolStripMenuItem
         Public Lbl() As ToolStripStatusLabel
         Public Sub Initialize()
-            ' ReDim to 5 gives six elements, indices 0 to 5.
-            ReDim Me.Menu(5)
-            ReDim Me.Lbl(5)
+            ' One element per status bar item, indices 0 to MAX_STATUS_BAR_ITEM - 1.
+            ReDim Me.Menu(MAX_STATUS_BAR_ITEM - 1)
+            ReDim Me.Lbl(MAX_STATUS_BAR_ITEM - 1)
         End Sub
     End Structure
     Private Structure ApplicationInformation
@@ -235,16 +235,16 @@ Partial Public Class frmMain
             If PLC.IsEther(PLC.DefaultConnection) Then
                 ' Port numbers are limited to 0 to &HFFFF (65535), and COM ports are limited to 1
                 ' to 256.
-                Using dlg As New frmInputValue("接続先ポート番号入力", PLC.PortNumber(PLC.DefaultConnection), 0, &HFFFF, frmInputValue.LimitType.None), ip As frmInputValue = dlg
-                    If ip.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                        PLC.PortNumber(PLC.DefaultConnection) = ip.ResultToINT32
+                Using dlg As New frmInputValue("接続先ポート番号入力", PLC.PortNumber(PLC.DefaultConnection), 0, &HFFFF, frmInputValue.LimitType.None)
+                    If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                        PLC.PortNumber(PLC.DefaultConnection) = dlg.ResultToINT32
                         stsPort.Text = "Port: " & PLC.PortNumber(PLC.DefaultConnection)
                     End If
                 End Using
             ElseIf PLC.IsSerial(PLC.DefaultConnection) Then
-                Using dlg As New frmInputValue("COMポート番号入力", PLC.COMPort(PLC.DefaultConnection), 1, 256, frmInputValue.LimitType.None), ip As frmInputValue = dlg
-                    If ip.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
-                        PLC.COMPort(PLC.DefaultConnection) = ip.ResultToINT32
+                Using dlg As New frmInputValue("COMポート番号入力", PLC.COMPort(PLC.DefaultConnection), 1, 256, frmInputValue.LimitType.None)
+                    If dlg.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                        PLC.COMPort(PLC.DefaultConnection) = dlg.ResultToINT32
                         stsPort.Text = "COM: " & PLC.COMPort(PLC.DefaultConnection)
                     End If
                 End Using
@@ -317,7 +317,7 @@ Partial Public Class frmMain
     Private Sub dgvItem_CellPainting(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellPaintingEventArgs) Handles dgvItem.CellPainting
         ' When the current cell is in the colour column, the selection highlight is left out so
         ' the cell keeps showing its line colour. Row -1, the header, is skipped.
-        If e.RowIndex >= 0 AndAlso e.ColumnIndex = 3 AndAlso Me.dgvItem.CurrentCell.ColumnIndex = 3 Then
+        If e.RowIndex >= 0 AndAlso e.ColumnIndex = COL_IDX_COLOR AndAlso Me.dgvItem.CurrentCell.ColumnIndex = COL_IDX_COLOR Then
             Dim pp As DataGridViewPaintParts = e.PaintParts And Not DataGridViewPaintParts.SelectionBackground
             e.Paint(e.ClipBounds, pp)
             e.Handled = True
@@ -332,12 +332,12 @@ Partial Public Class frmMain
     Private Sub dgvItem_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvItem.CellValueChanged
         Static fsync As Boolean = False
         If _fViewing = False AndAlso fsync = False AndAlso e.RowIndex >= 0 Then
-            If e.ColumnIndex = 2 Then
+            If e.ColumnIndex = COL_IDX_VIEW Then
                 'グラフ表示チェック処理
                 '表示数が制限を超えた場合には表示を取り消す
                 Dim cnt As Integer = 0
                 For i As Integer = 0 To Me.dgvItem.RowCount - 1
-                    If CBool(Me.dgvItem(2, i).Value) Then
+                    If CBool(Me.dgvItem(COL_IDX_VIEW, i).Value) Then
                         cnt += 1
                     End If
                 Next
@@ -358,7 +358,7 @@ Partial Public Class frmMain
         '１クリックでチェックを付けるための処理
         If _fViewing = False AndAlso dgvItem.CurrentCell.RowIndex >= 0 Then
             Select Case dgvItem.CurrentCell.ColumnIndex
-                Case 2
+                Case COL_IDX_VIEW
                     If dgvItem.IsCurrentCellDirty Then
                         dgvItem.CommitEdit(DataGridViewDataErrorContexts.Commit)
                     End If
@@ -390,8 +390,8 @@ Partial Public Class frmMain
             ' Only the colour column (3) opens an editor, and the check column (2) is handled by
             ' the value-changed events.
             Select Case c
-                Case 0
-                Case 2
+                Case COL_IDX_NUMBER
+                Case COL_IDX_VIEW
                     Exit Sub
                 Case Else
             End Select
@@ -400,19 +400,19 @@ Partial Public Class frmMain
         '編集処理
         With _LogInfo.DevInfo(r)
             Select Case c
-                Case 3
-                    Dim fnoctrl As Boolean = False
+                Case COL_IDX_COLOR
+                    Dim fNormalType As Boolean = False
                     Dim fctrl As Boolean = False
                     If EditStyle.ColorSelType = EditStyle.ColorSelection.Normal Then
-                        fnoctrl = True
+                        fNormalType = True
                     End If
                     If KeyState.IsShift = True OrElse KeyState.IsCtrl = True Then
                         fctrl = True
                     End If
-                    ' The Shift or Ctrl key swaps the picker: with the DotNet setting the key
+                    ' The Shift or Ctrl key swaps the picker: with the Normal setting the key
                     ' brings up frmSelectColor, and without it the key brings up the standard
                     ' ColorDialog.
-                    If fnoctrl = fctrl Then
+                    If fNormalType = fctrl Then
                         Using c0 As New frmSelectColor(.Color, EditStyle.WithFocus)
                             c0.Text = "グラフの線色を選択 " & .Device
                             If c0.ShowDialog(Me) = System.Windows.Forms.DialogResult.OK Then
