@@ -282,13 +282,13 @@ Public Class CmdActControl
     ''' 変更時に選択中のコマンドリストのアイテムを更新します。
     ''' </summary>
     Private Sub UpdateItem()
-        Dim devIdx As Integer = Me.lstCmd.SelectedIndex
+        Dim cmdIdx As Integer = Me.lstCmd.SelectedIndex
 
-        If devIdx < 0 Then Exit Sub
+        If cmdIdx < 0 Then Exit Sub
         '入力値項目チェック メッセージ
         If Me.IsItemOK = False Then Exit Sub
 
-        With Me._Cmd.Item(devIdx)
+        With Me._Cmd.Item(cmdIdx)
             ' btnUp._IsSelectable is used as the input-mode flag throughout. SetInputStyle keeps
             ' it in step with which of cmbType or lblType is visible.
             If Me.btnUp._IsSelectable Then
@@ -304,7 +304,7 @@ Public Class CmdActControl
 
         ' lstCmd.Items and _Cmd always hold the same count in the same order. Every change to one
         ' is mirrored at the same index in the other.
-        Me.lstCmd.Items.Item(devIdx) = Me.MakeViewItemString(Me._Cmd.Item(devIdx))
+        Me.lstCmd.Items.Item(cmdIdx) = Me.MakeViewItemString(Me._Cmd.Item(cmdIdx))
     End Sub
 
     ''' <summary>
@@ -392,11 +392,11 @@ Public Class CmdActControl
     ''' </summary>
     Private Function IsSameItem() As Boolean
         Dim i As Integer
-        Dim devIdx As Integer = Me.lstCmd.SelectedIndex
+        Dim cmdIdx As Integer = Me.lstCmd.SelectedIndex
 
-        If devIdx < 0 Then Return False
+        If cmdIdx < 0 Then Return False
 
-        With Me._Cmd.Item(devIdx)
+        With Me._Cmd.Item(cmdIdx)
             If Me.btnUp._IsSelectable Then
                 If Not Me._TypeDic.TryGetValue(Me.cmbType.Text, i) Then
                     Return False
@@ -449,19 +449,19 @@ Public Class CmdActControl
     Private Sub btnUp_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUp.Click
         Dim act As CmdAct
         Dim strList As String
-        Dim devIdx As Integer = Me.lstCmd.SelectedIndex
+        Dim cmdIdx As Integer = Me.lstCmd.SelectedIndex
 
         ' Values below 1 cover both no selection and the top item.
-        If devIdx < 1 Then Exit Sub
+        If cmdIdx < 1 Then Exit Sub
         '一つ上へ
-        act = CType(Me._Cmd.Item(devIdx).Clone, CmdAct)
-        Me._Cmd.RemoveAt(devIdx)
-        Me._Cmd.Insert(devIdx - 1, act)
+        act = CType(Me._Cmd.Item(cmdIdx).Clone, CmdAct)
+        Me._Cmd.RemoveAt(cmdIdx)
+        Me._Cmd.Insert(cmdIdx - 1, act)
         '
-        strList = CStr(Me.lstCmd.Items.Item(devIdx))
-        Me.lstCmd.Items.RemoveAt(devIdx)
-        Me.lstCmd.Items.Insert(devIdx - 1, strList)
-        Me.lstCmd.SelectedIndex = devIdx - 1
+        strList = CStr(Me.lstCmd.Items.Item(cmdIdx))
+        Me.lstCmd.Items.RemoveAt(cmdIdx)
+        Me.lstCmd.Items.Insert(cmdIdx - 1, strList)
+        Me.lstCmd.SelectedIndex = cmdIdx - 1
     End Sub
 
     ''' <summary>
@@ -470,20 +470,20 @@ Public Class CmdActControl
     Private Sub btnDown_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnDown.Click
         Dim act As CmdAct
         Dim strList As String
-        Dim devIdx As Integer = Me.lstCmd.SelectedIndex
+        Dim cmdIdx As Integer = Me.lstCmd.SelectedIndex
 
-        If devIdx < 0 Then Exit Sub
+        If cmdIdx < 0 Then Exit Sub
         ' The last item cannot move down.
-        If devIdx = Me._Cmd.Count - 1 Then Exit Sub
+        If cmdIdx = Me._Cmd.Count - 1 Then Exit Sub
         '一つ下へ
-        act = CType(Me._Cmd.Item(devIdx).Clone, CmdAct)
-        Me._Cmd.RemoveAt(devIdx)
-        Me._Cmd.Insert(devIdx + 1, act)
+        act = CType(Me._Cmd.Item(cmdIdx).Clone, CmdAct)
+        Me._Cmd.RemoveAt(cmdIdx)
+        Me._Cmd.Insert(cmdIdx + 1, act)
         '
-        strList = CStr(Me.lstCmd.Items.Item(devIdx))
-        Me.lstCmd.Items.RemoveAt(devIdx)
-        Me.lstCmd.Items.Insert(devIdx + 1, strList)
-        Me.lstCmd.SelectedIndex = devIdx + 1
+        strList = CStr(Me.lstCmd.Items.Item(cmdIdx))
+        Me.lstCmd.Items.RemoveAt(cmdIdx)
+        Me.lstCmd.Items.Insert(cmdIdx + 1, strList)
+        Me.lstCmd.SelectedIndex = cmdIdx + 1
     End Sub
 
     ''' <summary>
@@ -502,17 +502,17 @@ Public Class CmdActControl
     ''' ボタン;btnRemove > コマンドリストの選択中アイテムを削除します。
     ''' </summary>
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
-        Dim devIdx As Integer = Me.lstCmd.SelectedIndex
+        Dim cmdIdx As Integer = Me.lstCmd.SelectedIndex
 
-        If devIdx < 0 Then Exit Sub
-        Me._Cmd.RemoveAt(devIdx)
-        Me.lstCmd.Items.RemoveAt(devIdx)
+        If cmdIdx < 0 Then Exit Sub
+        Me._Cmd.RemoveAt(cmdIdx)
+        Me.lstCmd.Items.RemoveAt(cmdIdx)
         ' After removing the last item, the previous one is selected. Once the list is empty this
         ' becomes -1, which clears the selection and disables grpAct.
-        If devIdx > Me._Cmd.Count - 1 Then
-            devIdx = devIdx - 1
+        If cmdIdx > Me._Cmd.Count - 1 Then
+            cmdIdx = cmdIdx - 1
         End If
-        Me.lstCmd.SelectedIndex = devIdx
+        Me.lstCmd.SelectedIndex = cmdIdx
     End Sub
 
     ''' <summary>

@@ -980,18 +980,18 @@ Public Class DevData
 
             Case DevData.DatType.UINT32CAL
                 ' The UInt32 overload keeps the formula input non-negative.
-                Dim real As UInt32 = DataConvert.S2U(Me._Value)
+                Dim raw As UInt32 = DataConvert.S2U(Me._Value)
 
                 '実数 = (デバイス値□a □b)
                 If Me._CalcType = CalcType.None Then
-                    Me._ArgInfo.DataText = real.ToString()
+                    Me._ArgInfo.DataText = raw.ToString()
                 Else
                     Dim dbl As Double
 
-                    If Me.CalculateWord2Real(dbl, real) Then
+                    If Me.CalculateWord2Real(dbl, raw) Then
                         Me._ArgInfo.DataText = dbl.ToString(Me._FloatFmt)
                     Else
-                        Me._ArgInfo.DataText = "Err(" + real.ToString() + ")"
+                        Me._ArgInfo.DataText = "Err(" + raw.ToString() + ")"
                     End If
                 End If
 
@@ -1326,16 +1326,16 @@ Public Class DevData
                                       Me._Min, Me._Max, Me._Digit, Me._IsExp)
                     If dlgIVal.ShowDialog(owner) = DialogResult.OK Then
                         Dim rda As Integer
-                        Dim hb As Short
                         Dim lb As Short
+                        Dim hb As Short
                         If Me.CalculateReal2Word(rda, dlgIVal.ResultToLFLT) Then
-                            DataConvert.DoubleWord2Word(rda, hb, lb)
+                            DataConvert.DoubleWord2Word(rda, lb, hb)
                             ' The value is accepted only when the second word from DoubleWord2Word
                             ' is 0 or -1, and then only the first word is written. Any other raw
                             ' value is logged and the method returns False.
-                            If (lb = 0) OrElse (lb = -1) Then
+                            If (hb = 0) OrElse (hb = -1) Then
                                 fExec = True
-                                WriteData(0) = hb
+                                WriteData(0) = lb
                             Else
                                 DebugLog.WriteMessage("DatType.INT16CAL Error >>> " + rda.ToString("X8"))
                             End If
@@ -1384,15 +1384,15 @@ Public Class DevData
                                       Me._Min, Me._Max, Me._Digit, Me._IsExp)
                     If dlgIVal.ShowDialog(owner) = DialogResult.OK Then
                         Dim rda As Integer
-                        Dim hb As Short
                         Dim lb As Short
+                        Dim hb As Short
                         If Me.CalculateReal2Word(rda, dlgIVal.ResultToLFLT) Then
-                            DataConvert.DoubleWord2Word(rda, hb, lb)
+                            DataConvert.DoubleWord2Word(rda, lb, hb)
                             ' UINT16CAL accepts only a second word of 0. Any other raw value is
                             ' logged and nothing is written.
-                            If lb = 0 Then
+                            If hb = 0 Then
                                 fExec = True
-                                WriteData(0) = hb
+                                WriteData(0) = lb
                             Else
                                 DebugLog.WriteMessage("DatType.UINT16CAL Error >>> " + rda.ToString("X8"))
                             End If

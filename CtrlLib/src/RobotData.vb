@@ -756,7 +756,7 @@ Public Class RobotData
         Dim fv As Boolean
         Dim CurMem As WorkInfoMemory
         Dim view() As ValueCompare = {_Work11, _Work12, _Work21, _Work22}
-        Dim FontInfo() As List(Of CompareDrawInfo) = {_Info11, _Info12, _Info21, _Info22}
+        Dim ObjList() As List(Of CompareDrawInfo) = {_Info11, _Info12, _Info21, _Info22}
 
         ' 表示条件が変わったら優先的に調べる
         If Not _View Is Nothing Then
@@ -799,7 +799,7 @@ Public Class RobotData
         '  条件取得
         CurMem = New WorkInfoMemory()
         ' Slots 0 to 3 are arm 1/hand 1, arm 1/hand 2, arm 2/hand 1 and arm 2/hand 2, in the
-        ' same order as view and FontInfo.
+        ' same order as view and ObjList.
         Dim colm() As WorkInfoMemory = {__Mem11, __Mem12, __Mem21, __Mem22}
         For w1 As Integer = 0 To 3
             ' メモリ情報取得
@@ -813,9 +813,9 @@ Public Class RobotData
                     CurMem.fView = view(w1).Compare()
                 End If
             End If
-            If Not FontInfo(w1) Is Nothing Then
+            If Not ObjList(w1) Is Nothing Then
                 ' The first matching display entry wins, as in the position list.
-                For Each item As CompareDrawInfo In FontInfo(w1)
+                For Each item As CompareDrawInfo In ObjList(w1)
                     If item.Use AndAlso item.Compare() Then
                         ' 描画情報取得
                         CurMem.Back = item.BackColor
@@ -1328,7 +1328,7 @@ Public Class RobotData
         Dim size As Single
         Dim brsbody, brsarm, brshand1, brshand2 As Brush
         Dim workfore(,), workfill(,) As Brush
-        Dim ansdPen() As Color
+        Dim handColors() As Color
         Dim f1arm2, isHShape As Boolean
         Dim font As Font
         Dim fOffset As Boolean
@@ -1337,24 +1337,24 @@ Public Class RobotData
         Dim w, w2 As Single
         Dim i As Integer
         Dim wb As Single
-        Dim ansdPenColor As Color
-        Dim ArrowPen As Pen
-        Dim ansd As Single
+        Dim outlineColor As Color
+        Dim outlinePen As Pen
+        Dim outlineWidth As Single
         Dim MemR() As Single
         Dim arm2_T As Single
         Dim rnum(,) As String
         Dim sf As System.Drawing.StringFormat
         Dim sz(20) As Single
-        Dim MemT, TargetOffset, loadrect, x1, isX, x2, zx1 As Single
-        Dim arrowpos() As PointF
-        Dim y1, isY, y2, zy1 As Single
+        Dim MemT, TargetOffset, wkRad, x1, cx, x2, zx1 As Single
+        Dim rotPos() As PointF
+        Dim y1, cy, y2, zy1 As Single
         Dim rr As RectangleF
         Dim hlen As Single
 
         MemR = New Single() {__MemR1, __MemR2}
         MemT = __MemT
         ' Drawn work radius. For example, WorkRadius 20 at Ratio 1.5 gives 30.
-        loadrect = _WorkRad * _Ratio
+        wkRad = _WorkRad * _Ratio
         ' ro(0) is one link length: 48 at Ratio 1 and ArmRatio 1.
         ro = New Single() {48.0! * _Ratio * _ArmRatio, 56.0! * _Ratio * _ArmRatio}
         size = 48.0! * _Ratio
@@ -1363,13 +1363,13 @@ Public Class RobotData
         ' H-shape bar spacing and bar length, scaled by Ratio.
         w2 = _HArmWidth * _Ratio
         w = _HArmLength * _Ratio
-        arrowpos = New PointF(3) {}
-        ArrowPen = New Pen(Color.Black)
+        rotPos = New PointF(3) {}
+        outlinePen = New Pen(Color.Black)
 
-        ansdPen = New Color() {_Hand1Color, _Hand2Color}
+        handColors = New Color() {_Hand1Color, _Hand2Color}
         ' 描画条件
-        ansd = 1.0!
-        ansdPenColor = Color.Black
+        outlineWidth = 1.0!
+        outlineColor = Color.Black
         brsbody = New SolidBrush(_BodyColor)
         brsarm = New SolidBrush(_ArmColor)
         brshand1 = New SolidBrush(_Hand1Color)
@@ -1392,7 +1392,7 @@ Public Class RobotData
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
         ' The position offsets shift the whole drawing, in pixels.
-        isX = _XCenter + __MemXOfs : isY = _YCenter + __MemYOfs
+        cx = _XCenter + __MemXOfs : cy = _YCenter + __MemYOfs
         g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
         g.PixelOffsetMode = Drawing2D.PixelOffsetMode.HighQuality
         ' ロボットのタイプを示すフラグ取得
@@ -1412,12 +1412,12 @@ Public Class RobotData
         xofs(0) = If(fOffset And Not isHShape, 12, 16) * _Ratio
         xofs(1) = If(fOffset, 8, 12) * _Ratio
         '' 描画(中心点)
-        DrawEllipse2(g, isX, isY, size / 2.0!, 0.0!, _BodyColor, ansdPenColor, ansd)
+        DrawEllipse2(g, cx, cy, size / 2.0!, 0.0!, _BodyColor, outlineColor, outlineWidth)
 
         '' 描画(Arm中心部)
         If isHShape = False Then
             ' Pass i = 0 draws arm 2 (double-arm types only), and pass i = 1 draws arm 1.
-            ' Drawing arm 2 first leaves arm 1 on top. MemR(1 - i), ansdPen(1 - i) and row 1 -
+            ' Drawing arm 2 first leaves arm 1 on top. MemR(1 - i), handColors(1 - i) and row 1 -
             ' i select the matching arm: arm 1 uses R1 and the hand 1 color, arm 2 uses R2 and
             ' the hand 2 color.
             For i = 0 To 1
@@ -1428,8 +1428,8 @@ Public Class RobotData
                     ' Only arm 2 has Arm2Offset added to its turn angle.
                     TargetOffset = MemT + If(i = 0, _Arm2Offset, 0.0!)
                     ' 左手座標
-                    Me.CoordRotate(arm2_T, ro(0) / 2.0!, 0.0!, arrowpos(0))
-                    x1 = rectoffset + arrowpos(0).X : y1 = arrowpos(0).Y
+                    Me.CoordRotate(arm2_T, ro(0) / 2.0!, 0.0!, rotPos(0))
+                    x1 = rectoffset + rotPos(0).X : y1 = rotPos(0).Y
                     ' 描画矩形の設定
                     rad(0) = xofs(0) / 2.0!
                     ' Non-symmetric links are 10 × Ratio wider at one end, so at Ratio 1 the
@@ -1440,7 +1440,7 @@ Public Class RobotData
                     ' and a smaller hub of radius size/3 is painted over the inner links
                     ' during arm 1's pass.
                     If Not (Not fOffset And i = 1) Then
-                        DrawOval2(g, -x1, -y1, ro(0), rad, arm2_T, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+                        DrawOval2(g, -x1, -y1, ro(0), rad, arm2_T, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
                     End If
                     If fOffset Or (Not fOffset And i = 1) Then
                         ' 描画矩形の設定
@@ -1452,61 +1452,61 @@ Public Class RobotData
                             rad(1) = xofs(0) / 2.0!
                         End If
                         ' 描画
-                        DrawOval2(g, x1, -y1, ro(0), rad, -arm2_T, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+                        DrawOval2(g, x1, -y1, ro(0), rad, -arm2_T, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
                     End If
                     ' 描画(中心点)
-                    If fOffset And i = 1 Then DrawEllipse2(g, isX, isY, size / 3.0!, 0.0!, _BodyColor, ansdPenColor, ansd)
+                    If fOffset And i = 1 Then DrawEllipse2(g, cx, cy, size / 3.0!, 0.0!, _BodyColor, outlineColor, outlineWidth)
 
                     ' 右手座標
-                    Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-                    Me.CoordRotate(-arm2_T, ro(0) / 2.0!, 0.0!, arrowpos(1))
-                    x1 = rectoffset + arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
+                    Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+                    Me.CoordRotate(-arm2_T, ro(0) / 2.0!, 0.0!, rotPos(1))
+                    x1 = rectoffset + rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
                     ' 描画矩形の設定
                     rad(0) = xofs(0) / 2.0!
                     rad(1) = xofs(0) / 2.0!
                     ' 描画
                     If Not (Not fOffset And i = 1) Then
-                        DrawOval2(g, -x1, -y1, ro(0), rad, -arm2_T, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+                        DrawOval2(g, -x1, -y1, ro(0), rad, -arm2_T, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
                     End If
                     If fOffset Or (Not fOffset And i = 1) Then
-                        DrawOval2(g, x1, -y1, ro(0), rad, arm2_T, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+                        DrawOval2(g, x1, -y1, ro(0), rad, arm2_T, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
                     End If
 
                     ' 中間部分(関節部)
                     If _fJoint Then
                         ' Joint circles sit at the elbow, ro(0) out along the inner link, on
                         ' the same sides as the links.
-                        Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-                        x1 = rectoffset + arrowpos(0).X : y1 = arrowpos(0).Y
+                        Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+                        x1 = rectoffset + rotPos(0).X : y1 = rotPos(0).Y
                         If Not (Not fOffset And i = 1) Then
-                            Me.CoordRotate(TargetOffset, x1, y1, arrowpos(1))
-                            zx1 = arrowpos(1).X : zy1 = arrowpos(1).Y
-                            DrawEllipse2(g, isX - zx1, isY - zy1, wb, 0.0!, _ArmColor, ansdPenColor, ansd)
+                            Me.CoordRotate(TargetOffset, x1, y1, rotPos(1))
+                            zx1 = rotPos(1).X : zy1 = rotPos(1).Y
+                            DrawEllipse2(g, cx - zx1, cy - zy1, wb, 0.0!, _ArmColor, outlineColor, outlineWidth)
                         End If
                         If fOffset Or (Not fOffset And i = 1) Then
-                            Me.CoordRotate(TargetOffset, -x1, y1, arrowpos(1))
-                            zx1 = arrowpos(1).X : zy1 = arrowpos(1).Y
-                            DrawEllipse2(g, isX - zx1, isY - zy1, wb, 0.0!, _ArmColor, ansdPenColor, ansd)
+                            Me.CoordRotate(TargetOffset, -x1, y1, rotPos(1))
+                            zx1 = rotPos(1).X : zy1 = rotPos(1).Y
+                            DrawEllipse2(g, cx - zx1, cy - zy1, wb, 0.0!, _ArmColor, outlineColor, outlineWidth)
                         End If
                     End If
 
                     ' Arm上部分(矩形回転)
-                    Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-                    Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(1))
+                    Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+                    Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(1))
                     ' The hand base ends up 2 × ro(0) × sin(arm2_T) from the body center along
                     ' the arm, plus rectoffset sideways. At Ratio 1, ArmRatio 1 and R = 0.5
                     ' that is 2 × 48 × 0.707 ≈ 68. R = 0 folds the hand onto the center, and a
                     ' negative R puts it on the opposite side.
-                    x1 = rectoffset + arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
-                    zx1 = isX : zy1 = isY - y1
+                    x1 = rectoffset + rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
+                    zx1 = cx : zy1 = cy - y1
                     ' The wrist bar is 24 × Ratio long across the arm, and the hand base sits
                     ' 5 × Ratio further out. The hand turns with TargetOffset about the body
                     ' center passed in sz(6) and sz(7).
-                    DrawRotateRect2(g, 0.0!, -y1, 24.0! * _Ratio, xofs(0), 0.0!, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+                    DrawRotateRect2(g, 0.0!, -y1, 24.0! * _Ratio, xofs(0), 0.0!, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
                     sz(0) = 24.0! * _Ratio : sz(1) = 48.0! * _Ratio : sz(2) = 36.0! * _Ratio
                     sz(3) = 24.0! * _Ratio : sz(4) = 16.0! * _Ratio : sz(5) = 32.0! * _Ratio
-                    sz(6) = isX : sz(7) = isY
-                    DrawRobotHand(g, zx1, zy1 - (5.0! * _Ratio), sz, ansdPen(1 - i), TargetOffset, 0.0!)
+                    sz(6) = cx : sz(7) = cy
+                    DrawRobotHand(g, zx1, zy1 - (5.0! * _Ratio), sz, handColors(1 - i), TargetOffset, 0.0!)
 
                     ' ハンド2の場合、反対にも描画
                     If (fOffset And Not f1arm2) Or fHanran Then
@@ -1514,15 +1514,15 @@ Public Class RobotData
                         ' points the opposite way (TargetOffset + 180) and always uses the
                         ' hand 2 color.
                         If fHanran Then
-                            Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(0))
-                            Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(1))
-                            x1 = rectoffset + arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
-                            zx1 = isX : zy1 = isY - y1
-                            DrawRotateRect2(g, 0.0!, -y1, 24.0! * _Ratio, xofs(0), 0.0!, isX, isY, TargetOffset + 180.0!, _ArmColor, ansdPenColor, ansd)
+                            Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(0))
+                            Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(1))
+                            x1 = rectoffset + rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
+                            zx1 = cx : zy1 = cy - y1
+                            DrawRotateRect2(g, 0.0!, -y1, 24.0! * _Ratio, xofs(0), 0.0!, cx, cy, TargetOffset + 180.0!, _ArmColor, outlineColor, outlineWidth)
                             sz(0) = 24.0! * _Ratio : sz(1) = 48.0! * _Ratio : sz(2) = 36.0! * _Ratio
                             sz(3) = 24.0! * _Ratio : sz(4) = 16.0! * _Ratio : sz(5) = 32.0! * _Ratio
-                            sz(6) = isX : sz(7) = isY
-                            DrawRobotHand(g, zx1, zy1 - (5.0! * _Ratio), sz, ansdPen(1), TargetOffset + 180.0!, 0.0!)
+                            sz(6) = cx : sz(7) = cy
+                            DrawRobotHand(g, zx1, zy1 - (5.0! * _Ratio), sz, handColors(1), TargetOffset + 180.0!, 0.0!)
                         End If
                     End If
                 End If
@@ -1539,26 +1539,26 @@ Public Class RobotData
                     If rst(1 - i, 0) Then
                         ' Workpieces are drawn in a second pass after every arm and hand, so
                         ' they lie on top of them.
-                        Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-                        Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(1))
-                        x1 = arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
+                        Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+                        Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(1))
+                        x1 = rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
                         ' The work center sits at the hand length sz(1) beyond the hand base,
                         ' less half the drawn radius. At Ratio 1, WorkRadius 20 and R = 0 that
                         ' is 48 - 10 = 38 from the center. sz(1) still holds the value set
                         ' during the arm pass, so that pass has to come first.
-                        Me.CoordRotate(TargetOffset, x1, y1 + sz(1) - loadrect / 2.0!, arrowpos(2))
-                        x1 = arrowpos(2).X : y1 = arrowpos(2).Y
+                        Me.CoordRotate(TargetOffset, x1, y1 + sz(1) - wkRad / 2.0!, rotPos(2))
+                        x1 = rotPos(2).X : y1 = rotPos(2).Y
                         If _WorkType = WorkShape.Round Then
                             ' A round work is filled and then outlined in black. A square work
                             ' is turned with the arm angle.
-                            g.FillEllipse(workfill(1 - i, 0), isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
-                            g.DrawEllipse(ArrowPen, isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
+                            g.FillEllipse(workfill(1 - i, 0), cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
+                            g.DrawEllipse(outlinePen, cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
                         ElseIf _WorkType = WorkShape.Square Then
-                            DrawRotateRect(g, CInt(isX - x1), CInt(isY - y1), CInt(loadrect * 2.0!), CInt(loadrect * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1 - i, 0), ArrowPen)
+                            DrawRotateRect(g, CInt(cx - x1), CInt(cy - y1), CInt(wkRad * 2.0!), CInt(wkRad * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1 - i, 0), outlinePen)
                         End If
                         ' The text box spans the work's width and one font line, and sf
                         ' centers the text both ways.
-                        rr = New RectangleF(isX - x1 - loadrect + 0.5!, isY - y1 - font.Height / 2.0! + 0.5!, loadrect * 2.0! + 1.0!, font.Height + 1)
+                        rr = New RectangleF(cx - x1 - wkRad + 0.5!, cy - y1 - font.Height / 2.0! + 0.5!, wkRad * 2.0! + 1.0!, font.Height + 1)
                         g.DrawString(rnum(1 - i, 0), font, workfore(1 - i, 0), rr, sf)
                     End If
 
@@ -1566,18 +1566,18 @@ Public Class RobotData
                     If rst(1 - i, 1) And fHanran Then
                         ' A hand 2 workpiece exists only on two-hand types, opposite the first
                         ' one.
-                        Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(0))
-                        Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(1))
-                        x1 = arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
-                        Me.CoordRotate(TargetOffset + 180.0!, x1, y1 + sz(1) - loadrect / 2.0!, arrowpos(2))
-                        x1 = arrowpos(2).X : y1 = arrowpos(2).Y
+                        Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(0))
+                        Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(1))
+                        x1 = rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
+                        Me.CoordRotate(TargetOffset + 180.0!, x1, y1 + sz(1) - wkRad / 2.0!, rotPos(2))
+                        x1 = rotPos(2).X : y1 = rotPos(2).Y
                         If _WorkType = WorkShape.Round Then
-                            g.FillEllipse(workfill(1 - i, 1), isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
-                            g.DrawEllipse(ArrowPen, isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
+                            g.FillEllipse(workfill(1 - i, 1), cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
+                            g.DrawEllipse(outlinePen, cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
                         ElseIf _WorkType = WorkShape.Square Then
-                            DrawRotateRect(g, CInt(isX - x1), CInt(isY - y1), CInt(loadrect * 2.0!), CInt(loadrect * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1 - i, 1), ArrowPen)
+                            DrawRotateRect(g, CInt(cx - x1), CInt(cy - y1), CInt(wkRad * 2.0!), CInt(wkRad * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1 - i, 1), outlinePen)
                         End If
-                        rr = New RectangleF(isX - x1 - loadrect + 0.5!, isY - y1 - font.Height / 2.0! + 0.5!, loadrect * 2.0! + 1.0!, font.Height + 1)
+                        rr = New RectangleF(cx - x1 - wkRad + 0.5!, cy - y1 - font.Height / 2.0! + 0.5!, wkRad * 2.0! + 1.0!, font.Height + 1)
                         g.DrawString(rnum(1 - i, 1), font, workfore(1 - i, 1), rr, sf)
                     End If
                 End If
@@ -1590,56 +1590,56 @@ Public Class RobotData
             TargetOffset = MemT
             rectoffset = 0.0!
             ' 左手座標
-            Me.CoordRotate(arm2_T, ro(0) / 2.0!, 0.0!, arrowpos(0))
-            x1 = rectoffset + arrowpos(0).X : y1 = arrowpos(0).Y
+            Me.CoordRotate(arm2_T, ro(0) / 2.0!, 0.0!, rotPos(0))
+            x1 = rectoffset + rotPos(0).X : y1 = rotPos(0).Y
             ' 描画矩形の設定
             rad(0) = xofs(0) / 2.0!
             rad(1) = xofs(0) / 2.0!
-            DrawOval2(g, -x1, -y1, ro(0), rad, arm2_T, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+            DrawOval2(g, -x1, -y1, ro(0), rad, arm2_T, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
             ' 右手座標
-            Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-            Me.CoordRotate(-arm2_T, ro(0) / 2.0!, 0.0!, arrowpos(1))
-            x1 = rectoffset + arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
+            Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+            Me.CoordRotate(-arm2_T, ro(0) / 2.0!, 0.0!, rotPos(1))
+            x1 = rectoffset + rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
             ' 描画矩形の設定
             rad(0) = xofs(0) / 2.0!
             rad(1) = xofs(0) / 2.0!
             ' 描画
-            DrawOval2(g, -x1, -y1, ro(0), rad, -arm2_T, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+            DrawOval2(g, -x1, -y1, ro(0), rad, -arm2_T, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
             ' 中間部分(関節部)
             If _fJoint Then
-                Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-                x1 = rectoffset + arrowpos(0).X : y1 = arrowpos(0).Y
+                Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+                x1 = rectoffset + rotPos(0).X : y1 = rotPos(0).Y
                 If Not (Not fOffset And i = 1) Then
-                    Me.CoordRotate(TargetOffset, x1, y1, arrowpos(1))
-                    zx1 = arrowpos(1).X : zy1 = arrowpos(1).Y
-                    DrawEllipse2(g, isX - zx1, isY - zy1, wb, 0.0!, _ArmColor, ansdPenColor, ansd)
+                    Me.CoordRotate(TargetOffset, x1, y1, rotPos(1))
+                    zx1 = rotPos(1).X : zy1 = rotPos(1).Y
+                    DrawEllipse2(g, cx - zx1, cy - zy1, wb, 0.0!, _ArmColor, outlineColor, outlineWidth)
                 End If
             End If
             ' 前後アーム1
-            Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-            Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(1))
-            x1 = rectoffset + arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
+            Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+            Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(1))
+            x1 = rectoffset + rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
             ' A cross bar w2 long joins the two side bars. In the 1 2 / 3 4 layout, hands 1
             ' and 3 face forward in the hand 1 color, and hands 2 and 4 face backward
             ' (TargetOffset + 180) in the hand 2 color.
-            DrawRotateRect2(g, 0.0!, -y1, w2, xofs(0), 0.0!, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+            DrawRotateRect2(g, 0.0!, -y1, w2, xofs(0), 0.0!, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
             ' 手首(円)
-            Me.CoordRotate(TargetOffset, x1, y1, arrowpos(1))
-            DrawEllipse2(g, isX - arrowpos(1).X, isY - arrowpos(1).Y, wb, 0.0!, _ArmColor, ansdPenColor, ansd)
+            Me.CoordRotate(TargetOffset, x1, y1, rotPos(1))
+            DrawEllipse2(g, cx - rotPos(1).X, cy - rotPos(1).Y, wb, 0.0!, _ArmColor, outlineColor, outlineWidth)
 
             ' 1 2
             ' 3 4 を表すイメージ
 
             ' 描画
-            Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(0))
-            Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(1))
-            x1 = rectoffset + arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
+            Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(0))
+            Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(1))
+            x1 = rectoffset + rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
             ' Side bars are placed w2/2 either side of the arm axis. At Ratio 1 with the
             ' default width of 50, that is 25 on each side, and each bar is 70 long.
             zx1 = x1 - w2 / 2.0! : zy1 = y1
-            DrawRotateRect2(g, zx1, y1, xofs(0), w, 0.0!, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+            DrawRotateRect2(g, zx1, y1, xofs(0), w, 0.0!, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
             zx1 = x1 + w2 / 2.0! : zy1 = y1
-            DrawRotateRect2(g, zx1, y1, xofs(0), w, 0.0!, isX, isY, TargetOffset, _ArmColor, ansdPenColor, ansd)
+            DrawRotateRect2(g, zx1, y1, xofs(0), w, 0.0!, cx, cy, TargetOffset, _ArmColor, outlineColor, outlineWidth)
 
             ' アーム2
             ''' ハンド
@@ -1648,117 +1648,117 @@ Public Class RobotData
             ' 1 with the defaults.
             hlen = w / 2.0!
             TargetOffset = MemT
-            Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-            Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(1))
-            x1 = arrowpos(0).X - arrowpos(1).X : y1 = -arrowpos(1).Y + arrowpos(0).Y
+            Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+            Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(1))
+            x1 = rotPos(0).X - rotPos(1).X : y1 = -rotPos(1).Y + rotPos(0).Y
             ' 1
-            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 + hlen, arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
-            DrawRotateRect(g, CInt(isX - x2), CInt(isY - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, ArrowPen)
+            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 + hlen, rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
+            DrawRotateRect(g, CInt(cx - x2), CInt(cy - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, outlinePen)
 
             sz(0) = 24.0! * _Ratio : sz(1) = 48.0! * _Ratio : sz(2) = 36.0! * _Ratio
             sz(3) = 24.0! * _Ratio : sz(4) = 16.0! * _Ratio : sz(5) = 32.0! * _Ratio
-            sz(6) = isX : sz(7) = isY
-            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 + hlen + (5.0! * _Ratio), arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
+            sz(6) = cx : sz(7) = cy
+            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 + hlen + (5.0! * _Ratio), rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
             ' Here the angle goes in ang2, so DrawRobotHand moves the Graphics itself and
             ' resets it afterward.
-            DrawRobotHand(g, isX - x2, isY - y2, sz, ansdPen(0), 0.0!, TargetOffset)
+            DrawRobotHand(g, cx - x2, cy - y2, sz, handColors(0), 0.0!, TargetOffset)
             ' 3
-            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 + hlen, arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
-            DrawRotateRect(g, CInt(isX - x2), CInt(isY - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, ArrowPen)
+            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 + hlen, rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
+            DrawRotateRect(g, CInt(cx - x2), CInt(cy - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, outlinePen)
 
             sz(0) = 24.0! * _Ratio : sz(1) = 48.0! * _Ratio : sz(2) = 36.0! * _Ratio
             sz(3) = 24.0! * _Ratio : sz(4) = 16.0! * _Ratio : sz(5) = 32.0! * _Ratio
-            sz(6) = isX : sz(7) = isY
-            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 + hlen + (5.0! * _Ratio), arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
-            DrawRobotHand(g, isX - x2, isY - y2, sz, ansdPen(0), 0.0!, TargetOffset)
+            sz(6) = cx : sz(7) = cy
+            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 + hlen + (5.0! * _Ratio), rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
+            DrawRobotHand(g, cx - x2, cy - y2, sz, handColors(0), 0.0!, TargetOffset)
             ' 4
-            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 - hlen, arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
-            DrawRotateRect(g, CInt(isX - x2), CInt(isY - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, ArrowPen)
+            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 - hlen, rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
+            DrawRotateRect(g, CInt(cx - x2), CInt(cy - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, outlinePen)
 
             sz(0) = 24.0! * _Ratio : sz(1) = 48.0! * _Ratio : sz(2) = 36.0! * _Ratio
             sz(3) = 24.0! * _Ratio : sz(4) = 16.0! * _Ratio : sz(5) = 32.0! * _Ratio
-            sz(6) = isX : sz(7) = isY
-            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 - hlen - (5.0! * _Ratio), arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
-            DrawRobotHand(g, isX - x2, isY - y2, sz, ansdPen(1), 0.0!, TargetOffset + 180.0!)
+            sz(6) = cx : sz(7) = cy
+            Me.CoordRotate(TargetOffset, x1 + w2 / 2.0!, y1 - hlen - (5.0! * _Ratio), rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
+            DrawRobotHand(g, cx - x2, cy - y2, sz, handColors(1), 0.0!, TargetOffset + 180.0!)
             ' 2
-            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 - hlen, arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
-            DrawRotateRect(g, CInt(isX - x2), CInt(isY - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, ArrowPen)
+            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 - hlen, rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
+            DrawRotateRect(g, CInt(cx - x2), CInt(cy - y2), CInt(24.0! * _Ratio), CInt(xofs(0)), TargetOffset, 0.0!, 0.0!, 0.0!, brsarm, outlinePen)
 
             sz(0) = 24.0! * _Ratio : sz(1) = 48.0! * _Ratio : sz(2) = 36.0! * _Ratio
             sz(3) = 24.0! * _Ratio : sz(4) = 16.0! * _Ratio : sz(5) = 32.0! * _Ratio
-            sz(6) = isX : sz(7) = isY
-            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 - hlen - (5.0! * _Ratio), arrowpos(2))
-            x2 = arrowpos(2).X : y2 = arrowpos(2).Y
-            DrawRobotHand(g, isX - x2, isY - y2, sz, ansdPen(1), 0.0!, TargetOffset + 180.0!)
+            sz(6) = cx : sz(7) = cy
+            Me.CoordRotate(TargetOffset, x1 - w2 / 2.0!, y1 - hlen - (5.0! * _Ratio), rotPos(2))
+            x2 = rotPos(2).X : y2 = rotPos(2).Y
+            DrawRobotHand(g, cx - x2, cy - y2, sz, handColors(1), 0.0!, TargetOffset + 180.0!)
             ' ワーク 前後アーム1
             ' 前ワーク
-            Me.CoordRotate(arm2_T, ro(0), 0.0!, arrowpos(0))
-            Me.CoordRotate(-arm2_T, ro(0), 0.0!, arrowpos(1))
-            x2 = arrowpos(0).X - arrowpos(1).X : y2 = -arrowpos(1).Y + arrowpos(0).Y
+            Me.CoordRotate(arm2_T, ro(0), 0.0!, rotPos(0))
+            Me.CoordRotate(-arm2_T, ro(0), 0.0!, rotPos(1))
+            x2 = rotPos(0).X - rotPos(1).X : y2 = -rotPos(1).Y + rotPos(0).Y
             TargetOffset = MemT
             ' Front workpieces use row 0 and rear workpieces use row 1; columns select the
             ' side. A front work center lies the hand length plus half the side bar length
             ' beyond the cross bar, less half the work radius. The rear pair mirrors this.
-            Me.CoordRotate(TargetOffset, x2 + (w2 / 2.0!), y2 + sz(1) - loadrect / 2.0! + (w / 2.0!), arrowpos(2))
+            Me.CoordRotate(TargetOffset, x2 + (w2 / 2.0!), y2 + sz(1) - wkRad / 2.0! + (w / 2.0!), rotPos(2))
             If rst(0, 0) Then
-                x1 = arrowpos(2).X : y1 = arrowpos(2).Y
+                x1 = rotPos(2).X : y1 = rotPos(2).Y
                 If _WorkType = WorkShape.Round Then
-                    g.FillEllipse(workfill(0, 0), isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
-                    g.DrawEllipse(ArrowPen, isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
+                    g.FillEllipse(workfill(0, 0), cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
+                    g.DrawEllipse(outlinePen, cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
                 ElseIf _WorkType = WorkShape.Square Then
-                    DrawRotateRect(g, CInt(isX - x1), CInt(isY - y1), CInt(loadrect * 2.0!), CInt(loadrect * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(0, 0), ArrowPen)
+                    DrawRotateRect(g, CInt(cx - x1), CInt(cy - y1), CInt(wkRad * 2.0!), CInt(wkRad * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(0, 0), outlinePen)
                 End If
-                rr = New RectangleF(isX - x1 - loadrect + 0.5!, isY - y1 - font.Height / 2.0! + 0.5!, loadrect * 2.0! + 1.0!, font.Height + 1)
+                rr = New RectangleF(cx - x1 - wkRad + 0.5!, cy - y1 - font.Height / 2.0! + 0.5!, wkRad * 2.0! + 1.0!, font.Height + 1)
                 g.DrawString(rnum(0, 0), font, workfore(0, 0), rr, sf)
             End If
-            Me.CoordRotate(TargetOffset, x2 - (w2 / 2.0!), y2 + sz(1) - loadrect / 2.0! + (w / 2.0!), arrowpos(2))
+            Me.CoordRotate(TargetOffset, x2 - (w2 / 2.0!), y2 + sz(1) - wkRad / 2.0! + (w / 2.0!), rotPos(2))
             If rst(0, 1) Then
-                x1 = arrowpos(2).X : y1 = arrowpos(2).Y
+                x1 = rotPos(2).X : y1 = rotPos(2).Y
                 If _WorkType = WorkShape.Round Then
-                    g.FillEllipse(workfill(0, 1), isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
-                    g.DrawEllipse(ArrowPen, isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
+                    g.FillEllipse(workfill(0, 1), cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
+                    g.DrawEllipse(outlinePen, cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
                 ElseIf _WorkType = WorkShape.Square Then
-                    DrawRotateRect(g, CInt(isX - x1), CInt(isY - y1), CInt(loadrect * 2.0!), CInt(loadrect * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(0, 1), ArrowPen)
+                    DrawRotateRect(g, CInt(cx - x1), CInt(cy - y1), CInt(wkRad * 2.0!), CInt(wkRad * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(0, 1), outlinePen)
                 End If
-                rr = New RectangleF(isX - x1 - loadrect + 0.5!, isY - y1 - font.Height / 2.0! + 0.5!, loadrect * 2.0! + 1.0!, font.Height + 1)
+                rr = New RectangleF(cx - x1 - wkRad + 0.5!, cy - y1 - font.Height / 2.0! + 0.5!, wkRad * 2.0! + 1.0!, font.Height + 1)
                 g.DrawString(rnum(0, 1), font, workfore(0, 1), rr, sf)
             End If
 
             ' 後ろワーク
-            Me.CoordRotate(TargetOffset, x2 - (w2 / 2.0!), y2 - sz(1) + loadrect / 2.0! - (w / 2.0!), arrowpos(2))
+            Me.CoordRotate(TargetOffset, x2 - (w2 / 2.0!), y2 - sz(1) + wkRad / 2.0! - (w / 2.0!), rotPos(2))
             If rst(1, 0) Then
-                x1 = arrowpos(2).X : y1 = arrowpos(2).Y
+                x1 = rotPos(2).X : y1 = rotPos(2).Y
                 If _WorkType = WorkShape.Round Then
-                    g.FillEllipse(workfill(1, 0), isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
-                    g.DrawEllipse(ArrowPen, isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
+                    g.FillEllipse(workfill(1, 0), cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
+                    g.DrawEllipse(outlinePen, cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
                 ElseIf _WorkType = WorkShape.Square Then
-                    DrawRotateRect(g, CInt(isX - x1), CInt(isY - y1), CInt(loadrect * 2.0!), CInt(loadrect * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1, 0), ArrowPen)
+                    DrawRotateRect(g, CInt(cx - x1), CInt(cy - y1), CInt(wkRad * 2.0!), CInt(wkRad * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1, 0), outlinePen)
                 End If
-                rr = New RectangleF(isX - x1 - loadrect + 0.5!, isY - y1 - font.Height / 2.0! + 0.5!, loadrect * 2.0! + 1.0!, font.Height + 1)
+                rr = New RectangleF(cx - x1 - wkRad + 0.5!, cy - y1 - font.Height / 2.0! + 0.5!, wkRad * 2.0! + 1.0!, font.Height + 1)
                 g.DrawString(rnum(1, 0), font, workfore(1, 0), rr, sf)
             End If
-            Me.CoordRotate(TargetOffset, x2 + (w2 / 2.0!), y2 - sz(1) + loadrect / 2.0! - (w / 2.0!), arrowpos(2))
+            Me.CoordRotate(TargetOffset, x2 + (w2 / 2.0!), y2 - sz(1) + wkRad / 2.0! - (w / 2.0!), rotPos(2))
             If rst(1, 1) Then
-                x1 = arrowpos(2).X : y1 = arrowpos(2).Y
+                x1 = rotPos(2).X : y1 = rotPos(2).Y
                 If _WorkType = WorkShape.Round Then
-                    g.FillEllipse(workfill(1, 1), isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
-                    g.DrawEllipse(ArrowPen, isX - x1 - loadrect, isY - y1 - loadrect, loadrect * 2.0!, loadrect * 2.0!)
+                    g.FillEllipse(workfill(1, 1), cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
+                    g.DrawEllipse(outlinePen, cx - x1 - wkRad, cy - y1 - wkRad, wkRad * 2.0!, wkRad * 2.0!)
                 ElseIf _WorkType = WorkShape.Square Then
-                    DrawRotateRect(g, CInt(isX - x1), CInt(isY - y1), CInt(loadrect * 2.0!), CInt(loadrect * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1, 1), ArrowPen)
+                    DrawRotateRect(g, CInt(cx - x1), CInt(cy - y1), CInt(wkRad * 2.0!), CInt(wkRad * 2.0!), TargetOffset, 0.0!, 0.0!, 0.0!, workfill(1, 1), outlinePen)
                 End If
-                rr = New RectangleF(isX - x1 - loadrect + 0.5!, isY - y1 - font.Height / 2.0! + 0.5!, loadrect * 2.0! + 1.0!, font.Height + 1)
+                rr = New RectangleF(cx - x1 - wkRad + 0.5!, cy - y1 - font.Height / 2.0! + 0.5!, wkRad * 2.0! + 1.0!, font.Height + 1)
                 g.DrawString(rnum(1, 1), font, workfore(1, 1), rr, sf)
             End If
         End If
         ' 描画(グラフィックオブジェクト解放)
-        ArrowPen.Dispose() : ArrowPen = Nothing
+        outlinePen.Dispose() : outlinePen = Nothing
         font.Dispose() : font = Nothing
         brsbody.Dispose() : brsbody = Nothing
         brsarm.Dispose() : brsarm = Nothing

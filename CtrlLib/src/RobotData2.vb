@@ -574,7 +574,7 @@ Public Class RobotData2
         Dim sb As New StringBuilder(512)
         Dim fFirst As Boolean = True
         Dim nLoop As Integer
-        Dim slove(3) As List(Of CompareDrawInfo2)
+        Dim ObjList(3) As List(Of CompareDrawInfo2)
 
         If _View IsNot Nothing Then
             If _View.Use Or Not fOnlyUse Then
@@ -610,13 +610,13 @@ Public Class RobotData2
             Next
         End If
 
-        slove(0) = _Info11
-        slove(1) = _Info12
-        slove(2) = _Info21
-        slove(3) = _Info22
+        ObjList(0) = _Info11
+        ObjList(1) = _Info12
+        ObjList(2) = _Info21
+        ObjList(3) = _Info22
         For nLoop = 0 To 3
-            If slove(nLoop) IsNot Nothing Then
-                For Each ci As CompareDrawInfo2 In slove(nLoop)
+            If ObjList(nLoop) IsNot Nothing Then
+                For Each ci As CompareDrawInfo2 In ObjList(nLoop)
                     If ci.Use Or Not fOnlyUse Then
                         If fFirst Then
                             fFirst = False
@@ -649,7 +649,7 @@ Public Class RobotData2
                 Next
             End If
             ' This clears only the local array slot. The field lists keep their contents.
-            slove(nLoop) = Nothing
+            ObjList(nLoop) = Nothing
         Next
 
         Return sb.ToString
@@ -664,7 +664,7 @@ Public Class RobotData2
     Public Function GetDeviceSize(ByVal fOnlyUse As Boolean) As Integer Implements CtrlLib.IDrawItem2.GetDeviceSize
         Dim nSize As Integer = 0
         Dim nLoop As Integer
-        Dim slove(3) As List(Of CompareDrawInfo2)
+        Dim ObjList(3) As List(Of CompareDrawInfo2)
 
         If _View IsNot Nothing Then
             If _View.Use Or Not fOnlyUse Then
@@ -688,13 +688,13 @@ Public Class RobotData2
             Next
         End If
 
-        slove(0) = _Info11
-        slove(1) = _Info12
-        slove(2) = _Info21
-        slove(3) = _Info22
+        ObjList(0) = _Info11
+        ObjList(1) = _Info12
+        ObjList(2) = _Info21
+        ObjList(3) = _Info22
         For nLoop = 0 To 3
-            If slove(nLoop) IsNot Nothing Then
-                For Each ci As CompareDrawInfo2 In slove(nLoop)
+            If ObjList(nLoop) IsNot Nothing Then
+                For Each ci As CompareDrawInfo2 In ObjList(nLoop)
                     If ci.Use Or Not fOnlyUse Then
                         If ci.ValueType < 3 Then
                             nSize += 1
@@ -712,7 +712,7 @@ Public Class RobotData2
                     End If
                 Next
             End If
-            slove(nLoop) = Nothing
+            ObjList(nLoop) = Nothing
         Next
         Return nSize
     End Function

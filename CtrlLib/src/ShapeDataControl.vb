@@ -690,7 +690,7 @@ Public Class ShapeDataControl
 
     Private Sub btnLineColor_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLineColor.Click
         Dim fTypeNormal As Boolean = False
-        Dim fKeyNormal As Boolean = False
+        Dim fKeyDown As Boolean = False
         ' Shift or Ctrl flips the configured picker. With ColorSelType Normal, a plain click opens
         ' EditStyle.GetColorDialog and a Shift-click opens frmSelectColor. With any other setting,
         ' it is the other way round.
@@ -698,10 +698,10 @@ Public Class ShapeDataControl
             fTypeNormal = True
         End If
         If KeyState.IsShift() OrElse KeyState.IsCtrl Then
-            fKeyNormal = True
+            fKeyDown = True
         End If
 
-        If fTypeNormal = fKeyNormal Then
+        If fTypeNormal = fKeyDown Then
 
             With New frmSelectColor(Me.lblViewLine.BackColor, IsFocus())
                 .Text = "線色の選択"
@@ -726,15 +726,15 @@ Public Class ShapeDataControl
     Private Sub btnFill_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFill.Click
 
         Dim fTypeNormal As Boolean = False
-        Dim fKeyNormal As Boolean = False
+        Dim fKeyDown As Boolean = False
         If EditStyle.ColorSelType = EditStyle.ColorSelection.Normal Then
             fTypeNormal = True
         End If
         If KeyState.IsShift() OrElse KeyState.IsCtrl Then
-            fKeyNormal = True
+            fKeyDown = True
         End If
 
-        If fTypeNormal = fKeyNormal Then
+        If fTypeNormal = fKeyDown Then
 
             With New frmSelectColor(Me.lblView.BackColor, IsFocus)
                 .Text = "塗りつぶし色の選択"
@@ -758,15 +758,15 @@ Public Class ShapeDataControl
     Private Sub btnFore_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnFore.Click
 
         Dim fTypeNormal As Boolean = False
-        Dim fKeyNormal As Boolean = False
+        Dim fKeyDown As Boolean = False
         If EditStyle.ColorSelType = EditStyle.ColorSelection.Normal Then
             fTypeNormal = True
         End If
         If KeyState.IsShift() OrElse KeyState.IsCtrl Then
-            fKeyNormal = True
+            fKeyDown = True
         End If
 
-        If fTypeNormal = fKeyNormal Then
+        If fTypeNormal = fKeyDown Then
 
             With New frmSelectColor(Me.lblView.ForeColor, IsFocus())
                 .Text = "文字色の選択"

@@ -252,8 +252,8 @@ Public Class frmSetupLog
             fShift = True
           End If
 
-          ' Shift or Ctrl swaps the picker. With the Legacy style a plain click opens
-          ' GetColorDialog; otherwise a plain click opens frmSelectColor.
+          ' Shift or Ctrl swaps the picker. With the Normal style a plain click opens
+          ' GetColorDialog; with Defined a plain click opens frmSelectColor.
           If fColorDefault = fShift Then
             Dim Dev As New frmSelectColor(_Info.DevInfo(idxR).Color, EditStyle.WithFocus)
             Dev.Text = "グラフの線色を選択 " & _Info.DevInfo(idxR).Device
@@ -387,22 +387,22 @@ Public Class frmSetupLog
     Clipboard.Clear()
     Dim sb As New StringBuilder
 
-    For Each Focus As DeviceInformation In _Info.DevInfo
+    For Each devItem As DeviceInformation In _Info.DevInfo
       ' The 13 tab-separated fields must stay in the same order as cell(0) to cell(12) in
       ' btnPaste. Colour is written as 8-digit ARGB hex, for example Lime is FF00FF00.
-      sb.AppendLine(Focus.Device & vbTab & _
-                    Focus.ValueType.ToString & vbTab & _
-                    Focus.IsDigital & vbTab & _
-                    Focus.IsView & vbTab & _
-                    Focus.Color.ToArgb.ToString("X8") & vbTab & _
-                    Focus.Text & vbTab & _
-                    Focus.CalculationType.ToString & vbTab & _
-                    Focus.CalculationSign1.ToString & vbTab & _
-                    Focus.CalculationValueA.ToString & vbTab & _
-                    Focus.CalculationSign2.ToString & vbTab & _
-                    Focus.CalculationValueB.ToString & vbTab & _
-                    Focus.DigitNumber.ToString & vbTab & _
-                    Focus.IsExponential.ToString)
+      sb.AppendLine(devItem.Device & vbTab & _
+                    devItem.ValueType.ToString & vbTab & _
+                    devItem.IsDigital & vbTab & _
+                    devItem.IsView & vbTab & _
+                    devItem.Color.ToArgb.ToString("X8") & vbTab & _
+                    devItem.Text & vbTab & _
+                    devItem.CalculationType.ToString & vbTab & _
+                    devItem.CalculationSign1.ToString & vbTab & _
+                    devItem.CalculationValueA.ToString & vbTab & _
+                    devItem.CalculationSign2.ToString & vbTab & _
+                    devItem.CalculationValueB.ToString & vbTab & _
+                    devItem.DigitNumber.ToString & vbTab & _
+                    devItem.IsExponential.ToString)
     Next
 
     ' Passing True keeps the text on the clipboard after the application exits.

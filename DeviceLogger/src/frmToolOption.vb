@@ -75,9 +75,7 @@ Public Class frmToolOption
     ''' </summary>
     Private Sub FocusCtrl_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles chkLastView.KeyDown, _
                                                                                  chkNoKeyBd.KeyDown
-        Dim key As Keys = e.KeyCode
-
-        Select Case key
+        Select Case e.KeyCode
             Case Keys.Return
                 SaveOptionValue()
                 Me.DialogResult = Windows.Forms.DialogResult.OK
@@ -90,9 +88,7 @@ Public Class frmToolOption
     End Sub
 
     Private Sub frmToolOption_PreviewKeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.PreviewKeyDownEventArgs) Handles Me.PreviewKeyDown
-        Dim key As Keys = e.KeyCode
-
-        Select Case key
+        Select Case e.KeyCode
             Case Keys.Return
                 SaveOptionValue()
                 Me.DialogResult = Windows.Forms.DialogResult.OK
