@@ -341,7 +341,7 @@ Public Class ShapeData2
           Else
             sb.Append(vbLf + item.Device)
           End If
-          ' Types from INT32F upward take two words, so a second address from
+          ' Types from INT32 upward take two words, so a second address from
           ' PLCDev.RebuildDevice(item.Device, 1) is listed. This depends on the enum order and
           ' must match the +2 in GetDeviceSize.
           If item.ValueType >= ValueCompare.DataType.INT32 Then
@@ -396,8 +396,8 @@ Public Class ShapeData2
   End Function
 
   ''' <summary>
-  ''' Word count paired with GetDeviceName: one per value below INT32F or _REAL, two from there
-  ''' upward. For example, two used entries (one INT16, one INT32F) with Fixed text, an unused
+  ''' Word count paired with GetDeviceName: one per value below INT32 or ASC4LH, two from there
+  ''' upward. For example, two used entries (one INT16, one INT32) with Fixed text, an unused
   ''' view and Fixed text give 1 + 2 = 3, and GetDeviceName lists three lines.
   ''' </summary>
   Public Function GetDeviceSize(fOnlyUse As Boolean) As Integer Implements IDrawItem2.GetDeviceSize

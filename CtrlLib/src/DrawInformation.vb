@@ -1139,8 +1139,8 @@ Public Class MultiStatus
                     Else
                         sb.Append(vbLf & inf.Device)
                     End If
-                    ' ASC2LH and every later ValType add a second device line from
-                    ' PLCDev.RebuildDevice(Device, 1), which relies on the ValType order. This
+                    ' INT32 and every later DataType adds a second device line from
+                    ' PLCDev.RebuildDevice(Device, 1), which relies on the DataType order. This
                     ' must match GetDeviceSize.
                     If inf.ValueType >= ValueCompare.DataType.INT32 Then
                         sb.Append(vbLf & PLCDev.RebuildDevice(inf.Device, 1))
@@ -1163,7 +1163,7 @@ Public Class MultiStatus
         If Me._Info IsNot Nothing Then
             For Each inf As CompareInformation In Me._Info
                 If inf.Use OrElse fOnlyUse = False Then
-                    ' Counts 1 device for types before ASC2LH and 2 from ASC2LH on, matching
+                    ' Counts 1 device for types before INT32 and 2 from INT32 on, matching
                     ' the names from GetDeviceName.
                     If inf.ValueType < ValueCompare.DataType.INT32 Then
                         i += 1

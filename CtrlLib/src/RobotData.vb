@@ -911,7 +911,7 @@ Public Class RobotData
                             fi = False : sb.Append(item.Text.Device)
                         Else : sb.Append(ControlChars.Lf & item.Text.Device)
                         End If
-                        ' Text types from STRING_1BYTE_LEN_INDEFINITE upward take two lines;
+                        ' Text types from ASC4LH upward take two lines;
                         ' GetDeviceSize mirrors this.
                         If item.Text.DataType >= DrawTextData.DatType.ASC4LH Then
                             sb.Append(vbLf & PLCDev.RebuildDevice(item.Text.Device, 1))
@@ -931,7 +931,7 @@ Public Class RobotData
     ''' <param name="fOnlyUse">Trueの時、機能が使用の項目のみをカウントする。</param>
     Public Function GetDeviceSize(ByVal fOnlyUse As Boolean) As Integer Implements IDrawItem.GetDeviceSize
         ' Counts what GetDeviceName lists: 1 per entry below INT32 (below
-        ' STRING_1BYTE_LEN_INDEFINITE for text), otherwise 2. Example with fOnlyUse True: a
+        ' ASC4LH for text), otherwise 2. Example with fOnlyUse True: a
         ' used INT16 view condition, one used INT32 position and one used INT16 entry with
         ' Fixed text give 1 + 2 + 1 = 4, which matches the four lines GetDeviceName returns.
         Dim size As Integer = 0

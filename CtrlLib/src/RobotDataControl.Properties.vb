@@ -249,7 +249,7 @@ Partial Public Class RobotDataControl
             Dim Index As Integer
             Dim Maxitem As Integer
 
-            ' IsFocus picks the source. With focus the combo box is read, otherwise the DataLabel
+            ' IsFocus picks the source. With focus the combo box is read, otherwise the ItemLabel
             ' copy is read, so the setter must keep both in step.
             If Me.IsFocus Then
                 Index = Me.cmbType.SelectedIndex

@@ -360,7 +360,7 @@ Public Class RobotPosition2
 					buf.Append(">=")
 				End Select
 			Select Case _ValueType
-				' BIT shows the current Value as On/Off, while the other types show JudgeValue.
+				' BIT shows JudgeValue as On/Off, and the other types show it as a number.
 				Case ValueCompare.DataType.BIT
 					If _JudgeValue = 0 Then
 						buf.Append("Off, ")

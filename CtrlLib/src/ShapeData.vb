@@ -605,7 +605,7 @@ Public Class ShapeData
 					Else
 						builder.Append(vbLf & info.Device)
 					End If
-					' Data types from FLT32 on in the enum take two words and add a second
+					' Data types from INT32 on in the enum take two words and add a second
 					' entry built by PLCDev.RebuildDevice with argument 1.
 					If (info.ValueType >= ValueCompare.DataType.INT32) Then
 						builder.Append(vbLf & PLCDev.RebuildDevice(info.Device, 1))
@@ -662,7 +662,7 @@ Public Class ShapeData
 
 	''' <summary>
 	''' Counts words for the same addresses GetDeviceName lists, under the same conditions, so
-	''' the two must change together. Types below FLT32 count 1 word, the rest 2. One used
+	''' the two must change together. Types below INT32 count 1 word, the rest 2. One used
 	''' condition with a one-word value and variable text of a two-word type, with the view
 	''' unused and normal text Fixed, gives 1 + 2 = 3.
 	''' </summary>
