@@ -216,7 +216,6 @@ Public Class AsciiText
     ''' </summary>
     Public Function _GetToolTipInfo() As String Implements ICommonMember._GetToolTipInfo
         Dim btSB As New StringBuilder(256)
-        Dim ret As String
 
 
         'アスキー文字列
@@ -246,9 +245,7 @@ Public Class AsciiText
             End If
         End With
 
-        ret = btSB.ToString()
-
-        Return ret
+        Return btSB.ToString()
 
     End Function
 #End Region

@@ -217,7 +217,7 @@ Public Class CmdActControl
     Private Function MakeViewItemString(ByVal act As CmdAct) As String
         Dim str As New System.Text.StringBuilder(64)
         With act
-            str.Append(CType(.Action, CmdAct.ActType).ToString & ",")
+            str.Append(.Action.ToString & ",")
             str.Append(.Device & ", ")
             If .Action <> CmdAct.ActType.DataUINT32 Then
                 str.Append(.Value.ToString)

@@ -61,7 +61,7 @@ Public Class CompareColorInfo2
 
 	<Description("比較の判定値です。")> _
 	<Category("ステータス判定")> _
-	<DefaultValue(CType(0, Integer))> _
+	<DefaultValue(0)> _
 	Public Property JudgeValue() As Integer
 		Get
 			Return _JudgeValue
@@ -100,7 +100,7 @@ Public Class CompareColorInfo2
 
 	<Description("比較対象のデバイス値です。")> _
 	<Category("ステータス判定")> _
-	<DefaultValue(CType(0, Integer))> _
+	<DefaultValue(0)> _
 	Public Property Value() As Integer
 		Get
 			Return _Value
@@ -352,7 +352,7 @@ Public Class CompareDrawInfo2
 
 	<Description("比較の判定値です。")> _
 	<Category("ステータス判定")> _
-	<DefaultValue(CType(0, Integer))> _
+	<DefaultValue(0)> _
 	Public Property JudgeValue() As Integer
 		Get
 			Return _JudgeValue
@@ -391,7 +391,7 @@ Public Class CompareDrawInfo2
 
 	<Description("比較対象のデバイス値です。")> _
 	<Category("ステータス判定")> _
-	<DefaultValue(CType(0, Integer))> _
+	<DefaultValue(0)> _
 	Public Property Value() As Integer
 		Get
 			Return _Value
@@ -750,7 +750,7 @@ Public Class CompareInformation2
 
 	<Description("比較の判定値です。")> _
 	<Category("ステータス判定")> _
-	<DefaultValue(CType(0, Integer))> _
+	<DefaultValue(0)> _
 	Public Property JudgeValue() As Integer
 		Get
 			Return _JudgeValue
@@ -789,7 +789,7 @@ Public Class CompareInformation2
 
 	<Description("比較対象のデバイス値です。")> _
 	<Category("ステータス判定")> _
-	<DefaultValue(CType(0, Integer))> _
+	<DefaultValue(0)> _
 	Public Property Value() As Integer
 		Get
 			Return _Value

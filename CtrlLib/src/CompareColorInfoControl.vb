@@ -858,7 +858,7 @@ Public Class CompareColorInfoControl
         If lblType.Text IsNot Nothing AndAlso lblType.Text <> "" Then
             Dim dtype As Integer
             If Not _TypeDic.TryGetValue(lblType.Text, dtype) Then
-                dtype = CInt(DEFAULT_TYPE_VALUE)
+                dtype = DEFAULT_TYPE_VALUE
             End If
             Me.SetupControlByDataTypeChanged(CType(dtype, ValueCompare.DataType))
         Else
@@ -882,7 +882,7 @@ Public Class CompareColorInfoControl
         ' データ型を判定
         Dim dtype As Integer
         If Not _TypeDic.TryGetValue(cmbType.Text, dtype) Then
-            dtype = CInt(DEFAULT_TYPE_VALUE)
+            dtype = DEFAULT_TYPE_VALUE
         End If
         Me.SetupControlByDataTypeChanged(CType(dtype, ValueCompare.DataType))
     End Sub
@@ -965,8 +965,7 @@ Public Class CompareColorInfoControl
     ''' <returns>シリアル化する場合はTrue</returns>
     Private Function ShouldSerializeAllData() As Boolean
         ' The designer writes AllData only when it holds rules.
-        Dim res As List(Of CompareColorInfo) = Me.AllData
-        If res.Count = 0 Then
+        If Me.AllData.Count = 0 Then
             Return False
         End If
         Return True

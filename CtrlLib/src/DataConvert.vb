@@ -1070,7 +1070,7 @@ ScanEnd:
             Else
                 Return False
             End If
-            bcd = CUShort(bcd >> 4)
+            bcd = bcd >> 4
         Next i
 
         Try
@@ -1098,7 +1098,7 @@ ScanEnd:
             Else
                 Return False
             End If
-            bcd = CInt(bcd >> 4)
+            bcd = bcd >> 4
         Next i
 
         Try

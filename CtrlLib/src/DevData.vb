@@ -1435,7 +1435,7 @@ Public Class DevData
                     End If
 
                 Case DevData.DatType.INT32
-                    dlgIVal = New frmInputValue(dlgTtl, CInt(Me._Value), _
+                    dlgIVal = New frmInputValue(dlgTtl, Me._Value, _
                             CInt(Me._Min), CInt(Me._Max), frmInputValue.LimitType.None)
                     If dlgIVal.ShowDialog(owner) = DialogResult.OK Then
                         DataConvert.DoubleWord2Word(dlgIVal.ResultToINT32, WriteData(0), WriteData(1))

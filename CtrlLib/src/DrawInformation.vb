@@ -447,11 +447,11 @@ Public Class DrawTextData
             Case DatOption.Mod1000 '÷1000の余り
                 dat = dat Mod 1000
             Case DatOption.Div10 '÷10の商
-                dat = CInt(dat \ 10)
+                dat = dat \ 10
             Case DatOption.Div100 '÷100の商
-                dat = CInt(dat \ 100)
+                dat = dat \ 100
             Case DatOption.Div1000 '÷1000の商
-                dat = CInt(dat \ 1000)
+                dat = dat \ 1000
         End Select
 
         If Me._TextType = TxtType.Device Then
@@ -540,11 +540,11 @@ Public Class DrawTextData
                     Case DatOption.Mod1000 '÷1000の余り
                         dat = dat Mod 1000
                     Case DatOption.Div10 '÷10の商
-                        dat = CInt(dat \ 10)
+                        dat = dat \ 10
                     Case DatOption.Div100 '÷100の商
-                        dat = CInt(dat \ 100)
+                        dat = dat \ 100
                     Case DatOption.Div1000 '÷1000の商
-                        dat = CInt(dat \ 1000)
+                        dat = dat \ 1000
                 End Select
                 If Me._TextType = TxtType.Device Then
                     s = dat.ToString()

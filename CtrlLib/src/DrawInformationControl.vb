@@ -841,7 +841,7 @@ Public Class DrawInformationControl
                 ' item. Atan2 times 1800/π gives tenths of a degree, and Floor then /10 rounds
                 ' down to 0.1°, e.g. 0.7854 rad → 450.0 → 45.0.
                 Dim dr As Single = CSng(Math.Floor(Math.Atan2(CDbl(e.Location.Y - _Edit.StartY), CDbl(e.Location.X - _Edit.StartX)) * 1800 / Math.PI))
-                dr = CSng(dr / 10)
+                dr = dr / 10
                 ' Start lies within ±360 and dr within ±180, so one wrap by 360 always lands
                 ' inside numT's ±360 range, e.g. start 300 plus 90 gives 30.
                 If _Edit.StartT + dr > 360.0! Then
@@ -866,7 +866,7 @@ Public Class DrawInformationControl
                 End If
             ElseIf _Edit.fRotation Then
                 Dim dr As Single = CSng(Math.Floor(Math.Atan2(CDbl(e.Location.Y - _Edit.StartY), CDbl(e.Location.X - _Edit.StartX)) * 1800 / Math.PI))
-                dr = CSng(dr / 10)
+                dr = dr / 10
                 ' Same single wrap as for robot T, applied to the shape angle.
                 If _Edit.StartAngle + dr > 360.0! Then
                     numAngle.Value = CDec(_Edit.StartAngle + dr - 360.0!)

@@ -34,8 +34,7 @@ Public Class DrawInformationEditor
 
             Dim frm As New frmDrawInformationDialog(Data, EditStyle.WithFocus)
             ' On cancel the original object is returned as it came in.
-            Dim result As DialogResult = Edit.ShowDialog(frm)
-            If result = DialogResult.OK Then
+            If Edit.ShowDialog(frm) = DialogResult.OK Then
                 Data = frm._Ctrl.AllData
             End If
             ' A form shown modally is not disposed when it closes, so it is released here.
@@ -59,8 +58,7 @@ Public Class DrawInformationEditor
             Data = Data2.Convert
 
             Dim frm As New frmDrawInformationDialog(Data, EditStyle.WithFocus)
-            Dim result As DialogResult = Edit.ShowDialog(frm)
-            If result = DialogResult.OK Then
+            If Edit.ShowDialog(frm) = DialogResult.OK Then
                 Data = frm._Ctrl.AllData
                 Data2 = DrawInformation2.Convert2(Data)
             End If

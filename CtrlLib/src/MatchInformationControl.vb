@@ -708,9 +708,7 @@ Public Class MatchInformationControl
     ''' </summary>
     Private Function ShouldSerializeAllData() As Boolean
 
-        Dim i As List(Of MatchInformation)
-        i = Me.AllData
-        If i.Count = 0 Then
+        If Me.AllData.Count = 0 Then
             Return False
         End If
 

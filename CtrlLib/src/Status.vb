@@ -310,7 +310,7 @@ Public Class Status
         'メンバーフィールドをコピーする
         With tmp
             ._fUse = _fUse
-            ._Device = CStr(_Device)
+            ._Device = _Device
 
             ._ValueType = _ValueType
             For i As Integer = 0 To _Info.Count - 1
@@ -336,7 +336,7 @@ Public Class Status
     Public Sub CoptyTo(ByVal dest As Status)
         With dest
             ._fUse = _fUse
-            ._Device = CStr(_Device)
+            ._Device = _Device
 
             ._ValueType = _ValueType
             ' dest must not be Nothing, and neither may this _Info. An existing dest list is

@@ -193,7 +193,7 @@ Public Class ValueCompare
     End Property
     Private _JudgeValue As Integer
     ''' <summary>比較の判定値です。</summary>
-    <DefaultValue(CInt(0)), Description("比較の判定値です。"), Category("比較")> _
+    <DefaultValue(0), Description("比較の判定値です。"), Category("比較")> _
     Public Property JudgeValue() As Integer
         Get
             Return _JudgeValue
@@ -239,7 +239,7 @@ Public Class ValueCompare
     '実体
     Private _Value As Integer
     ''' <summary>比較対象のデバイス値です。</summary>
-    <DefaultValue(CInt(0)), Description("比較対象のデバイス値です。"), Category("比較")> _
+    <DefaultValue(0), Description("比較対象のデバイス値です。"), Category("比較")> _
     Public Property Value() As Integer
         Get
             Return _Value
@@ -391,7 +391,7 @@ Public Class ValueCompare
         'メンバーフィールドをコピーする
         With tmp
             ._fUse = _fUse
-            ._Device = CStr(_Device)
+            ._Device = _Device
             ._JudgeValue = _JudgeValue
             ._JudgeType = _JudgeType
             ._ValueType = _ValueType
@@ -409,7 +409,7 @@ Public Class ValueCompare
         ' ConditionChanged even when its condition changes.
         With dest
             ._fUse = _fUse
-            ._Device = CStr(_Device)
+            ._Device = _Device
             ._JudgeValue = _JudgeValue
             ._JudgeType = _JudgeType
             ._ValueType = _ValueType

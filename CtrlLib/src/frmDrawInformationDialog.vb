@@ -46,7 +46,7 @@ Public Class frmDrawInformationDialog
     End Sub
 
     Private Sub DialogCancel_KeyDownCancel(ByVal sender As Object, ByVal e As System.EventArgs) Handles ucInfo.KeyDownCancel
-        Me.DialogResult = CType(Windows.Forms.DialogResult.Cancel, Windows.Forms.DialogResult)
+        Me.DialogResult = Windows.Forms.DialogResult.Cancel
     End Sub
 
     Private Sub frmDrawInformationDialog_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Resize

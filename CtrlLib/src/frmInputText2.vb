@@ -521,7 +521,7 @@ Public Class frmInputText2
         Select Case e.KeyCode
             Case Keys.Enter
                 ' Result is assigned only here. After a cancel, ResultText stays Nothing.
-                _DlgData.Result = CType(txtNewData.Text, String)
+                _DlgData.Result = txtNewData.Text
 
                 ' Setting DialogResult closes a form shown with ShowDialog.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
