@@ -114,7 +114,7 @@
         End Get
         Set(ByVal Value As Integer)
             ' Out-of-range values are silently dropped, with no exception and no event.
-            If Value >= 1 AndAlso Value <= MAX_MAX_LENGTH Then
+            If Value >= MIN_MAX_LENGTH AndAlso Value <= MAX_MAX_LENGTH Then
                 If _MaxLen <> Value Then
                     _MaxLen = Value
                     ' Preserve keeps the existing words. Shrinking drops the trailing words and

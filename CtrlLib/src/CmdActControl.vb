@@ -345,7 +345,7 @@ Public Class CmdActControl
         ' Zero is the no-action entry, so its device and data are not checked. Values 1 to 4 are
         ' taken as bit actions and anything above as word actions. This depends on the four bit
         ' members listed in IsInputOK being numbered 1 to 4.
-        If i <> 0 Then
+        If i <> DEFAULT_TYPE_VALUE Then
             '動作
             If i <= 4 Then
                 'ビット

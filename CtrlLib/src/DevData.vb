@@ -502,16 +502,16 @@ Public Class DevData
                 End If
 
             Case DatType.BCD16
-                If Me._Min < 0 Then
+                If Me._Min < MIN_BCD16 Then
                     Return False
                 End If
-                If Me._Min > 9999 Then
+                If Me._Min > MAX_BCD16 Then
                     Return False
                 End If
-                If Me._Max < 0 Then
+                If Me._Max < MIN_BCD16 Then
                     Return False
                 End If
-                If Me._Max > 9999 Then
+                If Me._Max > MAX_BCD16 Then
                     Return False
                 End If
 
@@ -571,16 +571,16 @@ Public Class DevData
                 End If
 
             Case DatType.BCD32
-                If Me._Min < 0 Then
+                If Me._Min < MIN_BCD32 Then
                     Return False
                 End If
-                If Me._Min > 99999999 Then
+                If Me._Min > MAX_BCD32 Then
                     Return False
                 End If
-                If Me._Max < 0 Then
+                If Me._Max < MIN_BCD32 Then
                     Return False
                 End If
-                If Me._Max > 99999999 Then
+                If Me._Max > MAX_BCD32 Then
                     Return False
                 End If
 

@@ -1375,7 +1375,7 @@ Public Class RobotData
         brshand1 = New SolidBrush(_Hand1Color)
         brshand2 = New SolidBrush(_Hand2Color)
         ' ワークIDの表示サイズ
-        fontsize = If(SharedData.RobotWkIDNoRatio, 9.0!, 9.0! * _Ratio)
+        fontsize = If(SharedData.RobotWkIDNoRatio, __FontSize, __FontSize * _Ratio)
         ' With SharedData.RobotWkIDNoRatio set, the text stays at 9 whatever the Ratio. Sizes
         ' below 1 are raised to 1: for example, 9 × 0.05 = 0.45 becomes 1.
         font = New System.Drawing.Font(__FontName, If(fontsize < 1.0!, 1.0!, fontsize))

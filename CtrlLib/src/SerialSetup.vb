@@ -165,7 +165,7 @@ Public Class SerialSetup
             If (0 <= value) AndAlso (value <= 2) Then
                 _Stop(value).Checked = True
             Else
-                _Stop(0).Checked = True
+                _Stop(DEFAULT_STOP_BIT).Checked = True
             End If
         End Set
     End Property
@@ -189,7 +189,7 @@ Public Class SerialSetup
             If (0 <= value) AndAlso (value <= 4) Then
                 _Parity(value).Checked = True
             Else
-                _Parity(0).Checked = True
+                _Parity(DEFAULT_PARITY).Checked = True
             End If
         End Set
     End Property
@@ -303,7 +303,7 @@ Public Class SerialSetup
             Case "8", "8BIT" : Return 8
         End Select
 
-        Return 8
+        Return DEFAULT_DATA_LEN
     End Function
 
     '=========================================================================
@@ -319,7 +319,7 @@ Public Class SerialSetup
             Case 8 : Return 8
         End Select
 
-        Return 8
+        Return DEFAULT_DATA_LEN
     End Function
 
     '=========================================================================

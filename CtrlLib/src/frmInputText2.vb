@@ -213,7 +213,7 @@ Public Class frmInputText2
         _CharCode(47) = 226 ' /+\
 
         ' 32 is the space bar key code.
-        _CharCode(48) = 32
+        _CharCode(48) = vbKeySpace
 
         '----------------------
 
@@ -297,7 +297,7 @@ Public Class frmInputText2
 
         'おしまいにShift
         If fshift = True Then
-            ir(num).type = 1
+            ir(num).type = INPUT_KEYBOARD
             ir(num).ki.wVk = Keys.ShiftKey
             ir(num).ki.wScan = 0
             ir(num).ki.dwFlags = KEYEVENTF_EXTENDEDKEY Or KEYEVENTF_KEYUP
@@ -308,7 +308,7 @@ Public Class frmInputText2
         End If
 
         If fctrl = True Then
-            ir(num).type = 1
+            ir(num).type = INPUT_KEYBOARD
             ir(num).ki.wVk = Keys.ControlKey
             ir(num).ki.wScan = 0
             ir(num).ki.dwFlags = KEYEVENTF_EXTENDEDKEY Or KEYEVENTF_KEYUP
