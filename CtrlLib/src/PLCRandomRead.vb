@@ -1102,10 +1102,10 @@ Public Class PLCRandomRead
   End Function
 
   Public Function Execute() As Boolean
-    Dim errs(7) As Boolean
+    Dim fReadOK(7) As Boolean
     Dim con As Integer
     ' buff(ln) stays Nothing for connections that are closed or have no device string. It is
-    ' only indexed when errs(ln) is True.
+    ' only indexed when fReadOK(ln) is True.
     Dim buff(7)() As Short
     Dim adr As Integer
     ' One-word buffer reused for every block read.
@@ -1124,9 +1124,9 @@ Public Class PLCRandomRead
           If PLC.ReadDeviceRandom(_RdmDev(ln), _Rdm(ln).Count, buff(ln)) = 0 Then
             ' A True entry means the read returned 0 and buff(ln) holds fresh data.
             ret = True
-            errs(ln) = True
+            fReadOK(ln) = True
           Else
-            errs(ln) = False
+            fReadOK(ln) = False
           End If
         End If
       Else
@@ -1135,11 +1135,11 @@ Public Class PLCRandomRead
     Next
 
     ' Only connections whose random read returned 0 are copied. Items on a closed or failed
-    ' connection keep the values from the last good read. con must be 0 to 7, or errs and _Rdm
+    ' connection keep the values from the last good read. con must be 0 to 7, or fReadOK and _Rdm
     ' throw.
     For Each kvp As KeyValuePair(Of String, ItemInformation) In _Info
       con = kvp.Value.Connection
-      If errs(con) Then
+      If fReadOK(con) Then
         '読み込みあり
         If _Rdm(con).ContainsKey(kvp.Value.Device) Then
           adr = _Rdm(con)(kvp.Value.Device)

@@ -87,8 +87,8 @@ Public Class frmSetupScale
                     lblSign1._SelectedIndex = 3
                     cmbSign1.SelectedIndex = 3
                 Case Else
-                    lblSign1._SelectedIndex = 0
-                    cmbSign1.SelectedIndex = 0
+                    lblSign1._SelectedIndex = DEFAULT_SIGN_VALUE
+                    cmbSign1.SelectedIndex = DEFAULT_SIGN_VALUE
             End Select
             ' The Double is split into the label's Value and ValueSub words. _UpdateData refreshes
             ' the label text, which is then copied so the text box shows the same formatting.
@@ -110,8 +110,8 @@ Public Class frmSetupScale
                     Me.lblSign2._SelectedIndex = 3
                     cmbSign2.SelectedIndex = 3
                 Case Else
-                    Me.lblSign2._SelectedIndex = 0
-                    cmbSign2.SelectedIndex = 0
+                    Me.lblSign2._SelectedIndex = DEFAULT_SIGN_VALUE
+                    cmbSign2.SelectedIndex = DEFAULT_SIGN_VALUE
             End Select
             DataConvert.Double2DoubleWord(.CalculationValueB, Me.lblCalcValB._Data.Value, Me.lblCalcValB._Data.ValueSub)
             Me.lblCalcValB._UpdateData()
@@ -162,7 +162,7 @@ Public Class frmSetupScale
     Private Sub CheckSettingData()
         ' btnOK._IsSelectable always equals the fFocus passed to New, so True means values come
         ' from the text boxes and combo boxes, and False means they come from the labels.
-        Dim fTypeA As Boolean = Me.btnOK._IsSelectable
+        Dim fFocus As Boolean = Me.btnOK._IsSelectable
         If Me.rdoType1.Checked Then
             Me._Info.CalculationType = DeviceInformation.CalcType.Val_A
         ElseIf Me.rdoType2.Checked Then
@@ -175,7 +175,7 @@ Public Class frmSetupScale
 
         Dim iDigit As Integer
         Dim fDigit As Boolean = False
-        If fTypeA Then
+        If fFocus Then
             If Integer.TryParse(Me.txtDigit.Text, iDigit) Then
                 If Me.lblDigit._Data.Minimum <= iDigit AndAlso iDigit <= Me.lblDigit._Data.Maximum Then
                     Me._Info.DigitNumber = iDigit
@@ -198,7 +198,7 @@ Public Class frmSetupScale
         End If
 
         Dim calcVal1 As Double
-        If fTypeA Then
+        If fFocus Then
             ' iDigit is reused here for the sign index. The digit count is already stored, so
             ' reusing it is harmless.
             iDigit = Me.cmbSign1.SelectedIndex
@@ -242,7 +242,7 @@ Public Class frmSetupScale
             End If
         End If
 
-        If fTypeA Then
+        If fFocus Then
             iDigit = Me.cmbSign2.SelectedIndex
             If Double.TryParse(Me.txtCalcValB.Text, calcVal1) Then
                 ' Nothing
