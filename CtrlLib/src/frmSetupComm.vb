@@ -313,8 +313,8 @@ Public Class frmSetupComm
         ' the vendor name.
         Select Case lblVender.Text
 
-            Case CType(PLC.VenderName.MITSUBISHI, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.MITSUBISHI, PLC.VenderName)
+            Case PLC.VenderName.MITSUBISHI.ToString
+                _Vender = PLC.VenderName.MITSUBISHI
 
                 ' Dic(MCプロトコル) = 0,1,2,6,7,8,9
                 strList.Add(PRTCL_MC1E)     '0
@@ -327,15 +327,15 @@ Public Class frmSetupComm
                 strList.Add(PRTCL_MC3C)     '8
                 strList.Add(PRTCL_MC4C)     '9
 
-            Case CType(PLC.VenderName.OMRON, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.OMRON, PLC.VenderName)
+            Case PLC.VenderName.OMRON.ToString
+                _Vender = PLC.VenderName.OMRON
 
                 ' Dic(FINS) = 3,10
                 strList.Add(PRTCL_FINS)     '3
                 strList.Add(PRTCL_FINS_S)   '10
 
-            Case CType(PLC.VenderName.KEYENCE, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.KEYENCE, PLC.VenderName)
+            Case PLC.VenderName.KEYENCE.ToString
+                _Vender = PLC.VenderName.KEYENCE
 
                 ' Dic(上位リンク) = 1,2,4,11,12,13
                 strList.Add(PRTCL_HIGH)     '4
@@ -345,8 +345,8 @@ Public Class frmSetupComm
                 strList.Add(PRTCL_MODE1)    '12
                 strList.Add(PRTCL_MODE4)    '13
 
-            Case CType(PLC.VenderName.YOKOGAWA, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.YOKOGAWA, PLC.VenderName)
+            Case PLC.VenderName.YOKOGAWA.ToString
+                _Vender = PLC.VenderName.YOKOGAWA
 
                 ' Dic(PCリンク) = 5,14
                 strList.Add(PRTCL_PC)       '5
@@ -639,17 +639,17 @@ Public Class frmSetupComm
         Select Case lblVender.Text
             ' _Vender is re-derived from the label text, so it matches what is saved even if it
             ' drifted. An unknown vendor name fails the check.
-            Case CType(PLC.VenderName.MITSUBISHI, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.MITSUBISHI, PLC.VenderName)
+            Case PLC.VenderName.MITSUBISHI.ToString
+                _Vender = PLC.VenderName.MITSUBISHI
 
-            Case CType(PLC.VenderName.OMRON, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.OMRON, PLC.VenderName)
+            Case PLC.VenderName.OMRON.ToString
+                _Vender = PLC.VenderName.OMRON
 
-            Case CType(PLC.VenderName.KEYENCE, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.KEYENCE, PLC.VenderName)
+            Case PLC.VenderName.KEYENCE.ToString
+                _Vender = PLC.VenderName.KEYENCE
 
-            Case CType(PLC.VenderName.YOKOGAWA, PLC.VenderName).ToString
-                _Vender = CType(PLC.VenderName.YOKOGAWA, PLC.VenderName)
+            Case PLC.VenderName.YOKOGAWA.ToString
+                _Vender = PLC.VenderName.YOKOGAWA
 
             Case Else
                 Return False

@@ -291,9 +291,9 @@ Partial Public Class frmMain
                         wt = 1
                     End If
                 Else
-                    ' A failed read stops the thread only once _ReadFailCount is 2 or more.
+                    ' A failed read stops the thread only once _ReadFailCount reaches LOG_STOP_BY_FAIL_COUNT.
                     ' Otherwise the schedule restarts from now, with cnt back at 0.
-                    If _ReadFailCount >= 2 Then
+                    If _ReadFailCount >= LOG_STOP_BY_FAIL_COUNT Then
                         MessageBox.Show("通信エラーが発生したため停止しました。", "通信エラー", MessageBoxButtons.OK, MessageBoxIcon.Error)
                         Invoke(_LogTh.StopMethod)
                         Exit Do
@@ -751,17 +751,17 @@ ERR_EXIT:
             For i = 0 To _LogInfo.DevInfo.Count - 1
                 .Rows.Add()
                 ' Row i matches DevInfo(i). Column 0 shows a number starting at 1.
-                .Item(0, i).Value = (i + 1).ToString
-                .Item(1, i).Value = _LogInfo.DevInfo(i).Device
-                .Item(2, i).Value = _LogInfo.DevInfo(i).IsView
-                .Item(3, i).Style.BackColor = _LogInfo.DevInfo(i).Color
+                .Item(COL_IDX_NUMBER, i).Value = (i + 1).ToString
+                .Item(COL_IDX_DEVICE, i).Value = _LogInfo.DevInfo(i).Device
+                .Item(COL_IDX_VIEW, i).Value = _LogInfo.DevInfo(i).IsView
+                .Item(COL_IDX_COLOR, i).Style.BackColor = _LogInfo.DevInfo(i).Color
                 'ツールチップ
                 If _LogInfo.DevInfo(i).Text <> "" Then
                     toolString = _LogInfo.DevInfo(i).Device & ", " & _LogInfo.DevInfo(i).Text
-                    .Item(0, i).ToolTipText = toolString
-                    .Item(1, i).ToolTipText = toolString
-                    .Item(2, i).ToolTipText = toolString
-                    .Item(3, i).ToolTipText = toolString
+                    .Item(COL_IDX_NUMBER, i).ToolTipText = toolString
+                    .Item(COL_IDX_DEVICE, i).ToolTipText = toolString
+                    .Item(COL_IDX_VIEW, i).ToolTipText = toolString
+                    .Item(COL_IDX_COLOR, i).ToolTipText = toolString
                 End If
             Next
             .Visible = True
