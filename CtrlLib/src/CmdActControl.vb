@@ -75,11 +75,10 @@ Public Class CmdActControl
         Set(ByVal value As List(Of CmdAct))
             ' Nothing gives an empty list. The CmdAct objects are added by reference into the
             ' existing list.
-            Dim arr() As CmdAct = Nothing
-            If value IsNot Nothing Then arr = value.ToArray
+            If value Is Me._Cmd Then value = New List(Of CmdAct)(value)
             Me._Cmd.Clear()
-            If arr IsNot Nothing Then
-                Me._Cmd.AddRange(arr)
+            If value IsNot Nothing Then
+                Me._Cmd.AddRange(value.ToArray)
             End If
             Me.ViewToListBox(Me._Cmd)
             If 0 < Me._Cmd.Count Then

@@ -29,14 +29,14 @@ Public Class MatchInformationControl
             Return Me._Info
         End Get
         Set(ByVal value As List(Of MatchInformation))
-            Dim items As MatchInformation() = If(value Is Nothing, Nothing, value.ToArray)
+            If value Is Me._Info Then value = New List(Of MatchInformation)(value)
             Me._Info.Clear()
 
             If value IsNot Nothing Then
                 ' Only the list is copied, so later changes to the caller's list do not reach this
                 ' one. The getter returns the internal list itself, and changes made through it do
                 ' not refresh lstInfo.
-                Me._Info.AddRange(items)
+                Me._Info.AddRange(value.ToArray)
             End If
 
             'リストビューに表示
