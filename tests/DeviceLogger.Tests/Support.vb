@@ -72,28 +72,35 @@ End Class
 Public Module Ui
     ''' <summary>
     ''' Runs body; each modal form that opens meanwhile gets the next of acts. A modal form left
-    ''' without an act is cancelled after a while, and counted in Unhandled.
+    ''' without an act is cancelled after a while, and one still open 10 s after its act began
+    ''' (the act failed or was lost) is cancelled then; both are counted in the result, so a
+    ''' failing test does not hang.
     ''' </summary>
     Public Function OnDialogs(ByVal body As Action, ByVal ParamArray acts() As Action(Of Form)) As Integer
         Dim queue As New Queue(Of Action(Of Form))(acts)
-        Dim seen As New List(Of Form)
+        Dim seen As New Dictionary(Of Form, Integer)
         Dim unhandled As Integer = 0
         Dim idle As Integer = 0
+        Dim ticks As Integer = 0
         Dim tmr As New Timer With {.Interval = 50}
         AddHandler tmr.Tick, Sub()
-                                 Dim top As Form = Nothing
+                                 ticks += 1
+                                 Dim top As Form = Nothing, stale As Form = Nothing
                                  For Each f As Form In Application.OpenForms
-                                     If f.Modal AndAlso f.Visible AndAlso Not seen.Contains(f) Then top = f
+                                     If Not f.Modal OrElse Not f.Visible Then Continue For
+                                     If Not seen.ContainsKey(f) Then top = f
+                                     If seen.ContainsKey(f) AndAlso ticks - seen(f) = 200 Then stale = f
                                  Next
+                                 If stale IsNot Nothing Then unhandled += 1 : stale.DialogResult = DialogResult.Cancel
                                  If top Is Nothing Then idle = 0 : Return
                                  If queue.Count > 0 Then
-                                     seen.Add(top)
+                                     seen.Add(top, ticks)
                                      Application.DoEvents()
                                      Dim act As Action(Of Form) = queue.Dequeue()
                                      top.BeginInvoke(act, top)
                                  Else
                                      idle += 1
-                                     If idle > 40 Then seen.Add(top) : unhandled += 1 : top.DialogResult = DialogResult.Cancel
+                                     If idle > 40 Then seen.Add(top, ticks) : unhandled += 1 : top.DialogResult = DialogResult.Cancel
                                  End If
                              End Sub
         tmr.Start()

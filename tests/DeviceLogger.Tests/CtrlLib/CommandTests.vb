@@ -46,7 +46,7 @@ Public Class CommandTests
     Dim cb As CommandButton = Button({"BitSet M1"}, {"BitReset M1"}), seen As String = Nothing
     cb._Command.UseDialog = True : cb._Command.Message = "start?"
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(cb)
-      Assert.Equal(0, H.Dialogs(Sub() H.Click(cb), Sub(d)
+      Assert.Equal(0, Ui.OnDialogs(Sub() H.Click(cb), Sub(d)
                               seen = Ui.MessageText(d)
                               d.DialogResult = DialogResult.Cancel
                             End Sub))
@@ -55,7 +55,7 @@ Public Class CommandTests
       Assert.False(cb.IsWait2ndCommand())
       CommandButton._CommandInterval = 200
       Try
-        Assert.Equal(0, H.Dialogs(Sub() H.Click(cb), Sub(d) d.DialogResult = DialogResult.OK))
+        Assert.Equal(0, Ui.OnDialogs(Sub() H.Click(cb), Sub(d) d.DialogResult = DialogResult.OK))
         Assert.Equal(2S, Mcsim.Read("M0")(0))
         Assert.True(Ui.Pump(Function() Not cb.IsWait2ndCommand()))
         Assert.Equal(0S, Mcsim.Read("M0")(0))

@@ -63,7 +63,7 @@ Public Class ConnTests
     Try
       Using dlg As New frmSetupPLC(ini)
         Dim r As DialogResult
-        Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
+        Assert.Equal(0, Ui.OnDialogs(Sub() r = dlg.ShowDialog(),
           Sub(f)
                 H.Press(f, "btnSetup3", "btnSave", "btnOK")
               End Sub,

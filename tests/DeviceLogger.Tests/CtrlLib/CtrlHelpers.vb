@@ -15,28 +15,6 @@ Public Module H
     Ui.CallPrivate(c, "OnClick", EventArgs.Empty)
   End Sub
 
-  ''' <summary>
-  ''' Ui.OnDialogs, but a dialog still open 10 s after its act is cancelled and counted, so a
-  ''' failing test does not hang.
-  ''' </summary>
-  Public Function Dialogs(ByVal body As Action, ByVal ParamArray acts() As Action(Of Form)) As Integer
-    Dim stuck As Integer = 0
-    Dim wrapped As New List(Of Action(Of Form))
-    For Each a As Action(Of Form) In acts
-      Dim act As Action(Of Form) = a
-      wrapped.Add(Sub(f)
-              Dim t As New Timer With {.Interval = 10000}
-              AddHandler t.Tick, Sub()
-                         t.Stop()
-                         If f.Visible AndAlso f.Modal Then stuck += 1 : f.DialogResult = DialogResult.Cancel
-                       End Sub
-              t.Start()
-              act(f)
-            End Sub)
-    Next
-    Return Ui.OnDialogs(body, wrapped.ToArray()) + stuck
-  End Function
-
   ''' <summary>Types a value into frmInputValue and confirms it.</summary>
   Public Function EnterValue(ByVal text As String) As Action(Of Form)
     Return Sub(f)

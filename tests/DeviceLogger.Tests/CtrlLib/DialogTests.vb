@@ -12,7 +12,7 @@ Public Class DialogTests
     cb._StateCondition.JudgeInfo.Add(New MatchInformation With {.Value = 1, .Text = "ON", .BackColor = Color.Lime})
     cb._StateCondition.Use = True
     Using f As Form = H.Show(il, cb, New UnselectButton(), New UnselectCheck(), New UnselectCheckButton(), New UnselectRadio(), New UnselectRadioButton())
-      Assert.Equal(0, H.Dialogs(Sub() H.Click(il), Sub(d)
+      Assert.Equal(0, Ui.OnDialogs(Sub() H.Click(il), Sub(d)
                                Ui.Find(Of ListBox)(d, "lstItem").SelectedIndex = 2
                                H.Press(d, "btnOK")
                              End Sub))
@@ -34,7 +34,7 @@ Public Class DialogTests
   Public Sub number_dialog_takes_keypad_input_and_refuses_values_out_of_range()
     Using dlg As New frmInputValue("t", CShort(5), CShort(-10), CShort(100))
       Dim r As DialogResult, refused As Boolean
-      Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
+      Assert.Equal(0, Ui.OnDialogs(Sub() r = dlg.ShowDialog(),
         Sub(d)
           H.Press(d, "btnClear", "btnNum1", "btnNum2", "btnSign", "btnOK")
           refused = d.Visible AndAlso Txt(d).Text = "-12" AndAlso Txt(d).BackColor = Color.Yellow
@@ -92,7 +92,7 @@ Public Class DialogTests
   Public Sub on_screen_keyboard_types_through_SendInput()
     Using dlg As New frmInputText2("t", "", 8)
       Dim r As DialogResult
-      Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
+      Assert.Equal(0, Ui.OnDialogs(Sub() r = dlg.ShowDialog(),
         Sub(d)
           Cursor.Position = Txt(d).PointToScreen(New Point(5, 5))
           Txt(d).Focus()
@@ -120,7 +120,7 @@ Public Class DialogTests
       Try
         For Each sel As EditStyle.ColorSelection In {EditStyle.ColorSelection.Defined, EditStyle.ColorSelection.Normal}
           EditStyle.ColorSelType = sel
-          Assert.Equal(0, H.Dialogs(Sub() H.Press(csc, "btnBack"), Sub(d)
+          Assert.Equal(0, Ui.OnDialogs(Sub() H.Press(csc, "btnBack"), Sub(d)
                                        seen.Add(d.GetType().Name)
                                        d.DialogResult = DialogResult.Cancel
                                      End Sub))
@@ -137,7 +137,7 @@ Public Class DialogTests
   Public Sub device_picker_steps_the_number_adds_a_bit_and_checks_the_kind()
     Using dlg As New frmDeviceDialog("D100", False)
       Dim r As DialogResult
-      Assert.Equal(0, H.Dialogs(Sub() r = dlg.ShowDialog(),
+      Assert.Equal(0, Ui.OnDialogs(Sub() r = dlg.ShowDialog(),
         Sub(d)
           Dim inc As Control = Ui.Find(Of Control)(d, "btnInc")
           Ui.CallPrivate(inc, "OnMouseDown", H.LeftClick)
@@ -151,7 +151,7 @@ Public Class DialogTests
     Using dlg As New frmDeviceDialog("D7", False, DeviceControl.LimitType.OnlyBit)
       Dim msg As String = Nothing
       Assert.DoesNotContain("TN", Ui.Find(Of ComboBox)(dlg, "cmbType").Items.Cast(Of String)())
-      Assert.Equal(0, H.Dialogs(Sub() H.Press(dlg, "btnOK"), Sub(d)
+      Assert.Equal(0, Ui.OnDialogs(Sub() H.Press(dlg, "btnOK"), Sub(d)
                                    msg = Ui.MessageText(d)
                                    d.DialogResult = DialogResult.OK
                                  End Sub))
@@ -173,7 +173,7 @@ Public Class DialogTests
         Assert.Equal({asm.GetName().Version.ToString(), "PLCデバイス値のロギングとグラフ表示"},
               {Ui.Find(Of Label)(v, "lblVersion").Text, Ui.Find(Of Label)(v, "lblDescription").Text})
         Dim shown As String = Nothing
-        Assert.Equal(0, H.Dialogs(Sub() Ui.CallPrivate(v, "picLogo_DoubleClick", v, EventArgs.Empty),
+        Assert.Equal(0, Ui.OnDialogs(Sub() Ui.CallPrivate(v, "picLogo_DoubleClick", v, EventArgs.Empty),
                      Sub(d)
                        shown = Ui.Find(Of TextBox)(d, "txtCode").Text
                        H.Press(d, "btnOK")

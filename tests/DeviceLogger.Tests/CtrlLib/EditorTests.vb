@@ -55,7 +55,7 @@ Public Class EditorTests
                 name = f.GetType().Name
                 first(f)
               End Sub
-    Assert.Equal(0, H.Dialogs(Sub() res = ed.EditValue(host, host, value), acts))
+    Assert.Equal(0, Ui.OnDialogs(Sub() res = ed.EditValue(host, host, value), acts))
     shown = name
     Return res
   End Function

@@ -7,7 +7,7 @@ Public Class LabelTests
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(dl)
       H.Poll(f, "D100", 1234)
       Assert.Equal("1234", dl.Text)
-      Assert.Equal(0, H.Dialogs(Sub() H.Click(dl), H.EnterValue("42")))
+      Assert.Equal(0, Ui.OnDialogs(Sub() H.Click(dl), H.EnterValue("42")))
       Assert.Equal(42S, Mcsim.Read("D100")(0))
       Assert.Equal("42", dl.Text)
     End Using
@@ -45,7 +45,7 @@ Public Class LabelTests
     hi._Data.Device = "D21" : hi._Data.IsSettable = True : hi._Data.DataType = DevData.DatType.UINT16HB : hi._Data.Maximum = 255
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(scaled, local, locked, lo, hi)
       H.Poll(f, "D20", &H12AB, &H12AB)
-      Assert.Equal(0, H.Dialogs(Sub()
+      Assert.Equal(0, Ui.OnDialogs(Sub()
                      H.Click(scaled) : H.Click(local) : H.Click(locked) : H.Click(lo) : H.Click(hi)
                    End Sub, H.EnterValue("12.5"), H.EnterValue("7"), H.EnterValue("205"), H.EnterValue("52")))
       Assert.Equal(New Short() {125, 0, 0}, Mcsim.Read("D7", 3))
@@ -120,7 +120,7 @@ Public Class LabelTests
     Using sim As Mcsim = H.Sim(), f As Form = H.Show(at)
       H.Poll(f, "D400", &H4241, &H44)
       Assert.Equal("ABD", at.Text)
-      Assert.Equal(0, H.Dialogs(Sub() H.Click(at), Sub(d)
+      Assert.Equal(0, Ui.OnDialogs(Sub() H.Click(at), Sub(d)
                               Assert.Equal("ABD", Ui.Find(Of Label)(d, "lblCurrentData").Text)
                               Ui.Find(Of TextBox)(d, "txtNewData").Text = "xyz"
                               H.Press(d, "btnOK")
