@@ -282,7 +282,8 @@ Partial Public Class AppTests
         Dim culture As Globalization.CultureInfo = Globalization.CultureInfo.DefaultThreadCurrentCulture
         Globalization.CultureInfo.DefaultThreadCurrentCulture = New Globalization.CultureInfo("de-DE")
         Try
-            Run(frm, 3)
+            ' A row is counted before it is written, so 4 counted rows leave 3 in the file.
+            Run(frm, 4)
         Finally
             Globalization.CultureInfo.DefaultThreadCurrentCulture = culture
         End Try
@@ -318,6 +319,8 @@ Partial Public Class AppTests
         Assert.False(CBool(Logging(frm, "fRun")))
         Assert.False(PLC.IsOpen(0))
 
+        ' A log file is named by the second it starts in, so the next run starts in a later second.
+        Ui.Pump(Function() False, 1100)
         Run(frm, 2)
         _Sim.Kill()
         Assert.True(Ui.Pump(Function() Not CBool(Logging(frm, "fRun"))))
