@@ -96,7 +96,10 @@ Public Class DialogTests
         Sub(d)
           Cursor.Position = Txt(d).PointToScreen(New Point(5, 5))
           Txt(d).Focus()
-          H.Press(d, "btnChar0", "btnChar27", "btnEx2")
+          H.Press(d, "btnChar0", "btnChar27")
+          ' The keys come back through the X server, so OK waits until they have arrived.
+          Ui.Pump(Function() Txt(d).Text = "a1", 2000)
+          H.Press(d, "btnEx2")
         End Sub))
       Assert.Equal(DialogResult.OK, r)
       Assert.Equal("a1", dlg.ResultText)
