@@ -88,8 +88,11 @@ Public Module Ui
                                  Dim top As Form = Nothing, stale As Form = Nothing
                                  For Each f As Form In Application.OpenForms
                                      If Not f.Modal OrElse Not f.Visible Then Continue For
-                                     If Not seen.ContainsKey(f) Then top = f
-                                     If seen.ContainsKey(f) AndAlso ticks - seen(f) = 200 Then stale = f
+                                     If Not seen.ContainsKey(f) Then
+                                         top = f
+                                     ElseIf ticks - seen(f) = 200 Then
+                                         stale = f
+                                     End If
                                  Next
                                  If stale IsNot Nothing Then unhandled += 1 : stale.DialogResult = DialogResult.Cancel
                                  If top Is Nothing Then idle = 0 : Return
