@@ -80,8 +80,8 @@ Public Class ColorStatusControl
 #Region "publicメソッド 入力チェックOK"
     'OKボタンが押された時の入力チェック
     Public Function IsInputOK(Optional ByVal fNoDeviceOK As Boolean = False) As Boolean
-        ' Only the rules in ucInfo are checked. Any colours pass, and fNoDeviceOK is not used.
-        If Me.ucInfo.IsInputOK(False) = False Then Return False
+        ' Only the rules in ucInfo are checked, with fNoDeviceOK. Any colours pass.
+        If Me.ucInfo.IsInputOK(fNoDeviceOK) = False Then Return False
         Return True
     End Function
     'フォーカス有かを切り替える

@@ -263,8 +263,8 @@ Public Class CompareColorInfoControl
         ' Edits not yet applied to the selected item are saved first, and the check still reports
         ' False. The caller then validates again against the updated list.
         If _Info.Count > 0 AndAlso Not IsSameItem() Then
-            If IsItemOK(False) Then
-                UpdateItem()
+            If IsItemOK(fNoDeviceOK) Then
+                UpdateItem(fNoDeviceOK)
             End If
             Return False
         End If
@@ -370,14 +370,14 @@ Public Class CompareColorInfoControl
     ''' 項目を更新します。
     ''' </summary>
     ''' <remarks></remarks>
-    Private Sub UpdateItem()
+    Private Sub UpdateItem(Optional ByVal fNoDeviceOK As Boolean = False)
         Dim sidx As Integer = lstInfo.SelectedIndex
         If sidx < 0 Then
             Exit Sub
         End If
 
         ' 入力されたデータが有効かチェック
-        If Not IsItemOK(False) Then
+        If Not IsItemOK(fNoDeviceOK) Then
             Exit Sub
         End If
 

@@ -279,8 +279,8 @@ Public Class CompareDrawInfoControl
         If Me._Info.Count > 0 AndAlso _
             Me.IsSameItem = False Then
             '選択中のデータが変更されていれば更新する
-            If (Me.IsItemOK(False)) Then
-                Me.UpdateItem()
+            If (Me.IsItemOK(fNoDeviceOK)) Then
+                Me.UpdateItem(fNoDeviceOK)
             End If
             Return False
         End If
@@ -398,10 +398,10 @@ Public Class CompareDrawInfoControl
     ''' written when there is no selection or when IsItemOK fails, and IsItemOK shows its own
     ''' message.
     ''' </summary>
-    Private Sub UpdateItem()
+    Private Sub UpdateItem(Optional ByVal fNoDeviceOK As Boolean = False)
         Dim index As Integer = Me.lstInfo.SelectedIndex
         If index < 0 Then Return
-        If IsItemOK(False) = False Then Return
+        If IsItemOK(fNoDeviceOK) = False Then Return
 
 
         With Me._Info(index)

@@ -659,7 +659,7 @@ Partial Public Class RobotDataControl
     Public Function IsInputOK(Optional ByVal fNoDeviceOK As Boolean = False) As Boolean
         ' Only the position sub-control is checked here. The other editors of this control are not
         ' validated.
-        If Not Me.ucInfo.IsInputOK(False) Then
+        If Not Me.ucInfo.IsInputOK(fNoDeviceOK) Then
             Return False
         End If
         Return True

@@ -517,7 +517,7 @@ Public Class ShapeDataControl
         End If
 
         '判定条件
-        If Not Me.ucInfo.IsInputOK(False) Then
+        If Not Me.ucInfo.IsInputOK(fNoDeviceOK) Then
             Return False
         End If
 

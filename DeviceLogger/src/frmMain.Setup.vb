@@ -391,6 +391,22 @@ Partial Public Class frmMain
         iniFile = Nothing
     End Sub
 
+    ''' <summary>
+    ''' Only the types that SaveSettingFile writes, and the enums declared in them, are read back.
+    ''' A file naming any other type fails as a broken file does, before an object of it is made.
+    ''' </summary>
+    Private Class SettingFileBinder
+        Inherits SerializationBinder
+        Private Shared ReadOnly Known() As Type = {GetType(LoggingInformation), GetType(List(Of DeviceInformation)), _
+            GetType(DeviceInformation), GetType(ValueCompare), GetType(Color)}
+
+        Public Overrides Function BindToType(ByVal assemblyName As String, ByVal typeName As String) As Type
+            Dim t As Type = Type.GetType(typeName & ", " & assemblyName)
+            If t Is Nothing OrElse Array.IndexOf(Known, If(t.IsEnum, t.DeclaringType, t)) < 0 Then Throw New SerializationException(typeName)
+            Return t
+        End Function
+    End Class
+
     Private Function OpenSettingFile(ByVal path As String) As Boolean
         Dim formatter As BinaryFormatter
         Dim nRead As Integer
@@ -427,6 +443,7 @@ Partial Public Class frmMain
 
             '   展開したデータをオブジェクトに変換
             formatter = New BinaryFormatter
+            formatter.Binder = New SettingFileBinder
             obj = formatter.Deserialize(tmpFile)
             tmpFile.Close()
 

@@ -108,6 +108,23 @@ Public Class EditorTests
       Assert.Equal("frm" & CStr(c(0)) & "Dialog", shown)
       Assert.Equal(before, H.Dump(res))
     Next
+
+    ' Asked to allow a missing device, each control hands that on to its rules, so an unapplied
+    ' rule with an unknown device is applied (it is stored empty) without a message, and the next
+    ' check passes.
+    For Each c As Object() In {New Object() {New ShapeDataControl(), shape}, New Object() {New ColorStatusControl(), cs}, New Object() {New RobotDataControl(), robot}}
+      Dim ctl As Control = DirectCast(c(0), Control), ok As New List(Of Boolean)
+      Using f As Form = H.Show(ctl)
+        CallByName(ctl, "AllData", CallType.Let, c(1))
+        Ui.Find(Of TextBox)(Ui.Find(Of Control)(ctl, "ucInfo"), "txtDevice").Text = "ZZ9"
+        Assert.Equal(0, Ui.OnDialogs(Sub()
+                                       ok.Add(CBool(CallByName(ctl, "IsInputOK", CallType.Method, True)))
+                                       ok.Add(CBool(CallByName(ctl, "IsInputOK", CallType.Method, True)))
+                                     End Sub))
+        Assert.Equal({False, True}, ok)
+        Assert.Contains("{Use=True,Device=,", H.Dump(CallByName(ctl, "AllData", CallType.Get)))
+      End Using
+    Next
   End Sub
 
   <Fact>

@@ -139,7 +139,26 @@ Partial Public Class AppTests
         frm.mnuFile0.PerformClick()
         Ui.CallPrivate(frm, "OpenSettingFile", dls)
         Assert.Equal(900, LogInfo(frm).Interval)
+
+        ' A file naming a type that the program never writes is refused before an object of it is made.
+        Dim other As String = Path.Combine(_Dir, "other.dls")
+        Using gz As New Compression.GZipStream(File.Create(other), Compression.CompressionMode.Compress)
+            Call New Runtime.Serialization.Formatters.Binary.BinaryFormatter().Serialize(gz, New Foreign)
+        End Using
+        Dim opened As Boolean = True
+        Assert.Equal(0, Ui.OnDialogs(Sub() opened = CBool(Ui.CallPrivate(frm, "OpenSettingFile", other)), Sub(f) f.DialogResult = DialogResult.OK))
+        Assert.False(opened)
+        Assert.Equal(0, Foreign.Made)
+        Assert.Equal(900, LogInfo(frm).Interval)
     End Sub
+
+    ''' <summary>A serializable type that no .dls holds; Made counts the objects read back.</summary>
+    <Serializable()> Public Class Foreign
+        Public Shared Made As Integer
+        <Runtime.Serialization.OnDeserialized()> Private Sub Done(ByVal c As Runtime.Serialization.StreamingContext)
+            Made += 1
+        End Sub
+    End Class
 
     <Fact>
     Public Sub a_dropped_csv_log_is_opened()
